@@ -31,7 +31,7 @@ Public Class SpeedLinkTraySyncer
             End If
         End If
     End Sub
-    Friend Shared Sub LoadChildForm(ByRef ownerform As Form, ByRef Iownedform As IDataForm)
+    Friend Shared Sub LoadChildForm(ByRef ownerform As Form, ByRef Iownedform As TELTANORSystem.TELTANORNetBase.IDataForm)
         If ownerform IsNot Nothing Then
             If Iownedform IsNot Nothing Then
                 Dim ownedform As Form = TryCast(Iownedform, Form)
@@ -47,7 +47,7 @@ Public Class SpeedLinkTraySyncer
             End If
         End If
     End Sub
-    Friend Shared Sub EnforceLocationSync(ByRef ownerform As Form, ByRef Iownedform As IDataForm, ByRef caller As Form)
+    Friend Shared Sub EnforceLocationSync(ByRef ownerform As Form, ByRef Iownedform As TELTANORSystem.TELTANORNetBase.IDataForm, ByRef caller As Form)
         If ownerform IsNot Nothing Then
             If Iownedform IsNot Nothing Then
                 If caller IsNot Nothing Then

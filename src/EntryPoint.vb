@@ -26,7 +26,7 @@ Module EntryPoint
     ''' </summary>
     Friend _SecuritySettings As New Dictionary(Of String, String)
     Friend _QStartup As New TELTANORStartup
-    Friend _mainForm As New frmMain
+    Friend _mainForm As frmMain = My.Forms.frmMain
     Friend _TaskInformation As TELTANORDataStructures.ServerTaskInfo, _
                     _MySocketProxy As TELTANORSocketProxy
     Friend WithEvents _SocketCallBack As New MySocketCallBack
@@ -295,7 +295,7 @@ Module EntryPoint
             enumerator As KeyValuePair(Of String, IMasterfileRetriever),
             glddist As New GLDSYS.DISTRICT(Nothing)
 
-        glddistDict = QSSXDSProxy.GetMasterfileObjectsDictionary("DISTRICT1")
+        glddistDict = QSSXDSProxy.GetMasterfileObjectsDictionary("DISTRICT2")
 
         For Each enumerator In glddistDict
             glddist = CType(enumerator.Value, GLDSYS.DISTRICT)

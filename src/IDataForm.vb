@@ -32,6 +32,12 @@ Public Interface IDataForm
 #End Region
 
 #Region "Module Attributes"
+    Property Mode() As TELTANOREnumerations.DATA_FORM_MODE
+    Property IsDirty() As Boolean
+    ReadOnly Property ID() As String
+    Property HatchColor() As System.Drawing.Color
+    ReadOnly Property CurrDataObject() As Object
+
     Event DataObjectChanged(ByVal sender As Object, ByVal e As System.EventArgs)
 
     Event DataFormShown(ByVal sender As Object, ByVal e As System.EventArgs)

@@ -1,4 +1,4 @@
-Imports QSSSystem.QSSNetBase
+Imports TELTANORSystem.TELTANORNetBase
 Public Class MyServerStatusCallBack
 	Implements IServerStatus
 

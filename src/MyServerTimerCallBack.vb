@@ -1,10 +1,10 @@
 Public Class MyServerTimerCallBack
-	Implements QSSSystem.QSSNetBase.IServerTimerCallBack
+	Implements TELTANORSystem.TELTANORNetBase.IServerTimerCallBack
 
 	''' <summary>
 	''' Relays each server timer tick to ServerTimerTick subscribers, passing no arguments.
 	''' </summary>
-	Public Sub Tick() Implements QSSSystem.QSSNetBase.IServerTimerCallBack.Tick
+	Public Sub Tick() Implements TELTANORSystem.TELTANORNetBase.IServerTimerCallBack.Tick
 		RaiseEvent ServerTimerTick()
 	End Sub
 

@@ -1,4 +1,4 @@
-Imports QSSSystem.QSSNetBase
+Imports TELTANORSystem.TELTANORNetBase
 ''' <summary>
 ''' In NO_CACHING mode every command is forwarded through NotifyProcessCommand. In CACHE_RECORDS
 ''' mode records are collected here, and only completion, error, warning and status replies are
@@ -8,9 +8,9 @@ Public Class MySocketCallBack
 	Implements ISocketCallback
 
 	Public Event NotifyErrorInfo(ByVal sender As Object, ByRef lngErrorNum As Integer, ByVal strErrorInformation As String)
-	Public Event NotifyProcessCommand(ByVal sender As Object, ByRef MH As QSSSocketProxy.MessageHeaderNET, ByVal strInfo As String, ByVal ServerReqStatus As QSSSocketProxy.ServerRequestStatus)
-	Public Event NotifyReceiveComplete(ByVal sender As Object, ByRef MH As QSSSocketProxy.MessageHeaderNET, ByVal strInfo As String, ByVal ServerReqStatus As QSSSocketProxy.ServerRequestStatus)
-	Public Event NotifyReceiveStatus(ByVal sender As Object, ByRef MH As QSSSocketProxy.MessageHeaderNET, ByVal strInfo As String, ByVal ServerReqStatus As QSSSocketProxy.ServerRequestStatus)
+	Public Event NotifyProcessCommand(ByVal sender As Object, ByRef MH As TELTANORSocketProxy.MessageHeaderNET, ByVal strInfo As String, ByVal ServerReqStatus As TELTANORSocketProxy.ServerRequestStatus)
+	Public Event NotifyReceiveComplete(ByVal sender As Object, ByRef MH As TELTANORSocketProxy.MessageHeaderNET, ByVal strInfo As String, ByVal ServerReqStatus As TELTANORSocketProxy.ServerRequestStatus)
+	Public Event NotifyReceiveStatus(ByVal sender As Object, ByRef MH As TELTANORSocketProxy.MessageHeaderNET, ByVal strInfo As String, ByVal ServerReqStatus As TELTANORSocketProxy.ServerRequestStatus)
 	Public Event NotifyServerTimeout(ByVal sender As Object)
 
 	Protected Friend Enum CACHING_MODE
@@ -86,7 +86,7 @@ Public Class MySocketCallBack
         RaiseEvent NotifyErrorInfo(sender, lngErrorNum, strErrorInformation)
     End Sub
 
-    Public Sub SCK_CB_ProcessCommand(ByVal sender As Object, ByRef MH As QSSSocketProxy.MessageHeaderNET, ByVal strInfo As String, ByVal ServerReqStatus As QSSSocketProxy.ServerRequestStatus) Implements ISocketCallback.SCK_CB_ProcessCommand
+    Public Sub SCK_CB_ProcessCommand(ByVal sender As Object, ByRef MH As TELTANORSocketProxy.MessageHeaderNET, ByVal strInfo As String, ByVal ServerReqStatus As TELTANORSocketProxy.ServerRequestStatus) Implements ISocketCallback.SCK_CB_ProcessCommand
         Static lCnt As Integer
         lCnt += 1
         If _Caching = CACHING_MODE.NO_CACHING Then

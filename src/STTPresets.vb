@@ -270,10 +270,10 @@ Friend Class STTPresets
                     Summary = ToBoolean(SubbString(str, 22, 1))
                 Case "STT180"
                     SubID = SubbString(str, 0, 9)
-                    SSNMask = SubbString(str, 0, 1)
+                    SSNMask = SubbString(str, 9, 1)
                 Case "STT170"
                     CreateSub = ToBoolean(SubbString(str, 0, 1))
-                    SSNMask = SubbString(str, 0, 1)
+                    SSNMask = SubbString(str, 1, 1)
             End Select
             Return Me
         End Function

@@ -74,7 +74,7 @@ Public Class VirtualReportForm
   ''' Shows the reason in a critical message box, then ends the process once the box is dismissed.
   ''' </summary>
   Public Sub TerminateApplication(sender As Object, reason As String) Implements ITerminator.TerminateApplication
-    MsgBox($"QSSNETBase is about to terminate this application. {vbCrLf} The reported cause is:{vbCrLf}{vbCrLf}{reason}", Title:="Abortive shutdown notice", Style:=MsgBoxStyle.Critical)
+    MsgBox($"QSSNETBase is about to terminate this application. {vbCrLf} The reported cause is:{vbCrLf}{vbCrLf}{reason}", Title:="Abortive shutdown notice", Buttons:=MsgBoxStyle.Critical)
     ' Environment.Exit skips Application.Exit, so FormClosing and FormClosed never fire and
     ' DataFormClosing and DataFormClosed listeners are not called. The exit code is 0 although the
     ' shutdown is abortive.

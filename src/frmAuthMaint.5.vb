@@ -4,7 +4,7 @@ Option Explicit On
 Imports TELTANOR.Utilities
 Imports TELTANORSystem.ConstantsAndStructures
 Imports TELTANORSystem.ConstantsAndStructures.TELTANORDataStructures
-Imports TELTANORSystem.QSSNETBase
+Imports TELTANORSystem.TELTANORNetBase
 Imports TELTANORSystem.QSSNETShared
 Imports TELTANORSystem.GUI
 Imports TELTANORSystem.GUI.Controls

@@ -1,7 +1,7 @@
-Imports QSSSystem.ConstantsAndStructures
-Imports QSSSystem.ConstantsAndStructures.QSSEnumerations
-Imports QSSSystem.GUI.Controls
-Imports QSSSystem.QSSNetBase
+Imports TELTANORSystem.ConstantsAndStructures
+Imports TELTANORSystem.ConstantsAndStructures.TELTANOREnumerations
+Imports TELTANORSystem.GUI.Controls
+Imports TELTANORSystem.TELTANORNetBase
 
 Partial Public Class frmAuthMaintDetail
     Inherits VirtualMaintForm
@@ -72,7 +72,7 @@ Partial Public Class frmAuthMaintDetail
 
     End Sub
 
-    Public Overrides Sub DisplayData(ByVal data As Object, ByVal mode As QSSEnumerations.DATA_FORM_MODE)
+    Public Overrides Sub DisplayData(ByVal data As Object, ByVal mode As TELTANOREnumerations.DATA_FORM_MODE)
 
     End Sub
 
@@ -196,7 +196,7 @@ Partial Public Class frmAuthMaintDetail
 
         ' A blank audit label is stored as ZERO_DATE rather than left empty.
         If (lblAddAuditDate.Text = "") Then
-            drCopy.Item("AuditAddDate") = QSSDateTimePicker2.ZERO_DATE
+            drCopy.Item("AuditAddDate") = TELTANORDateTimePicker2.ZERO_DATE
         Else
             drCopy.Item("AuditAddDate") = CDate(lblAddAuditDate.Text)
         End If
@@ -204,7 +204,7 @@ Partial Public Class frmAuthMaintDetail
         drCopy.Item("AuditAddID") = lblAddAuditID.Text
 
         If (lblChangeAuditDate.Text = "") Then
-            drCopy.Item("AuditChangeDate") = QSSDateTimePicker2.ZERO_DATE
+            drCopy.Item("AuditChangeDate") = TELTANORDateTimePicker2.ZERO_DATE
         Else
             drCopy.Item("AuditChangeDate") = CDate(lblChangeAuditDate.Text)
         End If
@@ -213,7 +213,7 @@ Partial Public Class frmAuthMaintDetail
 
         ' The delete audit values read on load are written back unchanged.
         If (strHoldDeleteDate = "") Then
-            drCopy.Item("AuditDelDate") = QSSDateTimePicker2.ZERO_DATE
+            drCopy.Item("AuditDelDate") = TELTANORDateTimePicker2.ZERO_DATE
         Else
             drCopy.Item("AuditDelDate") = strHoldDeleteDate
         End If
@@ -242,7 +242,7 @@ Partial Public Class frmAuthMaintDetail
 
     End Sub
 
-    Public Overrides Sub SetFormMode(ByVal mode As QSSEnumerations.DATA_FORM_MODE)
+    Public Overrides Sub SetFormMode(ByVal mode As TELTANOREnumerations.DATA_FORM_MODE)
     End Sub
 
     ''' <summary>
@@ -435,7 +435,7 @@ Partial Public Class frmAuthMaintDetail
         End Set
     End Property
 
-    Public ReadOnly Property SSManager As QSSStatusStripManager
+    Public ReadOnly Property SSManager As TELTANORStatusStripManager
         Get
             Return _SSManager
         End Get
@@ -576,7 +576,7 @@ Partial Public Class frmAuthMaintDetail
                 lblAddAuditID.Text = CurrentRow.Item("AuditAddID").ToString()
                 lblChangeAuditDate.Text = ""
                 Try
-                    If CDate(CurrentRow.Item("AuditChangeDate").ToString()) <> QSSDateTimePicker2.ZERO_DATE Then lblChangeAuditDate.Text = CDate(CurrentRow.Item("AuditChangeDate").ToString()).ToString("MM/dd/yyyy")
+                    If CDate(CurrentRow.Item("AuditChangeDate").ToString()) <> TELTANORDateTimePicker2.ZERO_DATE Then lblChangeAuditDate.Text = CDate(CurrentRow.Item("AuditChangeDate").ToString()).ToString("MM/dd/yyyy")
                 Catch ex As Exception
 
                 End Try

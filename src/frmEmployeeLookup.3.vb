@@ -1,9 +1,9 @@
 Imports System.Text
-Imports QSSSystem
-Imports QSSSystem.GUI
-Imports QSSSystem.GUI.Controls
-Imports QSSSystem.QSSNetBase
-Imports QSSSystem.QSSNetDatabases
+Imports TELTANORSystem
+Imports TELTANORSystem.GUI
+Imports TELTANORSystem.GUI.Controls
+Imports TELTANORSystem.TELTANORNetBase
+Imports TELTANORSystem.TELTANORNetDatabases
 
 Partial Public Class frmEmployeeLookup
     Inherits System.Windows.Forms.Form
@@ -12,36 +12,36 @@ Partial Public Class frmEmployeeLookup
     ''' Sets up the icons
     ''' </summary>
     Private Sub SetupIcons()
-        mnuExit.Image = QSSGlobal.GetQSSIcon("icoEXITS24").ToBitmap
-        tsmGridOutput.Image = QSSGlobal.GetQSSIcon("icoTABLE24").ToBitmap
+        mnuExit.Image = TELTANORGlobal.GetTELTANORIcon("icoEXITS24").ToBitmap
+        tsmGridOutput.Image = TELTANORGlobal.GetTELTANORIcon("icoTABLE24").ToBitmap
 
         tsbSearch.ToolTipText = "Search [F3]"
-        tsbSearch.Image = QSSGlobal.GetQSSIcon("icoBINOCULR24").ToBitmap
+        tsbSearch.Image = TELTANORGlobal.GetTELTANORIcon("icoBINOCULR24").ToBitmap
 
-        tsbGridOutput.Image = QSSGlobal.GetQSSIcon("icoTABLE24").ToBitmap
+        tsbGridOutput.Image = TELTANORGlobal.GetTELTANORIcon("icoTABLE24").ToBitmap
 
-        tsbPrint.Image = QSSGlobal.GetQSSIcon("icoPRINTSCREEN24").ToBitmap
+        tsbPrint.Image = TELTANORGlobal.GetTELTANORIcon("icoPRINTSCREEN24").ToBitmap
 
         tsbFirst.ToolTipText = "First employee"
-        tsbFirst.Image = QSSGlobal.GetQSSIcon("icoSTART24").ToBitmap
+        tsbFirst.Image = TELTANORGlobal.GetTELTANORIcon("icoSTART24").ToBitmap
 
         tsbNext.ToolTipText = "Next employee"
-        tsbNext.Image = QSSGlobal.GetQSSIcon("icoNEXT24").ToBitmap
+        tsbNext.Image = TELTANORGlobal.GetTELTANORIcon("icoNEXT24").ToBitmap
 
         tsbPrevious.ToolTipText = "Previous employee"
-        tsbPrevious.Image = QSSGlobal.GetQSSIcon("icoPREVIOUS24").ToBitmap
+        tsbPrevious.Image = TELTANORGlobal.GetTELTANORIcon("icoPREVIOUS24").ToBitmap
 
         tsbLast.ToolTipText = "Last employee"
-        tsbLast.Image = QSSGlobal.GetQSSIcon("icoLAST24").ToBitmap
+        tsbLast.Image = TELTANORGlobal.GetTELTANORIcon("icoLAST24").ToBitmap
 
-        tlStrpBttnReturn.Image = QSSGlobal.GetQSSIcon("icoGO2LEFTRETURN_24").ToBitmap
+        tlStrpBttnReturn.Image = TELTANORGlobal.GetTELTANORIcon("icoGO2LEFTRETURN_24").ToBitmap
         tlStrpBttnReturn.ToolTipText = "Return [Ctrl+R]"
 
         tsbSelect.ToolTipText = "Select Highlighted - F4"
-        tsbSelect.Image = QSSGlobal.GetQSSIcon("icoQSSPERRPTSELECTOR24").ToBitmap
+        tsbSelect.Image = TELTANORGlobal.GetTELTANORIcon("icoQSSPERRPTSELECTOR24").ToBitmap
 
 
-        tsbGridRefresh.Image = QSSGlobal.GetQSSIcon("icoREFRESH24").ToBitmap
+        tsbGridRefresh.Image = TELTANORGlobal.GetTELTANORIcon("icoREFRESH24").ToBitmap
 
         tsbGridRefresh.Enabled = True
 
@@ -462,7 +462,7 @@ Partial Public Class frmEmployeeLookup
                 lblExtRefCaption.Text = lblExtRefCaption.Tag & Space(1) & results(1)
             End If
         Catch ex As Exception
-            QSSExceptionManager.LogException(ex, True)
+            TELTANORExceptionManager.LogException(ex, True)
         End Try
 
 
@@ -475,7 +475,7 @@ Partial Public Class frmEmployeeLookup
         Dim sb As New StringBuilder
         sb.Append(Employee.getDisplayedName(emp))
         ' The district is shown only for employees outside the user's own district.
-        If emp.District <> QSSClass.UserDiNo Then
+        If emp.District <> TELTANORClass.UserDiNo Then
             'also append the DI#
             sb.Append(Space(1))
             sb.Append("(")
@@ -554,7 +554,7 @@ Partial Public Class frmEmployeeLookup
             theName &= ControlChars.CrLf & " [" & Trim(theEmpData.LName) & ", " & Trim(theEmpData.FName) & Space(1) & Trim(theEmpData.MName) & "]"
         End If
         If Not String.IsNullOrEmpty(Trim(theEmpData.PName)) Then theName &= ControlChars.CrLf & " (" & Trim(theEmpData.PName) & ")"
-        If theEmpData.District <> QSSClass.UserDiNo Then 'we show the dist. #, too!
+        If theEmpData.District <> TELTANORClass.UserDiNo Then 'we show the dist. #, too!
             theName &= " (" & theEmpData.District & ")"
         End If
         Return theName
@@ -574,7 +574,7 @@ Partial Public Class frmEmployeeLookup
 
         'determine whether to use In or Out District SecurityPos
         Dim theSecStr As String = pUserSec
-        If E.District <> QSSClass.UserDiNo Then
+        If E.District <> TELTANORClass.UserDiNo Then
             'out of district, so use the second security setting
             theSecStr = pUserSec2
         End If

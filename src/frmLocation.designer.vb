@@ -1,6 +1,6 @@
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class frmLocation
-    Inherits TELTANORSystem.TELTANORNetBase.VirtualMaintForm
+    Inherits VirtualMaintForm
 
     'Form overrides dispose to clean up the component list.
     <System.Diagnostics.DebuggerNonUserCode()> _

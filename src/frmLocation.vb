@@ -10,7 +10,7 @@ Imports TELTANORSystem.Databases.PERPAY
 #End Region
 
 
-Public Class frmLocation : Inherits TELTANORSystem.TELTANORNetBase.VirtualMaintForm
+Public Class frmLocation : Inherits VirtualMaintForm
 
     ' These three constants are for use in getting and accepting data via the Unity Socket Proxy
     Private Const CMD As String = "11"
@@ -41,7 +41,7 @@ Public Class frmLocation : Inherits TELTANORSystem.TELTANORNetBase.VirtualMaintF
 
 #Region " Define Form STT Request Parms Class "
 
-    Public Class STTRequestParms : Implements TELTANORSystem.TELTANORNetBase.IReportRequestParms
+    Public Class STTRequestParms : Implements IReportRequestParms
 
         Public Sub New()
         End Sub
@@ -50,7 +50,7 @@ Public Class frmLocation : Inherits TELTANORSystem.TELTANORNetBase.VirtualMaintF
                        warrantType As String, Optional siteNumber As String = "0000")
         End Sub
         ' This class is used as a hook to work with the proper Repction process
-        Public Overloads Function ToString() As String Implements TELTANORSystem.TELTANORNetBase.IReportRequestParms.ToString
+        Public Overloads Function ToString() As String Implements IReportRequestParms.ToString
             ' The request parameters are reported as an empty string.
             Return ""
         End Function

@@ -1,15 +1,15 @@
-Imports QSSSystem.QSSNetBase
-Imports QSSSystem.ConstantsAndStructures
-Imports QSSSystem.ConstantsAndStructures.QSSDataStructures
-Imports QSSSystem.License
-Imports QSSSystem.Privileges
-Imports QSSSystem.Databases.MASTERFILES
-Imports QSSSystem.Databases.PERPAY
+Imports TELTANORSystem.TELTANORNetBase
+Imports TELTANORSystem.ConstantsAndStructures
+Imports TELTANORSystem.ConstantsAndStructures.TELTANORDataStructures
+Imports TELTANORSystem.License
+Imports TELTANORSystem.Privileges
+Imports TELTANORSystem.Databases.MASTERFILES
+Imports TELTANORSystem.Databases.PERPAY
 
 Partial Public Class frmMain
     Inherits System.Windows.Forms.Form
 
-    Implements QSSSystem.QSSNetBase.ITerminator
+    Implements TELTANORSystem.TELTANORNetBase.ITerminator
 
     Private Enum Model_Search_Result_Type As Integer
         Maint = 0
@@ -54,7 +54,7 @@ Partial Public Class frmMain
                     tsmInspect.Enabled = True
 
                     'CODE ADDED 021219
-                    GetSchools(QSSClass.UserDiNo)
+                    GetSchools(TELTANORClass.UserDiNo)
                     ' With automatic columns off, only designer columns show. Each
                     ' DataPropertyName must equal a column name in the bound table, including the
                     ' space in "Audit ID".
@@ -86,11 +86,11 @@ Partial Public Class frmMain
                     ' The columns are added only on the first click. Later clicks reuse the same
                     ' table.
                     BuildCrossRefTable()
-                    GetAllCrossReference(QSSClass.UserDiNo)
+                    GetAllCrossReference(TELTANORClass.UserDiNo)
                     grdCrossReference.AutoGenerateColumns = False
                     grdCrossReference.DataSource = dtCrossReference
                     ' These names must match BuildCrossRefTable exactly, including "SCScode".
-                    colCrossRefQSSCode.DataPropertyName = "QSSCode"
+                    colCrossRefTELTANORCode.DataPropertyName = "TELTANORCode"
                     colCrossRefSCSCode.DataPropertyName = "SCScode"
                     colCrossRefStatus.DataPropertyName = "Status"
                     colCrossRefType.DataPropertyName = "Type"
@@ -118,7 +118,7 @@ Partial Public Class frmMain
                     ' The returned table replaces the one BuildAuthRefTable just shaped. Because
                     ' booAuthorizationDTBuilt stays True, later clicks add no columns to the
                     ' replacement.
-                    dtAuthorizationHeaders = GetAuthorizationHeaders(QSSClass.UserDiNo, "", "", "", "", "", "", "", "")
+                    dtAuthorizationHeaders = GetAuthorizationHeaders(TELTANORClass.UserDiNo, "", "", "", "", "", "", "", "")
                     grdAuthorizationCodes.AutoGenerateColumns = False
                     grdAuthorizationCodes.DataSource = dtAuthorizationHeaders
                     colACCode.DataPropertyName = "AuthCode"
@@ -283,7 +283,7 @@ Partial Public Class frmMain
 
         With dtCrossReference
             .Columns.Add("Type")
-            .Columns.Add("QSSCode")
+            .Columns.Add("TELTANORCode")
             .Columns.Add("SCScode")
             .Columns.Add("Status")
             .Columns.Add("ExportDate", System.Type.GetType("System.DateTime"))
@@ -306,7 +306,7 @@ Partial Public Class frmMain
     End Function
 
 
-    Public Function GetWorkCalendarRecords(ByRef SearchSocket As QSSSocketProxy, District As String, Year As String) As String
+    Public Function GetWorkCalendarRecords(ByRef SearchSocket As TELTANORSocketProxy, District As String, Year As String) As String
 
         ' The cache mode is set and old records cleared before sending, so the handler sees only
         ' this reply.
@@ -353,7 +353,7 @@ Partial Public Class frmMain
         Return ""
 
     End Function
-    Public Sub ProcessWorkCalendarRecord(sender As Object, ByRef MH As QSSSocketProxy.MessageHeaderNET, strInfo As String, ServerReqStatus As QSSSocketProxy.ServerRequestStatus)
+    Public Sub ProcessWorkCalendarRecord(sender As Object, ByRef MH As TELTANORSocketProxy.MessageHeaderNET, strInfo As String, ServerReqStatus As TELTANORSocketProxy.ServerRequestStatus)
 
         ' Only the reply for command 12, option 19 is handled. Other replies fall through with the
         ' handlers still attached.
@@ -414,7 +414,7 @@ Partial Public Class frmMain
 
 
     End Sub
-    Public Function GetJobCodeRecords(ByRef SearchSocket As QSSSocketProxy, District As String, Optional JobCode As String = "") As M_JOB_CODE()
+    Public Function GetJobCodeRecords(ByRef SearchSocket As TELTANORSocketProxy, District As String, Optional JobCode As String = "") As M_JOB_CODE()
 
         ' The metadata setup runs once. After that the flag skips it.
         If Not _booMetaDataSetup Then
@@ -467,7 +467,7 @@ Partial Public Class frmMain
 
     End Function
 
-    Public Sub ProcessJobCodeRecord(sender As Object, ByRef MH As QSSSocketProxy.MessageHeaderNET, strInfo As String, ServerReqStatus As QSSSocketProxy.ServerRequestStatus)
+    Public Sub ProcessJobCodeRecord(sender As Object, ByRef MH As TELTANORSocketProxy.MessageHeaderNET, strInfo As String, ServerReqStatus As TELTANORSocketProxy.ServerRequestStatus)
 
         If MH.strCmd = "12" And MH.strOption = "12" Then
             'If we received our response

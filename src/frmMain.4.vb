@@ -4,7 +4,7 @@ Imports TELTANORSystem.TELTANORNetBase.TELTANORStartup
 Imports System.Runtime.Serialization.Formatters.Binary
 Imports System.IO
 Imports System.IO.IsolatedStorage
-Imports TELTANORSystem.QSSNEtBase
+Imports TELTANORSystem.TELTANORNetBase
 Imports TELTANORSystem.Databases.PERPAY
 Imports TELTANORSystem.GUI.Controls
 

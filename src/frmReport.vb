@@ -313,8 +313,8 @@ Public Class frmReport
                         ' The file is checked both as typed and in upper case, so a match in
                         ' either form raises the prompt. The name is the entry plus "." and the
                         ' 3-digit district, so "XREF" with district 7 becomes "XREF.007".
-                        If CheckFileQDBI(_MySocketProxy, .qtxtFile.Text.Trim & "." & UserDiNo.PadLeft(3, "0"), szLabels, szTypes) = True OrElse
-                           CheckFileQDBI(_MySocketProxy, .qtxtFile.Text.ToUpper & "." & UserDiNo.PadLeft(3, "0"), szLabels, szTypes) = True Then
+                        If GlobalServerCalls.CheckFileQDBI(_MySocketProxy, .qtxtFile.Text.Trim & "." & UserDiNo.PadLeft(3, "0"), szLabels, szTypes) = True OrElse
+                           GlobalServerCalls.CheckFileQDBI(_MySocketProxy, .qtxtFile.Text.ToUpper & "." & UserDiNo.PadLeft(3, "0"), szLabels, szTypes) = True Then
                             ' Answering No stops the submit. Answering Yes falls through and
                             ' returns False.
                             If MsgBox("WARNING: This file already exists for district " & UserDiNo & "." & vbCrLf & vbCrLf & "Do you wish to overwrite this file?",
@@ -364,8 +364,8 @@ Public Class frmReport
                             szTypes(ii) = ""
                         Next
 
-                        If CheckFileQDBI(_MySocketProxy, .qtxtFile.Text.Trim & "." & UserDiNo.PadLeft(3, "0"), szLabels, szTypes) = True OrElse
-                            CheckFileQDBI(_MySocketProxy, .qtxtFile.Text.ToUpper.Trim & "." & UserDiNo.PadLeft(3, "0"), szLabels, szTypes) = True Then
+                        If GlobalServerCalls.CheckFileQDBI(_MySocketProxy, .qtxtFile.Text.Trim & "." & UserDiNo.PadLeft(3, "0"), szLabels, szTypes) = True OrElse
+                            GlobalServerCalls.CheckFileQDBI(_MySocketProxy, .qtxtFile.Text.ToUpper.Trim & "." & UserDiNo.PadLeft(3, "0"), szLabels, szTypes) = True Then
                             If MsgBox("WARNING: This file already exists " & UserDiNo & "." & vbCrLf & vbCrLf & "Do you wish to overwrite this file?",
                                       MsgBoxStyle.YesNo, "PPACA Analysis Report ( ACA100 )") = MsgBoxResult.No Then
                                 .qtxtFile.Focus()
@@ -413,8 +413,8 @@ Public Class frmReport
                     szTypes(ii) = ""
                 Next
 
-                If CheckFileQDBI(_MySocketProxy, .qtxtFile.Text.Trim & "." & UserDiNo.PadLeft(3, "0"), szLabels, szTypes) = True OrElse
-                   CheckFileQDBI(_MySocketProxy, .qtxtFile.Text.ToUpper.Trim & "." & UserDiNo.PadLeft(3, "0"), szLabels, szTypes) = True Then
+                If GlobalServerCalls.CheckFileQDBI(_MySocketProxy, .qtxtFile.Text.Trim & "." & UserDiNo.PadLeft(3, "0"), szLabels, szTypes) = True OrElse
+                   GlobalServerCalls.CheckFileQDBI(_MySocketProxy, .qtxtFile.Text.ToUpper.Trim & "." & UserDiNo.PadLeft(3, "0"), szLabels, szTypes) = True Then
                     If MsgBox("WARNING: This file already exists " & UserDiNo & "." & vbCrLf & vbCrLf & "Do you wish to overwrite this file?",
                               MsgBoxStyle.YesNo, "PPACA Analysis Report ( ACA100 )") = MsgBoxResult.No Then
                         .qtxtFile.Focus()
@@ -564,7 +564,7 @@ Public Class frmReport
         End Select
     End Sub
     Private Sub tlStrpBttnPrtScreen_Click(sender As Object, e As EventArgs) Handles tlStrpBttnPrtScreen.Click
-        PrintForm(Me, True, True)
+        TELTANORFormPrinter.PrintForm(Me, True, True)
     End Sub
 
     Private Sub tlStrpBttnSave_Click(sender As Object, e As EventArgs) Handles tlStrpBttnSave.Click, SavePresetsToolStripMenuItem.Click
@@ -807,7 +807,7 @@ Public Class frmReport
     End Sub
 
     Private Sub PrintScreenToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles PrintScreenToolStripMenuItem.Click
-        PrintForm(Me, True, True)
+        TELTANORFormPrinter.PrintForm(Me, True, True)
     End Sub
 
     Private Sub tlStrpBttnClose_Click(sender As Object, e As EventArgs) Handles tlStrpBttnClose.Click

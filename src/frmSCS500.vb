@@ -1,6 +1,6 @@
 Option Explicit On
 Option Strict On
-Imports TELTANORSystem.QSSNETBase
+Imports TELTANORSystem.TELTANORNetBase
 Imports TELTANORSystem.GUI.Controls
 Imports TELTANORSystem.Databases
 Imports TELTANORSystem
@@ -531,7 +531,7 @@ Public Class frmSCS500
         _IsSearching = False
         _IsProcessing = False
     End Sub
-    Protected Friend Sub ProcessReport(ByVal sender As Object, ByRef MH As TELTANORSystem.QSSNETBase.TELTANORSocketProxy.MessageHeaderNET, ByVal strInfo As String, ByVal ServerReqStatus As TELTANORSystem.QSSNETBase.TELTANORSocketProxy.ServerRequestStatus)
+    Protected Friend Sub ProcessReport(ByVal sender As Object, ByRef MH As TELTANORSystem.TELTANORNetBase.TELTANORSocketProxy.MessageHeaderNET, ByVal strInfo As String, ByVal ServerReqStatus As TELTANORSystem.TELTANORNetBase.TELTANORSocketProxy.ServerRequestStatus)
         Select Case MH.strStatus
             Case "03" '--REPORT IS DONE 
                 RemoveHandler _SocketCallBack.NotifyProcessCommand, AddressOf ProcessReport
@@ -569,7 +569,7 @@ Public Class frmSCS500
     End Sub
 
     Private Sub tlStrpBttnPrtScreen_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tlStrpBttnPrtScreen.Click
-        QSSNETBase.TELTANORFormPrinter.PrintForm(Me, True, True)
+        TELTANORNetBase.TELTANORFormPrinter.PrintForm(Me, True, True)
     End Sub
 
     Private Sub tlStrpBttnSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tlStrpBttnSave.Click, SavePresetsToolStripMenuItem.Click
@@ -1155,7 +1155,7 @@ Public Class frmSCS500
         Return strOdom
     End Function
     Dim strHoldOdometer As String = ""
-    Public Sub ProcessOdometer(ByVal sender As Object, ByRef MH As TELTANORSystem.QSSNETBase.TELTANORSocketProxy.MessageHeaderNET, ByVal strInfo As String, ByVal ServerReqStatus As TELTANORSystem.QSSNETBase.TELTANORSocketProxy.ServerRequestStatus)
+    Public Sub ProcessOdometer(ByVal sender As Object, ByRef MH As TELTANORSystem.TELTANORNetBase.TELTANORSocketProxy.MessageHeaderNET, ByVal strInfo As String, ByVal ServerReqStatus As TELTANORSystem.TELTANORNetBase.TELTANORSocketProxy.ServerRequestStatus)
         Select Case MH.strStatus
             Case "01"  'CONFIRMS JOB SEND
 

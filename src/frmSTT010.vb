@@ -719,7 +719,7 @@ Partial Public Class frmSTT010
             Dim intWeekDayCount(7) As Integer
             Dim dr As DataRow
             'declare the dataextractor class to use the validate methods
-            Dim d1extact As New Extractors.DataExtractor
+            Dim d1extact As New DataExtractor
             For i = 0 To 7
                 intWeekDayCount(i) = 0
             Next

@@ -262,6 +262,7 @@ Module modGlobal
     Friend Enum ColorMode
         WindowsColors
         BasicColors
+        ThemeColors
     End Enum
 
     ''' <summary>

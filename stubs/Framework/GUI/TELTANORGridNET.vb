@@ -1,0 +1,357 @@
+' Stand-in for the client framework's data grid (TELTANORSystem.GUI.Controls.TELTANORGridNET).
+Imports System.ComponentModel
+
+Namespace TELTANORSystem.GUI.Controls
+
+    ''' <summary>
+    ''' A DataGridView with row helpers (AddRow, RemoveRow, GoToRow, GotoCell, MoveTo...), an
+    ''' OutputGrid export of what the grid shows, an Editable switch, and the account and money
+    ''' editors (GlobalAccountClass, GlobalMoneyTextBox) its account and money columns edit with.
+    ''' </summary>
+    Public Class TELTANORGridNET
+        Inherits DataGridView
+
+        ''' <summary>The kind of grid a designer declared; stored.</summary>
+        Public Enum GridColumnType
+            None = 0
+            DefaultType
+            General
+            Generic
+            OrdinaryColumn
+            TEXT
+            [ReadOnly]
+            All
+            Unbound
+            BoundToDataTable
+            HR
+            CCC_ACTUAL_HOURS
+        End Enum
+
+        ''' <summary>Which columns an import fills; stored.</summary>
+        Public Enum ImportSpecifiedColumns As Long
+            AllColumns = 0
+        End Enum
+
+        Private ReadOnly _globalAccountClass As New TELTANORAccountClass()
+        Private ReadOnly _globalMoneyTextBox As New TELTANORMoneyTextBox()
+        Private _editable As Boolean = True
+        Private _gridFont As Font
+        Private _headerFont As Font
+        Private _gridBold As Boolean
+        Private _headerBold As Boolean
+        Private _wordWrap As Boolean
+
+#Region "Designer settings"
+        Public Property ColumnType As GridColumnType = GridColumnType.None
+
+        ''' <summary>
+        ''' True lets the user edit cells (EditMode EditOnEnter); False leaves editing to code
+        ''' (EditMode EditProgrammatically).
+        ''' </summary>
+        Public Property Editable As Boolean
+            Get
+                Return _editable
+            End Get
+            Set(value As Boolean)
+                _editable = value
+                EditMode = If(value, DataGridViewEditMode.EditOnEnter, DataGridViewEditMode.EditProgrammatically)
+            End Set
+        End Property
+
+        ''' <summary>Whether the user gets a new-row line (AllowUserToAddRows).</summary>
+        Public Property AllowAddNew As Boolean
+            Get
+                Return AllowUserToAddRows
+            End Get
+            Set(value As Boolean)
+                AllowUserToAddRows = value
+            End Set
+        End Property
+
+        ''' <summary>True keeps Tab moving between cells; False lets Tab leave the grid.</summary>
+        Public Property InterceptTabs As Boolean
+            Get
+                Return Not StandardTab
+            End Get
+            Set(value As Boolean)
+                StandardTab = Not value
+            End Set
+        End Property
+
+        ''' <summary>True makes a right click move the current cell to the clicked cell.</summary>
+        Public Property ChangeCellOnRightClick As Boolean
+
+        Public Property GridFont As Font
+            Get
+                Return _gridFont
+            End Get
+            Set(value As Font)
+                _gridFont = value
+                ApplyFonts()
+            End Set
+        End Property
+
+        Public Property GridBold As Boolean
+            Get
+                Return _gridBold
+            End Get
+            Set(value As Boolean)
+                _gridBold = value
+                ApplyFonts()
+            End Set
+        End Property
+
+        Public Property HeaderFont As Font
+            Get
+                Return _headerFont
+            End Get
+            Set(value As Font)
+                _headerFont = value
+                ApplyFonts()
+            End Set
+        End Property
+
+        Public Property HeaderBold As Boolean
+            Get
+                Return _headerBold
+            End Get
+            Set(value As Boolean)
+                _headerBold = value
+                ApplyFonts()
+            End Set
+        End Property
+
+        Private Sub ApplyFonts()
+            If _gridFont IsNot Nothing Then
+                DefaultCellStyle.Font = If(_gridBold, New Font(_gridFont, _gridFont.Style Or FontStyle.Bold), _gridFont)
+            End If
+            If _headerFont IsNot Nothing Then
+                ColumnHeadersDefaultCellStyle.Font = If(_headerBold, New Font(_headerFont, _headerFont.Style Or FontStyle.Bold), _headerFont)
+            End If
+        End Sub
+
+        ''' <summary>Height of new rows.</summary>
+        Public Property RowHeight As Integer
+            Get
+                Return RowTemplate.Height
+            End Get
+            Set(value As Integer)
+                RowTemplate.Height = value
+            End Set
+        End Property
+
+        ''' <summary>True wraps cell text.</summary>
+        Public Property WordWrap As Boolean
+            Get
+                Return _wordWrap
+            End Get
+            Set(value As Boolean)
+                _wordWrap = value
+                DefaultCellStyle.WrapMode = If(value, DataGridViewTriState.True, DataGridViewTriState.False)
+            End Set
+        End Property
+
+        ''' <summary>Folder OutputGrid writes to; the temp folder when blank.</summary>
+        Public Property FileSaveLocation As String
+
+        ''' <summary>The district record the account columns' layout came from.</summary>
+        Public Property GlobalGLDSYSDistrict As Object
+
+        Public Property AutoTabInReadOnlyCell As Boolean
+        Public Property ProcessBackTabKeyPressed As Boolean
+        Public Property PresetNewAccountClassColumnWithWildCards As Boolean
+        Public Property GrowingCombo As Boolean
+        Public Property SmartCombo As Boolean
+        Public Property Persistence As Boolean
+        Public Property JustCalculateNoOfPages As Boolean
+        Public Property ImportAllowFixedLengthFile As Boolean
+        Public Property ImportAppendData As Boolean
+        Public Property ImportBypassRowsWithDuplicateData As Boolean
+        Public Property ImportColumns As ImportSpecifiedColumns = ImportSpecifiedColumns.AllColumns
+        Public Property ImportFileLocation As String
+        Public Property ImportFixedLengthFileFilter As String
+        Public Property ImportFixedLengthFileFilterCol As Integer = -1
+        Public Property ImportMaximumRows As Long
+        Public Property ImportProcessEveryAcctLine As Boolean
+        Public Property ImportRemoveHeader As Boolean
+        Public Property ImportReturnFixedLengthFileRow As Boolean
+#End Region
+
+#Region "Editors"
+        ''' <summary>The account layout TELTANORAccountClassColumn cells are edited with.</summary>
+        Public ReadOnly Property GlobalAccountClass As TELTANORAccountClass
+            Get
+                Return _globalAccountClass
+            End Get
+        End Property
+
+        ''' <summary>The money settings TELTANORMoneyTextBoxColumn cells are edited with.</summary>
+        Public ReadOnly Property GlobalMoneyTextBox As TELTANORMoneyTextBox
+            Get
+                Return _globalMoneyTextBox
+            End Get
+        End Property
+
+        Protected Overrides Sub OnCellMouseDown(e As DataGridViewCellMouseEventArgs)
+            If ChangeCellOnRightClick AndAlso e.Button = MouseButtons.Right AndAlso e.RowIndex >= 0 AndAlso e.ColumnIndex >= 0 Then
+                If Columns(e.ColumnIndex).Visible AndAlso Rows(e.RowIndex).Visible Then CurrentCell = Me(e.ColumnIndex, e.RowIndex)
+            End If
+            MyBase.OnCellMouseDown(e)
+        End Sub
+#End Region
+
+#Region "Position"
+        ''' <summary>Row of the current cell, -1 when there is none.</summary>
+        Public ReadOnly Property RowIndex As Integer
+            Get
+                If CurrentCell Is Nothing Then Return -1
+                Return CurrentCell.RowIndex
+            End Get
+        End Property
+
+        ''' <summary>Column of the current cell, -1 when there is none.</summary>
+        Public ReadOnly Property ColIndex As Integer
+            Get
+                If CurrentCell Is Nothing Then Return -1
+                Return CurrentCell.ColumnIndex
+            End Get
+        End Property
+
+        Public Function GetCurrentRow() As Integer
+            Return RowIndex
+        End Function
+
+        Public Function GetCurrentColumn() As Integer
+            Return ColIndex
+        End Function
+
+        ''' <summary>Makes <paramref name="row"/> current, keeping the current column when it is visible.</summary>
+        Public Sub GoToRow(row As Integer)
+            If row < 0 OrElse row >= Rows.Count OrElse Not Rows(row).Visible Then Return
+            Dim col As Integer = ColIndex
+            If col < 0 OrElse Not Columns(col).Visible Then
+                Dim first As DataGridViewColumn = Columns.GetFirstColumn(DataGridViewElementStates.Visible)
+                If first Is Nothing Then Return
+                col = first.Index
+            End If
+            CurrentCell = Me(col, row)
+        End Sub
+
+        ''' <summary>
+        ''' Makes the cell current and focuses the grid; with <paramref name="beginEdit"/> the
+        ''' cell's editor opens when the grid is Editable and the cell is not read-only.
+        ''' </summary>
+        Public Sub GotoCell(row As Integer, col As Integer, beginEdit As Boolean)
+            CurrentCell = Me(col, row)
+            Focus()
+            If beginEdit AndAlso _editable AndAlso Not CurrentCell.ReadOnly Then Me.BeginEdit(True)
+        End Sub
+
+        Public Sub MoveToFirstRow()
+            GoToRow(0)
+        End Sub
+
+        Public Sub MoveToLastRow()
+            GoToRow(Rows.Count - If(AllowUserToAddRows, 2, 1))
+        End Sub
+
+        Public Sub MoveToNextRow()
+            GoToRow(RowIndex + 1)
+        End Sub
+
+        Public Sub MoveToPreviousRow()
+            GoToRow(Math.Max(0, RowIndex - 1))
+        End Sub
+#End Region
+
+#Region "Rows"
+        ''' <summary>The DataTable behind the grid when it is bound to one (directly, by DataView or BindingSource).</summary>
+        Private Function BoundTable() As DataTable
+            Dim source As Object = DataSource
+            Dim bs As BindingSource = TryCast(source, BindingSource)
+            If bs IsNot Nothing Then source = bs.List
+            If TypeOf source Is DataTable Then Return CType(source, DataTable)
+            If TypeOf source Is DataView Then Return CType(source, DataView).Table
+            Return Nothing
+        End Function
+
+        ''' <summary>Adds a row holding <paramref name="values"/> (to the bound table when there is one) and returns its index.</summary>
+        Public Function AddRow(ParamArray values As Object()) As Integer
+            Dim table As DataTable = BoundTable()
+            If table IsNot Nothing Then
+                Dim dr As DataRow = table.NewRow()
+                For i As Integer = 0 To Math.Min(values.Length, table.Columns.Count) - 1
+                    dr(i) = If(values(i), DBNull.Value)
+                Next
+                table.Rows.Add(dr)
+                For Each r As DataGridViewRow In Rows
+                    Dim drv As DataRowView = TryCast(r.DataBoundItem, DataRowView)
+                    If drv IsNot Nothing AndAlso drv.Row Is dr Then Return r.Index
+                Next
+                Return -1
+            End If
+            If values.Length = 0 Then Return Rows.Add()
+            Return Rows.Add(values)
+        End Function
+
+        Public Sub RemoveRow(row As Integer)
+            Rows.RemoveAt(row)
+        End Sub
+
+        ''' <summary>Empties the grid: the bound table's rows, or the grid's own rows.</summary>
+        Public Sub ClearGrid()
+            Dim table As DataTable = BoundTable()
+            If table IsNot Nothing Then
+                table.Rows.Clear()
+                Return
+            End If
+            If DataSource IsNot Nothing Then DataSource = Nothing
+            Rows.Clear()
+        End Sub
+
+        Public Sub SetCellValue(col As Integer, row As Integer, value As Object)
+            Me(col, row).Value = value
+        End Sub
+
+        ''' <summary>Sorts by the column; SortOrder.None sorts ascending.</summary>
+        Public Sub SortByColumn(col As Integer, order As SortOrder)
+            Sort(Columns(col), If(order = SortOrder.Descending, ListSortDirection.Descending, ListSortDirection.Ascending))
+        End Sub
+#End Region
+
+#Region "Output"
+        ''' <summary>
+        ''' Writes the visible columns' headers and the visible rows, as shown, to a CSV file in
+        ''' FileSaveLocation (the temp folder when blank) and returns the file's path.
+        ''' </summary>
+        Public Function OutputGrid() As String
+            Dim folder As String = If(String.IsNullOrWhiteSpace(FileSaveLocation), IO.Path.GetTempPath(), FileSaveLocation)
+            IO.Directory.CreateDirectory(folder)
+            Dim baseName As String = If(String.IsNullOrEmpty(Name), "Grid", Name)
+            Dim path As String = IO.Path.Combine(folder, baseName & "_" & Now.ToString("yyyyMMdd_HHmmss") & ".csv")
+
+            Dim cols As List(Of DataGridViewColumn) = Columns.Cast(Of DataGridViewColumn)() _
+                .Where(Function(c) c.Visible).OrderBy(Function(c) c.DisplayIndex).ToList()
+
+            Using w As New IO.StreamWriter(path, False, System.Text.Encoding.UTF8)
+                w.WriteLine(String.Join(",", cols.Select(Function(c) CsvField(c.HeaderText))))
+                For Each r As DataGridViewRow In Rows
+                    If r.IsNewRow OrElse Not r.Visible Then Continue For
+                    w.WriteLine(String.Join(",", cols.Select(Function(c) CsvField(FormattedText(r.Cells(c.Index).FormattedValue)))))
+                Next
+            End Using
+            Return path
+        End Function
+
+        Private Shared Function CsvField(value As String) As String
+            If value Is Nothing Then Return ""
+            If value.IndexOfAny(New Char() {","c, """"c, ControlChars.Cr, ControlChars.Lf}) >= 0 Then
+                Return """" & value.Replace("""", """""") & """"
+            End If
+            Return value
+        End Function
+#End Region
+
+    End Class
+
+End Namespace

@@ -1,0 +1,61 @@
+' Test helper: starts the server stand-in on a fresh data folder and the program through its own Sub main
+' on a UI thread, as a user starts it, and runs test steps on that thread.
+Imports System.IO
+Imports System.Threading
+
+Public Class RunningProgram
+
+    Private Shared _instance As RunningProgram
+    Private Shared ReadOnly _lock As New Object
+
+    Public ReadOnly Server As StubServer.Program
+    Public ReadOnly DataFolder As String
+    Private _uiThread As Thread
+    Private _error As Exception
+
+    ''' <summary>The one running program of this test run (the program's state is shared, as in a real run).</summary>
+    Public Shared Function Instance() As RunningProgram
+        SyncLock _lock
+            If _instance Is Nothing Then _instance = New RunningProgram()
+            Return _instance
+        End SyncLock
+    End Function
+
+    Private Sub New()
+        DataFolder = Path.Combine(Path.GetTempPath(), "brivoza-test-" & Guid.NewGuid.ToString("N"))
+        Server = New StubServer.Program(DataFolder)
+        Server.Start(0)
+        Dim args = New String() {"PORT=" & Server.Port & ",", "SID=T0001,", "SERVER=127.0.0.1,", "USER=JDOE"}
+        _uiThread = New Thread(Sub()
+                                   Try
+                                       BRIVOZA.EntryPoint.main(args)
+                                   Catch ex As Exception
+                                       _error = ex
+                                   End Try
+                               End Sub)
+        _uiThread.IsBackground = True
+        _uiThread.SetApartmentState(ApartmentState.STA)
+        _uiThread.Start()
+        Dim until = Now.AddSeconds(60)
+        While Not MainFormShown()
+            If _error IsNot Nothing Then Throw New Exception("The program failed to start", _error)
+            If Now > until Then Throw New TimeoutException("The main form did not appear")
+            Thread.Sleep(100)
+        End While
+    End Sub
+
+    Private Shared Function MainFormShown() As Boolean
+        Dim f = BRIVOZA.EntryPoint._mainForm
+        Return f IsNot Nothing AndAlso f.IsHandleCreated AndAlso f.Visible
+    End Function
+
+    ''' <summary>Runs a step on the program's UI thread and gives back its result.</summary>
+    Public Function OnUI(Of T)(ByVal fn As Func(Of T)) As T
+        Return CType(BRIVOZA.EntryPoint._mainForm.Invoke(fn), T)
+    End Function
+
+    Public Sub OnUI(ByVal action As Action)
+        BRIVOZA.EntryPoint._mainForm.Invoke(action)
+    End Sub
+
+End Class
