@@ -44,9 +44,11 @@ Public Class RunningProgram
         End While
     End Sub
 
+    ''' <summary>True once the main form is up and its Load has filled the tree.</summary>
     Private Shared Function MainFormShown() As Boolean
-        Dim f = BRIVOZA.EntryPoint._mainForm
-        Return f IsNot Nothing AndAlso f.IsHandleCreated AndAlso f.Visible
+        Dim f = Application.OpenForms.OfType(Of BRIVOZA.frmMain).FirstOrDefault
+        If f Is Nothing OrElse Not f.IsHandleCreated Then Return False
+        Return CBool(f.Invoke(Function() f.Visible AndAlso f.treeMain.Nodes.Count > 0))
     End Function
 
     ''' <summary>Runs a step on the program's UI thread and gives back its result.</summary>
