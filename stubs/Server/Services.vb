@@ -40,6 +40,14 @@ Public Class Services
                                       Return New List(Of String())
                                   End Function)
         ' mf/<name>.txt: one fixed-width record a line
+        ' accounts.txt (finance): district|year|account (digits only)|title
+        server.Handle("GLACCOUNTS", Function(r) store.Rows("accounts.txt").Where(Function(x) x(0) = r.Field(1) AndAlso x(1) = r.Field(2)) _
+                                                     .Select(Function(x) New String() {"ACCT", x(2), x(3)}).ToList)
+        server.Handle("GLVALIDATE", Function(r)
+                                        Dim acct = r.Field(3).Replace("-", "").Replace(" ", "")
+                                        Dim found = store.Rows("accounts.txt").Any(Function(x) x(0) = r.Field(1) AndAlso x(1) = r.Field(2) AndAlso x(2) = acct)
+                                        Return One("VAL", If(found, "00", "01"), If(found, "VALID", "ACCOUNT NOT FOUND FOR DISTRICT " & r.Field(1) & " YEAR " & r.Field(2)))
+                                    End Function)
         server.Handle("XDSMF", Function(r) store.Lines("mf/" & r.Field(1) & ".txt").Select(Function(l) New String() {"MF", l}).ToList)
     End Sub
 
