@@ -30,15 +30,18 @@ Namespace TELTANORSystem.TELTANORNetBase
 
         ''' <summary>The port of the server that runs the module; the server stand-in serves every module on one port.</summary>
         Public Function GetServerPortFromModuleName(ByVal app As String, ByVal [module] As String, ByVal defaultPort As String) As String
-            Dim replies = TELTANORStartup.Connection.Request("MODULESERVER", app, [module])
-            If replies.Count > 0 AndAlso replies(0)(2) <> "" Then Return replies(0)(2)
-            Return defaultPort
+            Return ModuleServerField(app, [module], 2, defaultPort)
         End Function
 
         Public Function GetServerIPFromModuleName(ByVal app As String, ByVal [module] As String, ByVal defaultServer As String) As String
+            Return ModuleServerField(app, [module], 1, defaultServer)
+        End Function
+
+        ''' <summary>Field 1 (address) or 2 (port) of the server stand-in's answer for the module; the default when it gives none.</summary>
+        Private Function ModuleServerField(ByVal app As String, ByVal [module] As String, ByVal index As Integer, ByVal defaultValue As String) As String
             Dim replies = TELTANORStartup.Connection.Request("MODULESERVER", app, [module])
-            If replies.Count > 0 AndAlso replies(0)(1) <> "" Then Return replies(0)(1)
-            Return defaultServer
+            If replies.Count > 0 AndAlso replies(0)(index) <> "" Then Return replies(0)(index)
+            Return defaultValue
         End Function
 
     End Module

@@ -273,47 +273,25 @@ Namespace TELTANORSystem.Databases.PERPAY
     ''' Employee pay extension record. src reads no field, so the record is kept whole: ToRecord
     ''' returns the record LoadFromRecord was given.
     ''' </summary>
-    Public Structure M_EMP_PP_EX
-        Implements IMasterfileRetriever
-
-        Private _record As String
+    Public Class M_EMP_PP_EX
+        Inherits WholeRecord
 
         ''' <summary>An empty record. The argument is not used; callers pass Nothing.</summary>
         Public Sub New(ByVal init As String)
-            _record = ""
         End Sub
-
-        Public Sub LoadFromRecord(ByVal record As String) Implements IMasterfileRetriever.LoadFromRecord
-            _record = record
-        End Sub
-
-        Public Function ToRecord() As String Implements IMasterfileRetriever.ToRecord
-            Return If(_record, "")
-        End Function
-    End Structure
+    End Class
 
     ''' <summary>
     ''' Employee emergency data record. src reads no field, so the record is kept whole: ToRecord
     ''' returns the record LoadFromRecord was given.
     ''' </summary>
-    Public Structure M_EMP_EMER_DATA
-        Implements IMasterfileRetriever
-
-        Private _record As String
+    Public Class M_EMP_EMER_DATA
+        Inherits WholeRecord
 
         ''' <summary>An empty record. The argument is not used; callers pass Nothing.</summary>
         Public Sub New(ByVal init As String)
-            _record = ""
         End Sub
-
-        Public Sub LoadFromRecord(ByVal record As String) Implements IMasterfileRetriever.LoadFromRecord
-            _record = record
-        End Sub
-
-        Public Function ToRecord() As String Implements IMasterfileRetriever.ToRecord
-            Return If(_record, "")
-        End Function
-    End Structure
+    End Class
 
     ''' <summary>
     ''' Employee name history record. GetSize is 134 for server data type "MPE" and 148 for any

@@ -2,6 +2,7 @@
 ' Each record is a Structure, as the callers need: they assign members of never-constructed
 ' variables and array elements (theRecords(i).DABT.StatSttType = ""), and the "init" constructor
 ' argument ("New" or Nothing) exists because a VB structure cannot declare Sub New().
+' Records whose fields src never reads are kept whole as WholeRecord classes (RecordText.vb).
 ' Field conversions (text / number / date) are described in RecordText.vb. Positions are 1-based.
 ' Positions no member covers are kept from the loaded record and written back unchanged by ToRecord.
 ' One layout serves every server data type unless a class says otherwise.
@@ -168,19 +169,9 @@ Namespace TELTANORSystem.Databases.PERPAY
     ''' Job category master. src only names it in QSSXDSProxy.ADDMF("PERPAY.M_JOB_CAT") and reads
     ''' no field, so the record is kept whole: ToRecord returns the record LoadFromRecord was given.
     ''' </summary>
-    Public Structure M_JOB_CAT
-        Implements IMasterfileRetriever
-
-        Private _record As String
-
-        Public Sub LoadFromRecord(ByVal record As String) Implements IMasterfileRetriever.LoadFromRecord
-            _record = record
-        End Sub
-
-        Public Function ToRecord() As String Implements IMasterfileRetriever.ToRecord
-            Return If(_record, "")
-        End Function
-    End Structure
+    Public Class M_JOB_CAT
+        Inherits WholeRecord
+    End Class
 
     ''' <summary>
     ''' Job code master. Layout (size 38):
@@ -351,54 +342,24 @@ Namespace TELTANORSystem.Databases.PERPAY
     ''' Location extension master. src declares one and reads no field, so the record is kept
     ''' whole: ToRecord returns the record LoadFromRecord was given.
     ''' </summary>
-    Public Structure M_LOCATION_EXT
-        Implements IMasterfileRetriever
-
-        Private _record As String
-
-        Public Sub LoadFromRecord(ByVal record As String) Implements IMasterfileRetriever.LoadFromRecord
-            _record = record
-        End Sub
-
-        Public Function ToRecord() As String Implements IMasterfileRetriever.ToRecord
-            Return If(_record, "")
-        End Function
-    End Structure
+    Public Class M_LOCATION_EXT
+        Inherits WholeRecord
+    End Class
 
     ''' <summary>
     ''' Payroll master. src only declares a variable of this type and reads no field, so the record
     ''' is kept whole: ToRecord returns the record LoadFromRecord was given.
     ''' </summary>
-    Public Structure M_PAYROLL_MASTER
-        Implements IMasterfileRetriever
-
-        Private _record As String
-
-        Public Sub LoadFromRecord(ByVal record As String) Implements IMasterfileRetriever.LoadFromRecord
-            _record = record
-        End Sub
-
-        Public Function ToRecord() As String Implements IMasterfileRetriever.ToRecord
-            Return If(_record, "")
-        End Function
-    End Structure
+    Public Class M_PAYROLL_MASTER
+        Inherits WholeRecord
+    End Class
 
     ''' <summary>
     ''' Program option record. src (GlobalServerCalls) only declares a variable of this type and
     ''' reads no field, so the record is kept whole: ToRecord returns the record LoadFromRecord was given.
     ''' </summary>
-    Public Structure PROG_OPTION
-        Implements IMasterfileRetriever
-
-        Private _record As String
-
-        Public Sub LoadFromRecord(ByVal record As String) Implements IMasterfileRetriever.LoadFromRecord
-            _record = record
-        End Sub
-
-        Public Function ToRecord() As String Implements IMasterfileRetriever.ToRecord
-            Return If(_record, "")
-        End Function
-    End Structure
+    Public Class PROG_OPTION
+        Inherits WholeRecord
+    End Class
 
 End Namespace

@@ -259,54 +259,24 @@ Namespace TELTANORSystem.Databases.PERPAY
     ''' Student record. src only names it in an Imports alias and reads no field, so the record is
     ''' kept whole: ToRecord returns the record LoadFromRecord was given.
     ''' </summary>
-    Public Structure STT_D_STUDENT
-        Implements IMasterfileRetriever
-
-        Private _record As String
-
-        Public Sub LoadFromRecord(ByVal record As String) Implements IMasterfileRetriever.LoadFromRecord
-            _record = record
-        End Sub
-
-        Public Function ToRecord() As String Implements IMasterfileRetriever.ToRecord
-            Return If(_record, "")
-        End Function
-    End Structure
+    Public Class STT_D_STUDENT
+        Inherits WholeRecord
+    End Class
 
     ''' <summary>
     ''' School record header. src only names it in an Imports alias and reads no field, so the
     ''' record is kept whole: ToRecord returns the record LoadFromRecord was given.
     ''' </summary>
-    Public Structure STT_D_SCHOOL_RECORD_HEADER
-        Implements IMasterfileRetriever
-
-        Private _record As String
-
-        Public Sub LoadFromRecord(ByVal record As String) Implements IMasterfileRetriever.LoadFromRecord
-            _record = record
-        End Sub
-
-        Public Function ToRecord() As String Implements IMasterfileRetriever.ToRecord
-            Return If(_record, "")
-        End Function
-    End Structure
+    Public Class STT_D_SCHOOL_RECORD_HEADER
+        Inherits WholeRecord
+    End Class
 
     ''' <summary>
     ''' School record line. src only names it in an Imports alias and reads no field, so the record
     ''' is kept whole: ToRecord returns the record LoadFromRecord was given.
     ''' </summary>
-    Public Structure STT_D_SCHOOL_RECORD_LINE
-        Implements IMasterfileRetriever
-
-        Private _record As String
-
-        Public Sub LoadFromRecord(ByVal record As String) Implements IMasterfileRetriever.LoadFromRecord
-            _record = record
-        End Sub
-
-        Public Function ToRecord() As String Implements IMasterfileRetriever.ToRecord
-            Return If(_record, "")
-        End Function
-    End Structure
+    Public Class STT_D_SCHOOL_RECORD_LINE
+        Inherits WholeRecord
+    End Class
 
 End Namespace

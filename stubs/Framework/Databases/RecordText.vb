@@ -74,4 +74,22 @@ Namespace TELTANORSystem.Databases
 
     End Module
 
+    ''' <summary>
+    ''' A record src reads no field of: it is kept whole, and ToRecord returns the record
+    ''' LoadFromRecord was given ("" before any).
+    ''' </summary>
+    Public MustInherit Class WholeRecord
+        Implements TELTANORNetBase.IMasterfileRetriever
+
+        Private _record As String = ""
+
+        Public Sub LoadFromRecord(ByVal record As String) Implements TELTANORNetBase.IMasterfileRetriever.LoadFromRecord
+            _record = record
+        End Sub
+
+        Public Function ToRecord() As String Implements TELTANORNetBase.IMasterfileRetriever.ToRecord
+            Return If(_record, "")
+        End Function
+    End Class
+
 End Namespace
