@@ -44,11 +44,13 @@ Public Class RunningProgram
         End While
     End Sub
 
-    ''' <summary>True once the main form is up and its Load has filled the tree.</summary>
+    ''' <summary>True once the main form is up and its Load has run to the end (the check runs from
+    ''' the top-level message loop, not from a DoEvents inside Load).</summary>
     Private Shared Function MainFormShown() As Boolean
         Dim f = Application.OpenForms.OfType(Of BRIVOZA.frmMain).FirstOrDefault
         If f Is Nothing OrElse Not f.IsHandleCreated Then Return False
-        Return CBool(f.Invoke(Function() f.Visible AndAlso f.treeMain.Nodes.Count > 0))
+        Return CBool(f.Invoke(Function() f.Visible AndAlso f.treeMain.Nodes.Count > 0 AndAlso
+                                  Not New StackTrace().GetFrames().Any(Function(fr) fr.GetMethod().Name = "DoEvents")))
     End Function
 
     ''' <summary>Runs a step on the program's UI thread and gives back its result.</summary>
