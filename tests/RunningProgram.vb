@@ -62,4 +62,37 @@ Public Class RunningProgram
         BRIVOZA.EntryPoint._mainForm.Invoke(action)
     End Sub
 
+    Private ReadOnly _seenWindows As New HashSet(Of Form)
+
+    ''' <summary>Starts a step on the UI thread without waiting for it, for a step that opens a modal
+    ''' window (message box or dialog): take the window with NextModal.</summary>
+    Public Sub Start(ByVal action As Action)
+        OnUI(Sub() _seenWindows.UnionWith(Application.OpenForms.Cast(Of Form)))
+        BRIVOZA.EntryPoint._mainForm.BeginInvoke(action)
+    End Sub
+
+    ''' <summary>The next window that opens after Start (visible, not open before).</summary>
+    Public Function NextModal(Optional ByVal seconds As Integer = 20) As Form
+        Dim until = Now.AddSeconds(seconds)
+        Do
+            Dim f = OnUI(Function() Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(w) w.Visible AndAlso Not _seenWindows.Contains(w)))
+            If f IsNot Nothing Then
+                _seenWindows.Add(f)
+                Return f
+            End If
+            If Now > until Then Throw New TimeoutException("No window opened")
+            Thread.Sleep(100)
+        Loop
+    End Function
+
+    ''' <summary>The text of a message box window.</summary>
+    Public Shared Function MessageText(ByVal box As Form) As String
+        Return CStr(box.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(box))
+    End Function
+
+    ''' <summary>Closes a modal window as the user does with the given button.</summary>
+    Public Sub Answer(ByVal window As Form, Optional ByVal result As DialogResult = DialogResult.OK)
+        OnUI(Sub() window.DialogResult = result)
+    End Sub
+
 End Class

@@ -26,6 +26,12 @@ Public Class Program
         _store = New Store(folder)
         Services.Register(Me, _store)
         TaskCommands.Register(Me, _store)
+        EmployeeCommands.Register(Me, _store)
+        SubstituteCommands.Register(Me, _store)
+        ReportCommands.Register(Me, _store)
+        MasterfileCommands.Register(Me, _store)
+        NodeCommands.Register(Me, _store)
+        BatchCommands.Register(Me, _store)
     End Sub
 
     Public ReadOnly Property Port As Integer
