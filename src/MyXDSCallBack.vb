@@ -22,7 +22,7 @@ Public Class MyXDSCallBack
     ''' Raised after QSSXDSProxy.UpdateSettings has been stored; frmMain and frmEmployeeLookup reload
     ''' the settings on it.
     ''' </summary>
-    Public Sub XDS_CB_DoneUpdatingSettings(ByVal sender As Object)
+    Public Sub XDS_CB_DoneUpdatingSettings(ByVal sender As Object) Implements IXDSCallback.XDS_CB_DoneUpdatingSettings
         RaiseEvent DoneUpdatingSettings(sender)
     End Sub
 End Class

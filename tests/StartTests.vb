@@ -22,6 +22,7 @@ Public Class StartTests
         Assert.Contains("NodeNodes", nodes)
         Dim districts = p.OnUI(Function() BRIVOZA.EntryPoint._mainForm.cboDistricts.Items.Cast(Of Object).Select(Function(o) CStr(o)).ToList)
         Assert.Equal(New String() {"01", "02"}, districts.OrderBy(Function(d) d).ToArray)
+        Assert.StartsWith("Yr: 2026 Dist: 01 Site: ", p.OnUI(Function() BRIVOZA.EntryPoint._mainForm.tslInfo.Text))
     End Sub
 
 End Class

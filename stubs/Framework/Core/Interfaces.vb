@@ -23,10 +23,11 @@ Namespace TELTANORSystem.TELTANORNetBase
         Sub TerminateApplication(ByVal sender As Object, ByVal reason As String)
     End Interface
 
-    ''' <summary>Told when the settings or the requested master files have arrived from the XDS service.</summary>
+    ''' <summary>Told when the settings or the requested master files have arrived from the XDS service, and when settings have been stored.</summary>
     Public Interface IXDSCallback
         Sub XDS_CB_DoneGettingSettings(ByVal sender As Object, ByVal settingsEntry() As QSSXDSProxy.SettingsEntryNET)
         Sub XDS_CB_DoneGettingMF(ByVal sender As Object)
+        Sub XDS_CB_DoneUpdatingSettings(ByVal sender As Object)
     End Interface
 
 End Namespace

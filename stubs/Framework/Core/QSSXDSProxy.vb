@@ -71,6 +71,7 @@ Namespace TELTANORSystem.TELTANORNetBase
                 If u(0) = "XDSCLEAR" Then _settings.Clear()
             Next
             _pendingUpdates.Clear()
+            If TELTANORGlobal.XDSCallBack IsNot Nothing Then TELTANORGlobal.XDSCallBack.XDS_CB_DoneUpdatingSettings(Nothing)
         End Sub
 
         Public Shared Sub ADDMF(ByVal mfName As String, ByVal selection As String)
