@@ -15,10 +15,12 @@ Public Class ExternalReportRequestManager
         Dim RReq As ReportRequest = ReportRequest.Parse(cmdArgs)
         If RReq Is Nothing OrElse String.IsNullOrEmpty(RReq.RepName) Then Return False
 
-        ' No caller: the screen opens modeless and is run here until it closes.
-        Dim frm As VirtualReportForm = ReportLauncher.LaunchReport(Nothing, Nothing, RReq)
+        Dim frm As VirtualReportForm = ReportLauncher.GetReportForm(Nothing, Nothing, RReq)
         If frm Is Nothing Then Return False
-        If Not frm.IsDisposed Then Application.Run(frm)
+        ' No main form and no caller: the screen is the program's only window until it is closed.
+        Using frm
+            frm.ShowDialog()
+        End Using
         Return True
     End Function
 

@@ -10,20 +10,17 @@ Partial Public Class ReportLauncher
     Public Shared Function LaunchReport(sender As Object, refNode As LinkNode, RReq As ReportRequest) As VirtualReportForm
         If RReq Is Nothing OrElse RReq.RepName Is Nothing Then Return Nothing
 
-        ' ReportRequest compares by report name but keeps the default hash, so the open forms are
-        ' searched with its own equality rather than by dictionary key.
-        For Each kvp As KeyValuePair(Of ReportRequest, VirtualReportForm) In CurrLaunchedReportsDictionary
-            If kvp.Key = RReq AndAlso Not kvp.Value.IsDisposed Then
-                If kvp.Value.WindowState = FormWindowState.Minimized Then kvp.Value.WindowState = FormWindowState.Normal
-                kvp.Value.Activate()
-                Return kvp.Value
-            End If
-        Next
+        Dim openForm As VirtualReportForm = Nothing
+        If CurrLaunchedReportsDictionary.TryGetValue(RReq, openForm) AndAlso Not openForm.IsDisposed Then
+            If openForm.WindowState = FormWindowState.Minimized Then openForm.WindowState = FormWindowState.Normal
+            openForm.Activate()
+            Return openForm
+        End If
 
         Dim frm As VirtualReportForm = GetReportForm(sender, refNode, RReq)
         If frm Is Nothing Then Return Nothing
 
-        CurrLaunchedReportsDictionary.Add(RReq, frm)
+        CurrLaunchedReportsDictionary(RReq) = frm
         AddHandler frm.DataFormClosed, Sub(s As Object, e As EventArgs) CurrLaunchedReportsDictionary.Remove(RReq)
         frm.ShowForm(sender)
         Return frm

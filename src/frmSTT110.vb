@@ -175,7 +175,10 @@ Public Class frmSTT110
 
     Private Sub frmSTT110_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         SaveCustomSettings.LoadFormSettings(Me, "frmSTT110", 520, 260)
-        If cboPayrollCycle.Visible Then PopulatePayrollCycles()
+        Select Case _repOption
+            Case ReportTitleOption.SUBSTITUTE_TEACHER_REPORT_BY_ACCOUNT, ReportTitleOption.SUBSTITUTE_TEACHER_REPORT_BY_TEACHER, ReportTitleOption.SUBSTITUTE_TEACHER_ACCOUNT_SUMMARY
+                PopulatePayrollCycles()
+        End Select
         ' Registers this report's preset and fills the inputs from it when one was saved.
         LoadPresets()
     End Sub
@@ -245,7 +248,8 @@ Public Class frmSTT110
                     .CreateSub = chkAddFiscalYear.Checked
                     .SSNMask = BooleanToHPYesNo(chkSSNMask.Checked)
                 Case ReportTitleOption.SUBSTITUTE_NAME_UPDATE
-                    .SubID = GetSubID()
+                    ' A blank ID still takes its nine places, so the mask flag keeps its offset in the preset.
+                    .SubID = If(GetSubID(), Space(9))
                     .SSNMask = BooleanToHPYesNo(chkSSNMask.Checked)
             End Select
         End With
@@ -268,7 +272,7 @@ Public Class frmSTT110
                     chkAddFiscalYear.Checked = .CreateSub
                     chkSSNMask.Checked = ToBoolean(Trim(.SSNMask))
                 Case ReportTitleOption.SUBSTITUTE_NAME_UPDATE
-                    mtxtSubID.Text = Trim(.SubID)
+                    mtxtSubID.Text = If(Trim(.SubID).Length = 9, Trim(.SubID), "")
                     chkSSNMask.Checked = ToBoolean(Trim(.SSNMask))
             End Select
         End With
