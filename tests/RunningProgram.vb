@@ -3,6 +3,9 @@
 Imports System.IO
 Imports System.Threading
 
+' The tests share one program and its one UI thread, so they run one at a time.
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
 Public Class RunningProgram
 
     Private Shared _instance As RunningProgram
