@@ -737,9 +737,10 @@ Partial Public Class frmAuthMaint
 
     Private Sub grdAuthorizationCodes_CellDoubleClick(sender As Object, e As DataGridViewCellEventArgs) Handles grdAuthorizationCodes.CellDoubleClick
         ' Header clicks (row -1) and column 0 do not open the dialog. The row passed in is
-        ' CurrentRow, not e.RowIndex. ShowDialog blocks until the detail form closes.
+        ' CurrentRow, not e.RowIndex. The detail form takes "0" (view only) or "2" (edit).
+        ' ShowDialog blocks until the detail form closes.
         If (e.RowIndex <> -1 AndAlso e.ColumnIndex <> 0) Then
-            Dim aADtl As New frmAuthMaintDetail(Me, Nothing, Mode.ToString, _strYear, _strDist, CType(grdAuthorizationCodes.CurrentRow.DataBoundItem, DataRowView))
+            Dim aADtl As New frmAuthMaintDetail(Me, Nothing, IIf(Mode = DATA_FORM_MODE.INSPECT_MODE, "0", "2").ToString, _strYear, _strDist, CType(grdAuthorizationCodes.CurrentRow.DataBoundItem, DataRowView))
             aADtl.ShowDialog()
         End If
     End Sub

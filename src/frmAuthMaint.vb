@@ -119,13 +119,13 @@ Partial Public Class frmAuthMaint
 #Region " Different dataTable that will be used in the form"
 
     ''' <summary>
-    ''' These tables are Nothing until they are created or loaded, so code that reads them has to
-    ''' check for Nothing first.
+    ''' dtJobStatus and dtDistricts are filled on load; dtStatus and dtChangeStatus are copies of
+    ''' dtJobStatus and dtAuthCodeHeaders comes from the server.
     ''' </summary>
-    Dim dtJobStatus As DataTable
+    Dim dtJobStatus As New DataTable
     Dim dtStatus As DataTable
     Dim dtChangeStatus As DataTable
-    Dim dtDistricts As DataTable
+    Dim dtDistricts As New DataTable
     Dim dtAuthCodeHeaders As DataTable
 
 #End Region

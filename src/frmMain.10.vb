@@ -128,7 +128,7 @@ Partial Public Class frmMain
         view2.Sort = "Code"
         dtLocations = view2.ToTable()
         Dim keys2(1) As DataColumn
-        keys2(0) = dtSchool.Columns("Code")
+        keys2(0) = dtLocations.Columns("Code")
         dtLocations.PrimaryKey = keys2
         'Create a copy of 'dtLocations' for our pick box...
 

@@ -73,6 +73,9 @@ Namespace TELTANORSystem.TELTANORNetBase
                 If _callback IsNot Nothing Then _callback.SCK_CB_ServerTimedOut(Me)
                 Return
             End Try
+            ' The record size is the set's: a closing reply without data (03, 04) keeps the size of the
+            ' records before it, as the callers cut the cached records by it.
+            Dim recSize As String = "0000"
             For Each reply In replies
                 If _callback Is Nothing Then Exit For
                 If reply(0) = "ERR" Then
@@ -87,7 +90,8 @@ Namespace TELTANORSystem.TELTANORNetBase
                 mh.strNum = reply(4)
                 mh.strRec = reply(5)
                 mh.strNum_Recs = reply(5)
-                mh.strRec_Size = reply(6).Length.ToString("0000")
+                If reply(6).Length > 0 Then recSize = reply(6).Length.ToString("0000")
+                mh.strRec_Size = recSize
                 _callback.SCK_CB_ProcessCommand(Me, mh, reply(6), CType(CInt(Val(mh.strStatus)), ServerRequestStatus))
             Next
         End Sub
