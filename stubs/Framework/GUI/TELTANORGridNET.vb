@@ -192,6 +192,23 @@ Namespace TELTANORSystem.GUI.Controls
             End Get
         End Property
 
+        Private _rebinding As Boolean
+
+        ''' <summary>A column bound to another field after the grid was bound shows that field at once (as on
+        ''' .NET; Mono leaves the cells empty until the grid is bound again).</summary>
+        Protected Overrides Sub OnColumnDataPropertyNameChanged(e As DataGridViewColumnEventArgs)
+            MyBase.OnColumnDataPropertyNameChanged(e)
+            If _rebinding OrElse DataSource Is Nothing Then Return
+            _rebinding = True
+            Try
+                Dim ds = DataSource
+                DataSource = Nothing
+                DataSource = ds
+            Finally
+                _rebinding = False
+            End Try
+        End Sub
+
         Protected Overrides Sub OnCellMouseDown(e As DataGridViewCellMouseEventArgs)
             If ChangeCellOnRightClick AndAlso e.Button = MouseButtons.Right AndAlso e.RowIndex >= 0 AndAlso e.ColumnIndex >= 0 Then
                 If Columns(e.ColumnIndex).Visible AndAlso Rows(e.RowIndex).Visible Then CurrentCell = Me(e.ColumnIndex, e.RowIndex)
