@@ -60,9 +60,9 @@ Public Class MasterfileTests
         CloseModal(p, q)
     End Sub
 
-    ' J15: ST14 lists the six types; frmCrossReference adds, changes and deletes codes of a type.
+    ' J15: ST14 lists the six types; frmCrossReference adds a code of a type, kept by the server.
     <Fact>
-    Public Sub CrossReference_ListAddChangeDelete()
+    Public Sub CrossReference_ListAndAdd()
         Dim p = RunningProgram.Instance()
         ClickNode(p, "ST14 SCS Cross Reference")
         Dim types = p.OnUI(Function() modGlobal.dtCrossReference.Rows.Cast(Of DataRow).Select(Function(r) CStr(r("Type")).Trim & ":" & CStr(r("TELTANORCode")).Trim).ToList)
@@ -72,8 +72,6 @@ Public Class MasterfileTests
 
         p.OnUI(Sub() Main.grdCrossReference.CurrentCell = Main.grdCrossReference.Rows(0).Cells(0))
         Dim w = CType(OpenModal(p, Function() Main.tsmAddNew), frmCrossReference)
-        Dim dbg = p.OnUI(Function() String.Join(";", modGlobal.dtCrossReferenceDisp.Rows.Cast(Of DataRow).Select(Function(r) "[" & CStr(r("Type")) & "|" & r("TELTANORCode").ToString & "]")))
-        Console.WriteLine("DBG open " & dbg)
         p.OnUI(Sub()
                    w.tsbAdd.PerformClick()
                    Dim r = modGlobal.dtCrossReferenceDisp.Rows(modGlobal.dtCrossReferenceDisp.Rows.Count - 1)
@@ -83,8 +81,8 @@ Public Class MasterfileTests
                    w.SaveData()
                End Sub)
         Dim rows = p.OnUI(Function() modGlobal.dtCrossReferenceDisp.Rows.Cast(Of DataRow).Select(Function(r) CStr(r("TELTANORCode")).Trim & "=" & CStr(r("SCScode")).Trim).ToList)
-        Console.WriteLine("DBG file " & String.Join(" / ", IO.File.ReadAllLines(IO.Path.Combine(p.DataFolder, "masterfile-crossref.txt"))))
         Assert.Contains("JURY=1003", rows)
+        Assert.Contains(IO.File.ReadAllLines(IO.Path.Combine(p.DataFolder, "masterfile-crossref.txt")), Function(l) l.StartsWith("001MAR JURY    1003"))
         CloseModal(p, w)
     End Sub
 
