@@ -306,6 +306,11 @@ Namespace TELTANORSystem.GUI.Controls
                 Return
             End If
             If DataSource IsNot Nothing Then DataSource = Nothing
+            ' .NET drops the current cell (and its edit) when the rows are cleared; Mono keeps its address.
+            If CurrentCell IsNot Nothing Then
+                CancelEdit()
+                CurrentCell = Nothing
+            End If
             Rows.Clear()
         End Sub
 
