@@ -63,11 +63,20 @@ Public Class BatchJobTests
     Public Sub SCS500_SubmitFromTree_SendsTheJobWithTheNextBatchID()
         Dim p = RunningProgram.Instance()
         Dim f = OpenTask(Of BRIVOZA.frmSCS500)(p, "SCS500")
-        p.OnUI(Sub()
-                   f.qtxtBxRpTitle.Text = "SUB CODES"
-                   f.qtxtAuthCodeRequested.Text = "5"
-                   FillAccounts(f, {"01000011105800", "60.000"}, {"01650011105800", "40.000"})
-               End Sub)
+        ' Percents: 60 typed on row 1, the 40 left filled in when row 2's account is entered.
+        Dim pct = p.OnUI(Function()
+                             f.qtxtBxRpTitle.Text = "SUB CODES"
+                             f.qtxtAuthCodeRequested.Text = "5"
+                             f.grdMain.GotoCell(0, 1, True)
+                             f.grdMain.EditingControl.Text = "01000011105800"
+                             f.grdMain.GotoCell(0, 2, True)
+                             f.grdMain.EditingControl.Text = "60"
+                             f.grdMain.GotoCell(1, 1, True)
+                             f.grdMain.EditingControl.Text = "01650011105800"
+                             f.grdMain.GotoCell(1, 3, False)
+                             Return CStr(f.grdMain(2, 1).Value)
+                         End Function)
+        Assert.Equal("40.000", pct)
         Dim before = Jobs(p).Count
         Dim msg = SubmitAndAnswer(p, Sub() f.tlStrpBttnSubmit.PerformClick())
         Assert.StartsWith("Job Submission Successful #J", msg)
@@ -79,6 +88,7 @@ Public Class BatchJobTests
         Assert.Equal("0012026SUB CODES", data.Substring(80, 16))
         Assert.Equal("0005", data.Substring(137, 4))
         Assert.Equal("01000011105800", data.Substring(218, 64).Trim)
+        Assert.Equal("01650011105800", data.Substring(282, 64).Trim)
         Assert.Equal("060000040000", data.Substring(858, 12))
         Assert.Equal("N", data.Substring(1318, 1))
         Dim batch = data.Substring(1591, 6)

@@ -198,6 +198,20 @@ Namespace TELTANORSystem.GUI.Controls
             End If
             MyBase.OnCellMouseDown(e)
         End Sub
+
+        Private _inCellValidating As Boolean
+
+        ''' <summary>A CellValidating handler may call EndEdit: Mono then raises CellValidating again for the same
+        ''' cell, over and over; .NET does not, and neither does this grid.</summary>
+        Protected Overrides Sub OnCellValidating(e As DataGridViewCellValidatingEventArgs)
+            If _inCellValidating Then Return
+            _inCellValidating = True
+            Try
+                MyBase.OnCellValidating(e)
+            Finally
+                _inCellValidating = False
+            End Try
+        End Sub
 #End Region
 
 #Region "Position"
