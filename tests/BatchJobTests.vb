@@ -184,6 +184,10 @@ Public Class BatchJobTests
         Assert.Equal("0012026EXPORT", job(3).Substring(80, 13))
         Assert.Equal("000121AUTHEXP", job(3).Substring(137).TrimEnd)
         Assert.Equal("Last Job #J" & job(0), p.OnUI(Function() Status(f)).TrimEnd)
+        ' Clear empties the file name: the server refuses the job and says why.
+        p.OnUI(Sub() f.tlStrpBttnClear.PerformClick())
+        Assert.Equal("FILE NAME IS REQUIRED", SubmitAndAnswer(p, Sub() f.tlStrpBttnSubmit.PerformClick()))
+        Assert.Equal(before + 1, Jobs(p).Count)
         p.OnUI(Sub() f.Close())
     End Sub
 
