@@ -215,6 +215,20 @@ Namespace TELTANORSystem.GUI.Controls
             End If
             MyBase.OnCellMouseDown(e)
         End Sub
+
+        Private _inCellValidating As Boolean
+
+        ''' <summary>A CellValidating handler may call EndEdit: Mono then raises CellValidating again for the same
+        ''' cell, over and over; .NET does not, and neither does this grid.</summary>
+        Protected Overrides Sub OnCellValidating(e As DataGridViewCellValidatingEventArgs)
+            If _inCellValidating Then Return
+            _inCellValidating = True
+            Try
+                MyBase.OnCellValidating(e)
+            Finally
+                _inCellValidating = False
+            End Try
+        End Sub
 #End Region
 
 #Region "Position"
@@ -323,6 +337,11 @@ Namespace TELTANORSystem.GUI.Controls
                 Return
             End If
             If DataSource IsNot Nothing Then DataSource = Nothing
+            ' .NET drops the current cell (and its edit) when the rows are cleared; Mono keeps its address.
+            If CurrentCell IsNot Nothing Then
+                CancelEdit()
+                CurrentCell = Nothing
+            End If
             Rows.Clear()
         End Sub
 
