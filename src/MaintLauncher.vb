@@ -140,7 +140,7 @@ Public Class MaintLauncher
         If MReq Is Nothing OrElse MReq.ModID Is Nothing Then Return Nothing
         Select Case Trim(MReq.ModID).ToUpper
             Case "SC16"
-                ' frmAuthMaintDetail: "0" view only, "2" edit, anything else add.
+                ' frmAuthMaintDetail: "0" view only, "2" change, anything else add.
                 Dim detailMode As String = mode
                 If mode = DATA_FORM_MODE.INSPECT.ToString Then
                     detailMode = "0"
@@ -158,12 +158,12 @@ Public Class MaintLauncher
 
     ''' <summary>
     ''' Registers the form until it closes, then shows it through ShowForm (modal when the sender is
-    ''' a Form).
+    ''' a Form), keeping the mode its constructor set.
     ''' </summary>
     Private Shared Function ShowMaintForm(sender As Object, MReq As MaintRequest, frm As VirtualMaintForm) As Form
         CurrLaunchedMaintsDictionary.Add(MReq, frm)
         AddHandler frm.DataFormClosed, Sub(s As Object, e As EventArgs) CurrLaunchedMaintsDictionary.Remove(MReq)
-        frm.ShowForm(sender)
+        frm.ShowForm(sender, frm.Mode)
         Return frm
     End Function
 

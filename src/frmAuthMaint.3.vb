@@ -27,7 +27,8 @@ Partial Public Class frmAuthMaint
 #End Region
 
     Private Sub tsbAdd_Click(ByVal sender As Object, ByVal e As EventArgs) Handles tsbAdd.Click, tsmAdd.Click
-        Dim frmDetail As New frmAuthMaintDetail(sender, Nothing, "2", strYear, _strDist)
+        ' "0" and "2" open the detail form to view or change a code; any other mode adds one.
+        Dim frmDetail As New frmAuthMaintDetail(sender, Nothing, "1", strYear, _strDist)
 
         ' The form is marked dirty whatever the dialog returns.
         frmDetail.ShowDialog()

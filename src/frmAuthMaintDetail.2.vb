@@ -83,11 +83,11 @@ Partial Public Class frmAuthMaintDetail
         End If
         Select Case mode
             Case "0"
-                Me.Mode = DATA_FORM_MODE.ViewOnlyMode
+                Me.Mode = DATA_FORM_MODE.QUERY_MODE
             Case "2"
-                Me.Mode = DATA_FORM_MODE.EditMode
+                Me.Mode = DATA_FORM_MODE.CHANGE_RECORD_MODE
             Case Else
-                Me.Mode = DATA_FORM_MODE.AddMode
+                Me.Mode = DATA_FORM_MODE.ADD_RECORD_MODE
         End Select
 
         PeformStartupChores()
@@ -116,11 +116,11 @@ Partial Public Class frmAuthMaintDetail
         End If
         Select Case mode
             Case "0"
-                Me.Mode = DATA_FORM_MODE.ViewOnlyMode
+                Me.Mode = DATA_FORM_MODE.QUERY_MODE
             Case "2"
-                Me.Mode = DATA_FORM_MODE.EditMode
+                Me.Mode = DATA_FORM_MODE.CHANGE_RECORD_MODE
             Case Else
-                Me.Mode = DATA_FORM_MODE.AddMode
+                Me.Mode = DATA_FORM_MODE.ADD_RECORD_MODE
         End Select
 
         PeformStartupChores()

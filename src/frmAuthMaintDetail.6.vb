@@ -584,7 +584,7 @@ Partial Public Class frmAuthMaintDetail
 		booFormLoaded = False
 		' In add mode the auth code is not filled in; the code and name fields are made editable
 		' instead.
-		If Not (Mode = TELTANOREnumerations.DATA_FORM_MODE.ADD_MODE) Then
+		If Not (Mode = TELTANOREnumerations.DATA_FORM_MODE.ADD_RECORD_MODE) Then
 			qtxtAuthCode.Text = CurrentRow.Item("AuthCode").ToString
 		Else
 			qtxtAuthCode.Enabled = True
@@ -610,7 +610,7 @@ Partial Public Class frmAuthMaintDetail
 		End Try
 		mskExpDate.Text = CurrentRow.Item("ExpTime").ToString
 
-		If Not (Mode = TELTANOREnumerations.DATA_FORM_MODE.ADD_MODE) Then
+		If Not (Mode = TELTANOREnumerations.DATA_FORM_MODE.ADD_RECORD_MODE) Then
 			' Rows marked "Add" have no audit history yet, so the audit labels stay blank.
 			If Not CurrentRow.Item("RecordChanged").ToString = "Add" Then
 				lblAddAuditDate.Text = ""
@@ -673,7 +673,7 @@ Partial Public Class frmAuthMaintDetail
 
 		' A row still marked "Add" puts the form in add mode and stays flagged as a header change.
 		If CurrentRow.Item("RecordChanged").ToString = "Add" Then
-			Mode = TELTANOREnumerations.DATA_FORM_MODE.ADD_MODE
+			Mode = TELTANOREnumerations.DATA_FORM_MODE.ADD_RECORD_MODE
 			booHeaderRecords = True
 		End If
 

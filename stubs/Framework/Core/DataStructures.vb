@@ -44,10 +44,10 @@ Namespace TELTANORSystem.ConstantsAndStructures
 
         ''' <summary>Reply status codes of a production transaction: 01 one record, 02 one of many, 03 last, 04 error.</summary>
         Public Enum NETProductionTransactionStringIndex
-            SINGLE_RECORD
-            MULTI_RECORDS
-            LAST_RECORD
-            ERROR_RECORD
+            SINGLE_RECORD = 1
+            MULTI_RECORDS = 2
+            LAST_RECORD = 3
+            ERROR_RECORD = 4
         End Enum
 
     End Class
