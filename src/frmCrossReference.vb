@@ -517,9 +517,8 @@ Public Class frmCrossReference : Inherits VirtualMaintForm
             SaveCustomSettings.SaveFormSettings(Me, "frmSTT020")
 
             SaveCustomSettings.SaveGridSettings(qgrdWeek, True, True, True, "frmSTT020")
-            ' Stored by enum member name ("ByCode" or "ByName"), so renaming a member changes what
-            ' is persisted.
-            Call QSSXDSProxy.AddSettingsUpdate("GENERAL", "CrossRefMasterfileSortMode", SortMode.ToString, "CrossRefMasterfileSortMode", False)
+            ' Stored as the enum number ("0" by code, "1" by name), which start-up reads back.
+            Call QSSXDSProxy.AddSettingsUpdate("GENERAL", "CrossRefMasterfileSortMode", CInt(SortMode).ToString, "CrossRefMasterfileSortMode", False)
         End If
     End Sub
     Private Sub frmSTT020_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles Me.KeyPress

@@ -387,7 +387,8 @@ Partial Public Class frmMain
             ' export date 32-39, export time 40-47, status 48, audit ID 49-56, audit date 57-64
             ' and audit time 65-72.
             dRow("Type") = Mid(rec, 4, 4)
-            dRow("TELTANORCode") = Mid(rec, 8, 8)
+            ' The code is kept bare, as the code lists hold it (saves pad it to 8 again).
+            dRow("TELTANORCode") = Trim(Mid(rec, 8, 8))
 
             If booCheckMF = True Then
                 ' A code missing from its lookup table is replaced with the placeholder value

@@ -1,6 +1,7 @@
 ' J14-J17: the master-file grids on the main form (single click on the node in the tree) and their
 ' maintenance screens, opened from the main form's menu, against the server stand-in.
 Imports BRIVOZA
+Imports TELTANORSystem.ConstantsAndStructures.TELTANOREnumerations
 
 Public Class MasterfileTests
 
@@ -37,6 +38,27 @@ Public Class MasterfileTests
     Private Shared Sub CloseModal(ByVal p As RunningProgram, ByVal w As Form)
         p.OnUI(Sub() w.Close())
     End Sub
+
+    ''' <summary>Closes a screen that may ask to save first (answered No).</summary>
+    Private Shared Sub CloseDiscarding(ByVal p As RunningProgram, ByVal w As Form)
+        p.Start(Sub() w.Close())
+        Dim until = Now.AddSeconds(10)
+        Do Until p.OnUI(Function() w.IsDisposed OrElse Not w.Visible) OrElse Now > until
+            Dim box = p.OnUI(Function() Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.Visible AndAlso f.GetType.Name = "MessageBoxForm"))
+            If box IsNot Nothing Then p.Answer(box, DialogResult.No)
+            Threading.Thread.Sleep(100)
+        Loop
+    End Sub
+
+    ''' <summary>Double-clicks a row of a grid (column 1), as the user opens a row.</summary>
+    Private Shared Sub DoubleClickRow(ByVal g As DataGridView, ByVal row As Integer)
+        g.CurrentCell = g.Rows(row).Cells(1)
+        GetType(DataGridView).GetMethod("OnCellDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(g, New Object() {New DataGridViewCellEventArgs(1, row)})
+    End Sub
+
+    Private Shared Function Stored(ByVal p As RunningProgram, ByVal file As String) As String()
+        Return IO.File.ReadAllLines(IO.Path.Combine(p.DataFolder, file))
+    End Function
 
     ' J14: ST13 lists the district's locations; Change opens frmLocation with the chosen record; Inspect
     ' (on the "School Location Type Maintenance" node) opens frmLocationQDBI.
@@ -84,6 +106,246 @@ Public Class MasterfileTests
         Assert.Contains("JURY=1003", rows)
         Assert.Contains(IO.File.ReadAllLines(IO.Path.Combine(p.DataFolder, "masterfile-crossref.txt")), Function(l) l.StartsWith("001MAR JURY    1003"))
         CloseModal(p, w)
+    End Sub
+
+    ' J15: on frmCrossReference a changed SCS code is saved (07/03) and a deleted row removed (07/04);
+    ' codes read back show in the code list (the record pads them to 8).
+    <Fact>
+    Public Sub CrossReference_ChangeAndDelete()
+        Dim p = RunningProgram.Instance()
+        ClickNode(p, "ST14 SCS Cross Reference")
+        p.OnUI(Sub() Main.grdCrossReference.CurrentCell = Main.grdCrossReference.Rows(0).Cells(0))
+        Dim w = CType(OpenModal(p, Function() Main.tsmChange), frmCrossReference)
+        Dim shown = p.OnUI(Function() w.qgrdWeek.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(0).FormattedValue)).ToList)
+        Assert.Contains("ILL - ILLNESS", shown)
+        p.OnUI(Sub()
+                   Dim rows = modGlobal.dtCrossReferenceDisp.Rows.Cast(Of DataRow).ToList
+                   w.qgrdWeek("colSCSCode", rows.FindIndex(Function(r) CStr(r("TELTANORCode")) = "PERS")).Value = "1012"
+                   w.qgrdWeek.CurrentCell = w.qgrdWeek.Rows(rows.FindIndex(Function(r) CStr(r("TELTANORCode")) = "FAM")).Cells(1)
+                   w.tsbDelete.PerformClick()
+                   w.tsbSave.PerformClick()
+               End Sub)
+        Dim lines = Stored(p, "masterfile-crossref.txt")
+        Assert.Contains(lines, Function(l) l.StartsWith("001MAR PERS    1012            0000000000000000AJDOE"))
+        Assert.DoesNotContain(lines, Function(l) l.StartsWith("001MAR FAM "))
+        CloseDiscarding(p, w)
+    End Sub
+
+    ' J15: the sort chosen on frmCrossReference is kept as the CrossRefMasterfileSortMode setting and
+    ' used by the next start.
+    <Fact>
+    Public Sub CrossReference_SortModeKeptAsSetting()
+        Dim p = RunningProgram.Instance()
+        ClickNode(p, "ST14 SCS Cross Reference")
+        Dim w = CType(OpenModal(p, Function() Main.tsmAddNew), frmCrossReference)
+        p.OnUI(Sub() w.tsmSortByName.PerformClick())
+        Assert.Equal("DescCode", p.OnUI(Function() w.colCode.DisplayMember))
+        CloseDiscarding(p, w)
+        p.OnUI(Sub() TELTANORSystem.TELTANORNetBase.TELTANORStartup.GetSettings("JDOE", "HRE", "HRSTT", "GENERAL", "", False, False))
+        w = CType(OpenModal(p, Function() Main.tsmAddNew), frmCrossReference)
+        Assert.Equal(frmCrossReference.MasterfileSortMode.ByName, p.OnUI(Function() w.SortMode))
+        p.OnUI(Sub() w.tsmSortByCode.PerformClick())
+        CloseDiscarding(p, w)
+    End Sub
+
+    ''' <summary>SC16 Add New: the codes list screen, then its Add: the detail screen for a new code.</summary>
+    Private Shared Function NewAuthCode(ByVal p As RunningProgram, ByRef list As frmAuthMaint) As frmAuthMaintDetail
+        ClickNode(p, "SC16 Authorization Codes")
+        list = CType(OpenModal(p, Function() Main.tsmAddNew), frmAuthMaint)
+        Dim l = list
+        p.Start(Sub() l.tsbAdd.PerformClick())
+        Return CType(p.NextModal(), frmAuthMaintDetail)
+    End Function
+
+    ''' <summary>Fills the header, adds lines "account=percent", saves: the status shown.</summary>
+    Private Shared Function SaveWithLines(ByVal p As RunningProgram, ByVal d As frmAuthMaintDetail, ByVal code As String, ByVal ParamArray lines As String()) As String
+        Return p.OnUI(Function()
+                          d.qtxtAuthCode.Text = code
+                          d.qtxtEmpAccessID.Text = "000000103"
+                          d.qtxtEmpName.Text = "DAVIS, CARLA R"
+                          d.qtxtLocation.Text = "0101"
+                          d.qtxtReason.Text = "JURY"
+                          For Each line In lines
+                              d.tsbAdd.PerformClick()
+                              Dim r = d.grdAuthDetails.RowCount - 1
+                              d.grdAuthDetails("Account", r).Value = line.Split("="c)(0)
+                              d.grdAuthDetails("AcctPct", r).Value = line.Split("="c)(1)
+                              d.grdAuthDetails("AcctDesc", r).Value = "LINE " & r
+                          Next
+                          d.tsbSave.PerformClick()
+                          Return d.SSManager.getStatusMessage
+                      End Function)
+    End Function
+
+    ' J16: SC16 lists the district's codes; Add New opens frmAuthMaint, whose Add opens the detail screen
+    ' in add mode (status "A"); Save adds the code (08/02, 534-character record) and its line (08/12,
+    ' 180-character record).
+    <Fact>
+    Public Sub AuthCodes_ListAndAddCodeWithLine()
+        Dim p = RunningProgram.Instance()
+        ClickNode(p, "SC16 Authorization Codes")
+        Dim codes = p.OnUI(Function() Main.grdAuthorizationCodes.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("colACCode").Value)).ToList)
+        Assert.Contains("00000000000000001001", codes)
+        Dim list As frmAuthMaint = Nothing
+        Dim d = NewAuthCode(p, list)
+        Assert.Equal("A", p.OnUI(Function() CStr(d.qcmbStatus.SelectedValue)))
+        Assert.Equal("Update Complete", SaveWithLines(p, d, "00000000000000001003", "01-0000-1110-5800=100"))
+        Dim header = Stored(p, "masterfile-authcodes.txt").Single(Function(l) l.Substring(15, 20) = "00000000000000001003")
+        Assert.Equal(534, header.Length)
+        Assert.Equal("0012026", header.Substring(0, 7))
+        Assert.Equal("000000103", header.Substring(35, 9))
+        Assert.Equal("DAVIS, CARLA R", header.Substring(53, 64).Trim)
+        Assert.Equal("0101", header.Substring(229, 16).Trim)
+        Assert.Equal("A", header.Substring(261, 1))
+        Assert.Equal("JDOE", header.Substring(478, 8).Trim)
+        Dim line = Stored(p, "masterfile-authlines.txt").Single(Function(l) l.Substring(7, 20) = "00000000000000001003")
+        Assert.Equal("0012026", line.Substring(0, 7))
+        Assert.Equal("00000001", line.Substring(27, 8))
+        Assert.Equal("01000011105800", line.Substring(35, 50).Trim)
+        Assert.Equal("0100000", line.Substring(85, 7))
+        CloseDiscarding(p, d)
+        CloseDiscarding(p, list)
+    End Sub
+
+    ' J16 rules: the account lines must name valid accounts (finance check) and their percents must
+    ' add up to exactly 100.
+    <Fact>
+    Public Sub AuthCodes_AccountAndPercentChecks()
+        Dim p = RunningProgram.Instance()
+        Dim list As frmAuthMaint = Nothing
+        Dim d = NewAuthCode(p, list)
+        Assert.Equal("Invalid account", SaveWithLines(p, d, "00000000000000001004", "01-0000-9999-9999=100"))
+        CloseDiscarding(p, d)
+        p.Start(Sub() list.tsbAdd.PerformClick())
+        d = CType(p.NextModal(), frmAuthMaintDetail)
+        Assert.Equal("Percent total may not be more than 100", SaveWithLines(p, d, "00000000000000001004", "01-0000-1110-5800=60", "01-0000-1110-5810=50"))
+        p.OnUI(Sub() d.grdAuthDetails("AcctPct", 1).Value = "30")
+        Assert.Equal("Percent total must equal 100", p.OnUI(Function()
+                                                                 d.tsbSave.PerformClick()
+                                                                 Return d.SSManager.getStatusMessage
+                                                             End Function))
+        Assert.DoesNotContain(Stored(p, "masterfile-authcodes.txt"), Function(l) l.Contains("00000000000000001004"))
+        CloseDiscarding(p, d)
+        CloseDiscarding(p, list)
+    End Sub
+
+    ' J16 modes: Inspect opens the list read-only and a row's detail view-only; Change opens both for
+    ' editing, and a changed header (08/03) and line (08/13) are saved.
+    <Fact>
+    Public Sub AuthCodes_InspectAndChangeModes()
+        Dim p = RunningProgram.Instance()
+        ClickNode(p, "SC16 Authorization Codes")
+        Dim list = CType(OpenModal(p, Function() Main.tsmInspect), frmAuthMaint)
+        Assert.Equal("INSPECT_MODE False False", p.OnUI(Function() list.Mode.ToString & " " & list.grdAuthorizationCodes.Editable & " " & list.tsbSave.Enabled))
+        p.Start(Sub() DoubleClickRow(list.grdAuthorizationCodes, 0))
+        Dim d = CType(p.NextModal(), frmAuthMaintDetail)
+        Assert.Equal("QUERY_MODE 2", p.OnUI(Function() d.Mode.ToString & " " & d.grdAuthDetails.RowCount))
+        CloseDiscarding(p, d)
+        CloseDiscarding(p, list)
+
+        list = CType(OpenModal(p, Function() Main.tsmChange), frmAuthMaint)
+        Assert.Equal("EDIT_MODE True", p.OnUI(Function() list.Mode.ToString & " " & list.grdAuthorizationCodes.Editable))
+        p.Start(Sub() DoubleClickRow(list.grdAuthorizationCodes, 0))
+        d = CType(p.NextModal(), frmAuthMaintDetail)
+        Assert.Equal(DATA_FORM_MODE.CHANGE_RECORD_MODE, p.OnUI(Function() d.Mode))
+        Assert.Equal("Update Complete", p.OnUI(Function()
+                                                   d.qtxtReason.Text = "SICK"
+                                                   d.grdAuthDetails("AcctDesc", 1).Value = "SPECIAL ED 2"
+                                                   d.tsbSave.PerformClick()
+                                                   Return d.SSManager.getStatusMessage
+                                               End Function))
+        Dim header = Stored(p, "masterfile-authcodes.txt").Single(Function(l) l.Substring(15, 20) = "00000000000000001001")
+        Assert.Equal("SICK", header.Substring(245, 16).Trim)
+        Assert.Equal("JDOE", header.Substring(502, 8).Trim)
+        Assert.Contains(Stored(p, "masterfile-authlines.txt"), Function(l) l.StartsWith("001202600000000000000001001") AndAlso l.Substring(92, 40).Trim = "SPECIAL ED 2")
+        CloseDiscarding(p, d)
+        CloseDiscarding(p, list)
+    End Sub
+
+    ' J16: on frmAuthMaint a status change of the selected codes is saved (08/03); a code flagged for
+    ' deletion is removed (08/04), but not one that still has account lines (result code 05).
+    <Fact>
+    Public Sub AuthCodes_StatusChangeAndDelete()
+        Dim p = RunningProgram.Instance()
+        ClickNode(p, "SC16 Authorization Codes")
+        Dim list = CType(OpenModal(p, Function() Main.tsmChange), frmAuthMaint)
+        Dim g = list.grdAuthorizationCodes
+        Dim rowOf As Func(Of String, Integer) = Function(code) g.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells("colACCode").Value).EndsWith(code)).Index
+        p.OnUI(Sub()
+                   g.Item("colACCheckBox", rowOf("1002")).Value = "1"
+                   list.qcmbStatusChange.SelectedValue = "S"
+                   list.btnChangeSelected.PerformClick()
+                   list.tsbSave.PerformClick()
+               End Sub)
+        Assert.Equal("S", Stored(p, "masterfile-authcodes.txt").Single(Function(l) l.Substring(15, 20).EndsWith("1002")).Substring(261, 1))
+
+        ' Flagged "D" as the Delete button does (its hiding of the bound row fails under WinForms).
+        Dim status = p.OnUI(Function()
+                                g.Item("colACRecordChanged", rowOf("1009")).Value = "D"
+                                g.Item("colACRecordChanged", rowOf("1001")).Value = "D"
+                                list.tsbSave.PerformClick()
+                                Return list.SSManager.getStatusMessage
+                            End Function)
+        Assert.Equal("Code 00000000000000001001 has detail records. Delete not allowed.", status)
+        Dim codes = Stored(p, "masterfile-authcodes.txt").Select(Function(l) l.Substring(15, 20)).ToList
+        Assert.DoesNotContain("00000000000000001009", codes)
+        Assert.Contains("00000000000000001001", codes)
+        CloseDiscarding(p, list)
+    End Sub
+
+    ' J17: SC22 lists the employee cross references; Change opens frmEmpMaint on the selected one, Next
+    ' steps through the grid, Save changes the record (09/03, 139 characters).
+    <Fact>
+    Public Sub EmpXref_ChangeStepAndSave()
+        Dim p = RunningProgram.Instance()
+        ClickNode(p, "SC22 Employee Cross Reference")
+        Dim names = p.OnUI(Function() Main.grdEmpMaint.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(1).Value)).ToList)
+        Assert.Equal(New String() {"BAKER, ANNA M", "CARTER, BRIAN J"}, names.Take(2).ToArray)
+        p.OnUI(Sub() Main.tsmChange.PerformClick())
+        Dim f = p.OnUI(Function() Application.OpenForms.OfType(Of frmEmpMaint).Last)
+        Assert.Equal("BAKER, ANNA M", p.OnUI(Function() f.qtxtEmpName.Text))
+        p.OnUI(Sub()
+                   f.tsbNext.PerformClick()
+                   f.qtxtUnitsWorked.Text = "3.25"
+                   f.tsbSave.PerformClick()
+               End Sub)
+        Assert.Equal("CARTER, BRIAN J", p.OnUI(Function() f.qtxtEmpName.Text))
+        Dim rec = Stored(p, "masterfile-empxref.txt").Single(Function(l) l.Substring(3, 9) = "222334444")
+        Assert.Equal(139, rec.Length)
+        Assert.Equal("001222334444A000000102CAL1", rec.Substring(0, 26))
+        Assert.Equal("00000325", rec.Substring(83, 8))
+        Assert.Equal("JDOE", rec.Substring(115, 8).Trim)
+        CloseDiscarding(p, f)
+    End Sub
+
+    ' J17: Add New opens frmEmpMaint empty; Get Employee (dlgGetNextEmployee, HRELSX 02/01 by external
+    ' reference) fills it; Save adds the record (09/02) and Delete removes it (09/04).
+    <Fact>
+    Public Sub EmpXref_AddThroughGetEmployeeAndDelete()
+        Dim p = RunningProgram.Instance()
+        ClickNode(p, "SC22 Employee Cross Reference")
+        p.OnUI(Sub() Main.tsmAddNew.PerformClick())
+        Dim f = p.OnUI(Function() Application.OpenForms.OfType(Of frmEmpMaint).Last)
+        p.Start(Sub() f.tsbGetNewEmployee.PerformClick())
+        Dim dlg = CType(p.NextModal(), dlgGetNextEmployee)
+        p.OnUI(Sub()
+                   dlg.txtID.Text = "103"
+                   dlg.tsbSearch.PerformClick()
+               End Sub)
+        Dim until = Now.AddSeconds(10)
+        Do Until p.OnUI(Function() f.qtxtEmpName.Text <> "") OrElse Now > until
+            Threading.Thread.Sleep(100)
+        Loop
+        Assert.Equal("DAVIS, CARLA R", p.OnUI(Function() f.qtxtEmpName.Text))
+        p.OnUI(Sub()
+                   f.qtxtCalCode.Text = "CAL2"
+                   f.qtxtUnitsWorked.Text = "1"
+                   f.tsbSave.PerformClick()
+               End Sub)
+        Assert.Contains(Stored(p, "masterfile-empxref.txt"), Function(l) l.StartsWith("001333445555A000000000CAL2") AndAlso l.Substring(83, 8) = "00000100")
+        p.OnUI(Sub() f.tsbDelete.PerformClick())
+        Assert.DoesNotContain(Stored(p, "masterfile-empxref.txt"), Function(l) l.Substring(3, 9) = "333445555")
+        CloseDiscarding(p, f)
     End Sub
 
 End Class
