@@ -214,19 +214,20 @@ Public Class MasterfileTests
 
     ' J16 rules: the account lines must name valid accounts (finance check) and their percents must
     ' add up to exactly 100.
-    <Fact(Skip:="Under Mono, after the other screens, the detail grid's CellValidating (which calls EndEdit) fires during the test and can overflow the UI thread's stack; passes run alone")>
+    <Fact>
     Public Sub AuthCodes_AccountAndPercentChecks()
         Dim p = RunningProgram.Instance()
         Dim list As frmAuthMaint = Nothing
         Dim d = NewAuthCode(p, list)
         Assert.Equal("Invalid account", SaveWithLines(p, d, "00000000000000001004", "01-0000-9999-9999=60"))
-        p.OnUI(Sub() d.grdAuthDetails("Account", 0).Value = "01-0000-1110-5800")
-        Assert.Equal("Percent total may not be more than 100", SaveWithLines(p, d, "00000000000000001004", "01-0000-1110-5810=50"))
-        p.OnUI(Sub() d.grdAuthDetails("AcctPct", 1).Value = "30")
-        Assert.Equal("Percent total must equal 100", p.OnUI(Function()
-                                                                 d.tsbSave.PerformClick()
-                                                                 Return d.SSManager.getStatusMessage
-                                                             End Function))
+        CloseDiscarding(p, d)
+        CloseDiscarding(p, list)
+        d = NewAuthCode(p, list)
+        Assert.Equal("Percent total may not be more than 100", SaveWithLines(p, d, "00000000000000001004", "01-0000-1110-5800=60", "01-0000-1110-5810=50"))
+        CloseDiscarding(p, d)
+        CloseDiscarding(p, list)
+        d = NewAuthCode(p, list)
+        Assert.Equal("Percent total must equal 100", SaveWithLines(p, d, "00000000000000001004", "01-0000-1110-5800=60", "01-0000-1110-5810=30"))
         Assert.DoesNotContain(Stored(p, "masterfile-authcodes.txt"), Function(l) l.Contains("00000000000000001004"))
         CloseDiscarding(p, d)
         CloseDiscarding(p, list)

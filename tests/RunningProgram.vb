@@ -58,10 +58,12 @@ Public Class RunningProgram
 
     ''' <summary>Runs a step on the program's UI thread and gives back its result.</summary>
     Public Function OnUI(Of T)(ByVal fn As Func(Of T)) As T
+        WaitForStartedStep()
         Return CType(BRIVOZA.EntryPoint._mainForm.Invoke(fn), T)
     End Function
 
     Public Sub OnUI(ByVal action As Action)
+        WaitForStartedStep()
         BRIVOZA.EntryPoint._mainForm.Invoke(action)
     End Sub
 
@@ -71,7 +73,19 @@ Public Class RunningProgram
     ''' window (message box or dialog): take the window with NextModal.</summary>
     Public Sub Start(ByVal action As Action)
         OnUI(Sub() _seenWindows.UnionWith(Application.OpenForms.Cast(Of Form)))
-        BRIVOZA.EntryPoint._mainForm.BeginInvoke(action)
+        _started = BRIVOZA.EntryPoint._mainForm.BeginInvoke(action)
+    End Sub
+
+    Private _started As IAsyncResult
+
+    ''' <summary>Waits until the step begun with Start has run to its end (a window it opened may close before
+    ''' the step ends), unless the step still waits on a modal window that is open.</summary>
+    Private Sub WaitForStartedStep()
+        Dim until = Now.AddSeconds(20)
+        While _started IsNot Nothing AndAlso Not _started.IsCompleted AndAlso Now < until
+            If CBool(BRIVOZA.EntryPoint._mainForm.Invoke(Function() Application.OpenForms.Cast(Of Form).Any(Function(w) w.Visible AndAlso w.Modal))) Then Return
+            Thread.Sleep(50)
+        End While
     End Sub
 
     ''' <summary>The next window that opens after Start (visible, not open before).</summary>
