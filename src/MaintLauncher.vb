@@ -40,6 +40,9 @@ Public Class MaintLauncher
                     mainForm.NotSubMessage()
                     Return Nothing
                 End If
+                ' The form's school list and its save checks read dtSchool, which only the
+                ' locations list fills otherwise.
+                mainForm.GetSchools()
                 TableBuild(dt, "WK")
                 Dim frm As New frmSTT010(sender, refNode, MReq, frmSTT010.ReportTitleOption.SUB_TEACH_ASSN_UPDATE, dt, dsub, emp)
                 frm.EMPMASK = GetEMPMASK()

@@ -372,16 +372,16 @@ Partial Public Class frmMain
 
          Case "03"
             booPseudoCodeFound = True
-            RemoveHandler EntryPoint._SocketCallBack.NotifyReceiveComplete, AddressOf ProcessPseudoCode
-            RemoveHandler EntryPoint._SocketCallBack.NotifyProcessCommand, AddressOf ProcessPseudoCode
+            RemoveHandler EntryPoint._GLSCB.NotifyReceiveComplete, AddressOf ProcessPseudoCode
+            RemoveHandler EntryPoint._GLSCB.NotifyProcessCommand, AddressOf ProcessPseudoCode
             _IsProcessing = False
             _IsSearching = False
             Exit Sub
 
          Case "04"
             booPseudoCodeFound = False
-            RemoveHandler EntryPoint._SocketCallBack.NotifyReceiveComplete, AddressOf ProcessPseudoCode
-            RemoveHandler EntryPoint._SocketCallBack.NotifyProcessCommand, AddressOf ProcessPseudoCode
+            RemoveHandler EntryPoint._GLSCB.NotifyReceiveComplete, AddressOf ProcessPseudoCode
+            RemoveHandler EntryPoint._GLSCB.NotifyProcessCommand, AddressOf ProcessPseudoCode
             _IsProcessing = False
             _IsSearching = False
       End Select

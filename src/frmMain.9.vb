@@ -38,6 +38,8 @@ Partial Public Class frmMain
         Next
 
         For Each row As DataRow In dtSubstituteAssignment.Rows
+            ' Rows deleted from the grid stay in the table as Deleted and are not sent.
+            If row.RowState = DataRowState.Deleted Then Continue For
             'Row is not added if school is blank
             If row("Sch").ToString() <> "" Then
                 'Values are being pulled from row on datagrid and added to the strRecord stringbuilder
@@ -81,10 +83,16 @@ Partial Public Class frmMain
                     strRecord.Append(District.PadLeft(3, "0"))
                 End If
 
-                ' Rows.Find needs a primary key on dtTeacher that matches TeacherName. A name with
-                ' no match returns Nothing.
-                Dim teacherRow As DataRow = dtTeacher.Rows.Find(row("TeacherName").ToString)
-                strRecord.Append(teacherRow("SSN").ToString)
+                ' dtTeacher is keyed on the trimmed text of TeacherName. VACANCY rows are never
+                ' looked up, so they go with a blank teacher SSN and their own text as the name.
+                Dim teacherRow As DataRow = dtTeacher.Rows.Find(Trim(row("TeacherName").ToString))
+                Dim teacherSSN As String = Space(9)
+                Dim teacherName As String = Trim(row("TeacherName").ToString)
+                If teacherRow IsNot Nothing Then
+                    teacherSSN = teacherRow("SSN").ToString
+                    teacherName = teacherRow("Name").ToString
+                End If
+                strRecord.Append(teacherSSN)
 
                 If IsDateInFiscalYear(SearchDate.Year.ToString, SearchDate) Then
                     strRecord.Append(Mid(getFullYear(SearchDate.Year.ToString), 3, 2))
@@ -97,7 +105,7 @@ Partial Public Class frmMain
                 strRecord.Append(row("Sch").ToString)
                 ' PadRight only pads and never truncates. A longer name, subject, pseudo or type
                 ' widens this record and shifts every field after it.
-                strRecord.Append(teacherRow("Name").ToString.PadRight(28, " "))
+                strRecord.Append(teacherName.PadRight(28, " "))
                 strRecord.Append(row("SubjGrd").ToString.PadRight(8, " "))
                 strRecord.Append(row("Pseudo").ToString.PadRight(6, " "))
                 strRecord.Append(District)

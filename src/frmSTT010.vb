@@ -711,6 +711,7 @@ Partial Public Class frmSTT010
 
     Private Sub tsbSaveReportPreset_Click(sender As Object, e As EventArgs) Handles tsbSaveReportPreset.Click, tsmSaveReportPreset.Click
 
+        _saveCompleted = False
         If booSearchPerformed = True Then
 
             'Validate Form - They pressed save so if they really wanted that row added, they can add it
@@ -942,6 +943,7 @@ Partial Public Class frmSTT010
             ' mapping from teacher text to SSN and name built above.
             If frmMain.SaveAssignmentDataSecond(_CurrEmp.District, _CurrEmp.SSN, qdtpWeekStart.DateOnScreen, dtCallsMade) Then
                 DisplayStatus("Update complete.")
+                _saveCompleted = True
             Else
                 DisplayStatus("Update failed.")
             End If
@@ -951,6 +953,16 @@ Partial Public Class frmSTT010
 
     End Sub
 
+
+    Private _saveCompleted As Boolean
+
+    ''' <summary>
+    ''' Save and Close: saves as Save does and closes the form once the week was saved.
+    ''' </summary>
+    Private Sub tsbSaveClose_Click(sender As Object, e As EventArgs) Handles tsbSaveClose.Click, tsmSaveClose.Click
+        tsbSaveReportPreset_Click(sender, e)
+        If _saveCompleted Then CloseForm(Me)
+    End Sub
 
     Private Sub CentralClickHandler(sender As Object, e As EventArgs) Handles tsmClose.Click, tsmPrintScreen.Click, tsbPrintScreen.Click, tsbDelete.Click, tsmDelete.Click
         If sender Is Nothing Then Exit Sub

@@ -1068,7 +1068,8 @@ Public Class frmSTT020
 
     End Sub
 
-    Private Sub tsbSave_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles tsbSave.Click
+    Private Sub tsbSave_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles tsbSave.Click, tsmSaveReportPreset.Click
+        _saveCompleted = False
         If booBtnProcessing = True Then Exit Sub
         ' No save happens when a child control fails validation.
         If Not ValidateChildren() Then Exit Sub
@@ -1083,12 +1084,31 @@ Public Class frmSTT020
             DisplayStatus("Some records could not be updated. Check the Update Status column.")
         Else
             DisplayStatus("Update complete.")
+            _saveCompleted = True
         End If
         Me.Cursor = Cursors.Default
 
         booBtnProcessing = False
    
         
+    End Sub
+
+    Private _saveCompleted As Boolean
+
+    ''' <summary>
+    ''' Save and Close: saves as Save does and closes the form once every changed row was updated.
+    ''' </summary>
+    Private Sub tsbSaveClose_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles tsbSaveClose.Click, tsmSaveClose.Click
+        tsbSave_Click(sender, e)
+        If _saveCompleted Then CloseForm(Me)
+    End Sub
+
+    Private Sub tsbPrintScreen_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles tsbPrintScreen.Click, tsmPrintScreen.Click
+        TELTANORFormPrinter.PrintForm(Me, True, True)
+    End Sub
+
+    Private Sub tsmClose_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles tsmClose.Click
+        CloseForm(Me)
     End Sub
 
 #End Region

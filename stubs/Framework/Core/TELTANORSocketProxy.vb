@@ -87,7 +87,8 @@ Namespace TELTANORSystem.TELTANORNetBase
                 mh.strNum = reply(4)
                 mh.strRec = reply(5)
                 mh.strNum_Recs = reply(5)
-                mh.strRec_Size = reply(6).Length.ToString("0000")
+                ' A reply may name its record size (8th field); otherwise the record is the whole data.
+                mh.strRec_Size = If(reply.Length > 7, reply(7), reply(6).Length.ToString("0000"))
                 _callback.SCK_CB_ProcessCommand(Me, mh, reply(6), CType(CInt(Val(mh.strStatus)), ServerRequestStatus))
             Next
         End Sub
