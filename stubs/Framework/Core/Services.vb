@@ -83,8 +83,9 @@ Namespace TELTANORSystem.TELTANORNetBase
             _message.Text = msg
         End Sub
 
-        ''' <summary>Shows the message in the first status strip of the form.</summary>
+        ''' <summary>Shows the message in the first status strip of the form (no form: nothing to show).</summary>
         Public Shared Sub setStatusMessage(ByVal theForm As Form, ByVal msg As String)
+            If theForm Is Nothing Then Return
             Dim strip = theForm.Controls.OfType(Of StatusStrip).FirstOrDefault
             If strip IsNot Nothing AndAlso strip.Items.Count > 0 Then strip.Items(0).Text = msg
         End Sub

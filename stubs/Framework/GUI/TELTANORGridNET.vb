@@ -41,6 +41,38 @@ Namespace TELTANORSystem.GUI.Controls
         Private _headerBold As Boolean
         Private _wordWrap As Boolean
 
+        ''' <summary>Rows removed by code from a grid bound to a DataView or DataTable leave that list too, as they do on .NET.</summary>
+        Protected Overrides Function CreateRowsInstance() As DataGridViewRowCollection
+            Return New BoundRowCollection(Me)
+        End Function
+
+        Private Class BoundRowCollection
+            Inherits DataGridViewRowCollection
+
+            Private ReadOnly _grid As DataGridView
+
+            Public Sub New(ByVal grid As DataGridView)
+                MyBase.New(grid)
+                _grid = grid
+            End Sub
+
+            Public Overrides Sub Remove(ByVal dataGridViewRow As DataGridViewRow)
+                RemoveAt(dataGridViewRow.Index)
+            End Sub
+
+            Public Overrides Sub RemoveAt(ByVal index As Integer)
+                Dim item = TryCast(Me(index).DataBoundItem, DataRowView)
+                If _grid.DataSource IsNot Nothing AndAlso item IsNot Nothing Then
+                    ' An edit open on the row would otherwise be written to the row that takes its place.
+                    _grid.EndEdit()
+                    If _grid.CurrentCell IsNot Nothing AndAlso _grid.CurrentCell.RowIndex = index Then _grid.CurrentCell = Nothing
+                    item.Delete()
+                Else
+                    MyBase.RemoveAt(index)
+                End If
+            End Sub
+        End Class
+
 #Region "Designer settings"
         Public Property ColumnType As GridColumnType = GridColumnType.None
 

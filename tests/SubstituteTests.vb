@@ -1,0 +1,182 @@
+' J5-J8: the substitute tasks STT010, STT011, STT012 and STT020, opened by a double-click in the task tree
+' (MaintLauncher) for the employee selected in the main form, against the server stand-in.
+Imports System.IO
+Imports System.Reflection
+
+Public Class SubstituteTests
+
+    Private Const ANNA As String = "111223333"    ' substitute with assignments in fiscal year 2026
+    Private Const BRIAN As String = "222334444"   ' substitute without assignments in 2026
+    Private Const DAVID As String = "444556666"   ' teacher, not a substitute
+
+    Private Shared Function Main() As BRIVOZA.frmMain
+        Return BRIVOZA.EntryPoint._mainForm
+    End Function
+
+    Private Shared Sub CallPrivate(ByVal target As Object, ByVal name As String, ByVal ParamArray args() As Object)
+        target.GetType.GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(target, args)
+    End Sub
+
+    ''' <summary>Searches the employee by SSN in the main form (Enter in the SSN box) and selects the result.</summary>
+    Private Shared Sub SelectEmployee(ByVal p As RunningProgram, ByVal ssn As String)
+        p.OnUI(Sub()
+                   Main.tabSearch.SelectedIndex = 0
+                   Main.mskSSN.Text = ssn
+                   CallPrivate(Main, "mskSSN_KeyDown", Main.mskSSN, New KeyEventArgs(Keys.Enter))
+               End Sub)
+        Threading.Thread.Sleep(500)
+        p.OnUI(Sub()
+                   Main.grdResults.CurrentCell = Main.grdResults(0, 0)
+                   Main.tsbSelect.PerformClick()
+               End Sub)
+        Assert.Equal(ssn, p.OnUI(Function() Main.SelectedEmployee.SSN))
+    End Sub
+
+    ''' <summary>Double-clicks the task's node in the tree; the screen (or message box) it opens is returned.</summary>
+    Private Shared Function OpenTask(ByVal p As RunningProgram, ByVal task As String) As Form
+        p.Start(Sub()
+                    Dim node = FindNode(Main.treeMain.Nodes, task)
+                    Main.treeMain.SelectedNode = node
+                    GetType(Control).GetMethod("OnDoubleClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Main.treeMain, {EventArgs.Empty})
+                End Sub)
+        Return p.NextModal()
+    End Function
+
+    Private Shared Function FindNode(ByVal nodes As TreeNodeCollection, ByVal task As String) As TreeNode
+        For Each n As TreeNode In nodes
+            If n.Text.StartsWith(task) Then Return n
+            Dim found = FindNode(n.Nodes, task)
+            If found IsNot Nothing Then Return found
+        Next
+        Return Nothing
+    End Function
+
+    Private Shared Function StatusText(ByVal f As Form) As String
+        Return String.Join("|", f.Controls.OfType(Of StatusStrip).SelectMany(Function(s) s.Items.Cast(Of ToolStripItem)).Select(Function(i) i.Text))
+    End Function
+
+    Private Shared Function Rows(ByVal dt As DataTable) As List(Of DataRow)
+        Return dt.Rows.Cast(Of DataRow).Where(Function(r) r.RowState <> DataRowState.Deleted).ToList
+    End Function
+
+    ' J5: STT010 finds the substitute's week: the assignments and an empty row for each free work day.
+    <Fact>
+    Public Sub STT010_FindsTheWeekOfTheSelectedSubstitute()
+        Dim p = RunningProgram.Instance()
+        SelectEmployee(p, ANNA)
+        Dim f = CType(OpenTask(p, "STT010"), BRIVOZA.frmSTT010)
+        Try
+            Assert.Equal("ANNA", p.OnUI(Function() f.qtxtFirst.Text))
+            Assert.Equal("412 ELM ST", p.OnUI(Function() f.qtxtAddress.Text))
+            Dim week = p.OnUI(Function()
+                                  f.qdtpWeekStart.Value = New Date(2025, 10, 6)
+                                  f.tsbFindData.PerformClick()
+                                  Return Rows(BRIVOZA.modGlobal.dtSubstituteAssignment).Select(Function(r) CDate(r("DateCol")).Day & " " & Trim(r("TeacherName").ToString)).OrderBy(Function(s) s).ToList
+                              End Function)
+            Assert.Equal({"10 ", "6 DAVIS, CARLA R", "7 EVANS, DAVID L", "8 ", "9 "}, week)
+        Finally
+            p.OnUI(Sub() f.Close())
+        End Try
+    End Sub
+
+    ' J7: STT012 lists the district's absence types; a row added and a row deleted are saved and read back.
+    <Fact>
+    Public Sub STT012_AddsAndDeletesAbsenceTypes_AndReadsTheListBack()
+        Dim p = RunningProgram.Instance()
+        Dim f = CType(OpenTask(p, "STT012"), BRIVOZA.frmSTT012)
+        Try
+            Dim codes = Function() Rows(CType(f.qgrdAbs.DataSource, DataTable)).Select(Function(r) Trim(r("STTCode").ToString) & "/" & Trim(r("Call-in Code").ToString)).OrderBy(Function(c) c).ToList
+            Assert.Equal({"LI/03", "LO/04", "PB/02", "SI/01"}, p.OnUI(codes))
+            p.OnUI(Sub()
+                       f.qgrdAbs.CurrentCell = f.qgrdAbs.Rows.Cast(Of DataGridViewRow).First(Function(r) Trim(r.Cells(0).Value.ToString) = "PB").Cells(0)
+                       f.tsbDelete.PerformClick()
+                       f.tsbAdd.PerformClick()
+                       Dim dt = CType(f.qgrdAbs.DataSource, DataTable)
+                       dt.Rows(dt.Rows.Count - 1).ItemArray = {"JD", "JURY DUTY", 110.0, "05"}
+                       f.tsbSaveReportPreset.PerformClick()
+                   End Sub)
+            Assert.Contains("Teacher Absence Type saved.", p.OnUI(Function() StatusText(f)))
+            Assert.Equal({"JD/05", "LI/03", "LO/04", "SI/01"}, p.OnUI(codes))
+            Assert.Contains("01|JD|JURY DUTY|110.00|05", File.ReadAllLines(Path.Combine(p.DataFolder, "stt_absencetypes.txt")))
+        Finally
+            p.OnUI(Sub() f.Close())
+        End Try
+    End Sub
+
+    ' J7 rules: a call-in code used twice, or a code without a description, is refused before anything is
+    ' sent; closing with unsaved changes asks first, and No closes without saving.
+    <Fact>
+    Public Sub STT012_RefusesDuplicateCallInCodesAndCodesWithoutDescription()
+        Dim p = RunningProgram.Instance()
+        Dim f = CType(OpenTask(p, "STT012"), BRIVOZA.frmSTT012)
+        Dim before = File.ReadAllText(Path.Combine(p.DataFolder, "stt_absencetypes.txt"))
+        Dim save = Function(values As Object())
+                       Return p.OnUI(Function()
+                                         Dim last = f.qgrdAbs.Rows.Count - 1
+                                         If Trim(CStr(f.qgrdAbs(0, last).Value & "")) <> "XX" Then
+                                             f.tsbAdd.PerformClick()
+                                             last += 1
+                                         End If
+                                         For c = 0 To 3
+                                             f.qgrdAbs(c, last).Value = values(c)
+                                         Next
+                                         f.tsbSaveReportPreset.PerformClick()
+                                         Return StatusText(f)
+                                     End Function)
+                   End Function
+        Assert.Contains("Duplicate STT Call in Codes are not allowed.", save({"XX", "EXTRA", 100.0, "01"}))
+        Assert.Contains("STT Description is required.", save({"XX", "", 100.0, "09"}))
+        p.Start(Sub() f.Close())
+        Dim ask = p.NextModal()
+        Assert.Contains("unsaved changes", RunningProgram.MessageText(ask))
+        p.Answer(ask, DialogResult.No)
+        Assert.Equal(before, File.ReadAllText(Path.Combine(p.DataFolder, "stt_absencetypes.txt")))
+    End Sub
+
+    ' J8: STT020 finds a batch's import records; a corrected row is saved (Save and Close) and read back.
+    <Fact>
+    Public Sub STT020_FindsABatch_SavesACorrectedRecord_AndReadsItBack()
+        Dim p = RunningProgram.Instance()
+        Dim f = CType(OpenTask(p, "STT020"), BRIVOZA.frmSTT020)
+        Dim find = Function(frm As BRIVOZA.frmSTT020)
+                       frm.qtxtYear.Text = "26"
+                       frm.qtxtBatchNumber.Text = "1"
+                       frm.tsbFindData.PerformClick()
+                       Return Rows(frm.qgrdWeek.DataSource).Select(Function(r) r("RecordSeqNumber").ToString & " " & r("Sub Name").ToString & " " & r("Job Status").ToString).ToList
+                   End Function
+        Assert.Equal({"0001 BAKER, ANNA M O", "0002 CARTER, BRIAN J O"}, p.OnUI(Function() find(f)))
+        p.OnUI(Sub()
+                   f.qgrdWeek("colJobStatus", 1).Value = "C"
+                   f.tsbSaveClose.PerformClick()
+               End Sub)
+        Assert.False(p.OnUI(Function() f.Visible))
+        Dim g = CType(OpenTask(p, "STT020"), BRIVOZA.frmSTT020)
+        Try
+            Assert.Equal({"0001 BAKER, ANNA M O", "0002 CARTER, BRIAN J C"}, p.OnUI(Function() find(g)))
+        Finally
+            p.OnUI(Sub() g.Close())
+        End Try
+    End Sub
+
+    ' J8 rule: a row the server refuses (its key no longer names a stored record) keeps the form open and shows why.
+    <Fact>
+    Public Sub STT020_ShowsTheServersReasonForARefusedRow()
+        Dim p = RunningProgram.Instance()
+        Dim f = CType(OpenTask(p, "STT020"), BRIVOZA.frmSTT020)
+        Try
+            Dim result = p.OnUI(Function()
+                                    f.qtxtYear.Text = "2026"
+                                    f.tsbFindData.PerformClick()
+                                    f.qgrdWeek("colRecSeqNum", 0).Value = "0099"
+                                    f.tsbSaveClose.PerformClick()
+                                    Return StatusText(f) & " / " & f.qgrdWeek("colUpdateStatus", 0).Value.ToString
+                                End Function)
+            Assert.Contains("Some records could not be updated. Check the Update Status column.", result)
+            Assert.EndsWith("IMPORT RECORD NOT FOUND", result)
+            Assert.True(p.OnUI(Function() f.Visible))
+        Finally
+            p.OnUI(Sub() f.Close())
+        End Try
+    End Sub
+
+End Class
