@@ -39,7 +39,12 @@ Public Class SubstituteTests
                     Main.treeMain.SelectedNode = node
                     GetType(Control).GetMethod("OnDoubleClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Main.treeMain, {EventArgs.Empty})
                 End Sub)
-        Return p.NextModal()
+        Dim w = p.NextModal()
+        ' The screen shows while its Load still waits for the server (DoEvents); steps start after it.
+        While p.OnUI(Function() New StackTrace().GetFrames().Any(Function(fr) fr.GetMethod().Name = "DoEvents"))
+            Threading.Thread.Sleep(100)
+        End While
+        Return w
     End Function
 
     Private Shared Function FindNode(ByVal nodes As TreeNodeCollection, ByVal task As String) As TreeNode
@@ -166,7 +171,7 @@ Public Class SubstituteTests
         Try
             Dim result = p.OnUI(Function()
                                     f.qtxtYear.Text = "2026"
-                                    f.tsbFindData.PerformClick()
+                                  f.tsbFindData.PerformClick()
                                     f.qgrdWeek("colRecSeqNum", 0).Value = "0099"
                                     f.tsbSaveClose.PerformClick()
                                     Return StatusText(f) & " / " & f.qgrdWeek("colUpdateStatus", 0).Value.ToString
@@ -174,6 +179,43 @@ Public Class SubstituteTests
             Assert.Contains("Some records could not be updated. Check the Update Status column.", result)
             Assert.EndsWith("IMPORT RECORD NOT FOUND", result)
             Assert.True(p.OnUI(Function() f.Visible))
+        Finally
+            p.OnUI(Sub() f.Close())
+        End Try
+    End Sub
+
+    ' J5/J6 rules: the launcher gives the code's messages for an employee who is not a substitute, and for a
+    ' substitute without assignment history in the user's year (no screen opens).
+    <Fact>
+    Public Sub STT010_STT011_RefuseANonSubstituteAndASubstituteWithoutHistory()
+        Dim p = RunningProgram.Instance()
+        SelectEmployee(p, DAVID)
+        Dim box = OpenTask(p, "STT010")
+        Assert.Equal("Selected Employee is not a Substitute Teacher", RunningProgram.MessageText(box))
+        p.Answer(box)
+        SelectEmployee(p, BRIAN)
+        p.OnUI(Sub()
+                   Main.treeMain.SelectedNode = FindNode(Main.treeMain.Nodes, "STT011")
+                   GetType(Control).GetMethod("OnDoubleClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Main.treeMain, {EventArgs.Empty})
+               End Sub)
+        Assert.Contains("No assignment history records for this substitute in fiscal year 2026", p.OnUI(Function() StatusText(Main)))
+    End Sub
+
+    ' J6: STT011 shows the substitute's totals and the year's history; another year is searched from the form.
+    <Fact>
+    Public Sub STT011_ShowsHistoryAndTotals_AndSearchesAnotherYear()
+        Dim p = RunningProgram.Instance()
+        SelectEmployee(p, ANNA)
+        Dim f = CType(OpenTask(p, "STT011"), BRIVOZA.frmSTT011)
+        Try
+            Dim history = Function() Rows(CType(f.qgrdAssnHistory.DataSource, DataTable)).Select(Function(r) CDate(r(0)).ToString("MMdd") & " " & Trim(r(2).ToString)).ToList
+            Assert.Equal({"0915 BECKER, GAIL", "1006 DAVIS, CARLA R", "1007 EVANS, DAVID L"}, p.OnUI(history))
+            Assert.Equal({"13.5", "3.0", "1.0"}, p.OnUI(Function() {f.qtxtTotalDays.Text, f.qtxtCurrentPer.Text, f.qtxtCurrentDaysLT.Text}))
+            p.OnUI(Sub()
+                       f.qtxtYear.Text = "25"
+                       f.tsbFindData.PerformClick()
+                   End Sub)
+            Assert.Empty(p.OnUI(history))
         Finally
             p.OnUI(Sub() f.Close())
         End Try

@@ -46,6 +46,20 @@ Namespace TELTANORSystem.GUI.Controls
             Return New BoundRowCollection(Me)
         End Function
 
+        ''' <summary>The top-left cell shown (Mono leaves DataGridView.FirstDisplayedCell unset until code sets it).</summary>
+        Public Shadows Property FirstDisplayedCell As DataGridViewCell
+            Get
+                If MyBase.FirstDisplayedCell IsNot Nothing Then Return MyBase.FirstDisplayedCell
+                Dim row = Rows.Cast(Of DataGridViewRow).FirstOrDefault(Function(r) r.Visible)
+                Dim col = Columns.Cast(Of DataGridViewColumn).Where(Function(c) c.Visible).OrderBy(Function(c) c.DisplayIndex).FirstOrDefault
+                If row Is Nothing OrElse col Is Nothing Then Return Nothing
+                Return Me(col.Index, row.Index)
+            End Get
+            Set(value As DataGridViewCell)
+                MyBase.FirstDisplayedCell = value
+            End Set
+        End Property
+
         Private Class BoundRowCollection
             Inherits DataGridViewRowCollection
 
