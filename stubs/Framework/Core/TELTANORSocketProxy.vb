@@ -90,7 +90,12 @@ Namespace TELTANORSystem.TELTANORNetBase
                 mh.strNum = reply(4)
                 mh.strRec = reply(5)
                 mh.strNum_Recs = reply(5)
-                If reply(6).Length > 0 Then recSize = reply(6).Length.ToString("0000")
+                ' A reply may name its record size (8th field); otherwise the record is the whole data.
+                If reply.Length > 7 Then
+                    recSize = reply(7)
+                ElseIf reply(6).Length > 0 Then
+                    recSize = reply(6).Length.ToString("0000")
+                End If
                 mh.strRec_Size = recSize
                 _callback.SCK_CB_ProcessCommand(Me, mh, reply(6), CType(CInt(Val(mh.strStatus)), ServerRequestStatus))
             Next
