@@ -81,6 +81,7 @@ Public Class RunningProgram
     ''' <summary>Waits until the step begun with Start has run to its end (a window it opened may close before
     ''' the step ends), unless the step still waits on a modal window that is open.</summary>
     Private Sub WaitForStartedStep()
+        If Not BRIVOZA.EntryPoint._mainForm.InvokeRequired Then Return
         Dim until = Now.AddSeconds(20)
         While _started IsNot Nothing AndAlso Not _started.IsCompleted AndAlso Now < until
             If CBool(BRIVOZA.EntryPoint._mainForm.Invoke(Function() Application.OpenForms.Cast(Of Form).Any(Function(w) w.Visible AndAlso w.Modal))) Then Return
