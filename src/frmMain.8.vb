@@ -249,7 +249,8 @@ Partial Public Class frmMain
                         RecRec("WorkDay") = IIf(Mid(rec, 11, 1) = "W", True, False)
                         dtWorkDay.Rows.Add(RecRec)
                         ' A day whose characters 9-10 are "00" still gets an empty assignment row
-                        ' with P "00", so that day appears in the date-sorted view.
+                        ' with P "00", so that day appears in the date-sorted view. Its Day is the
+                        ' four-space blank of the Day list, as the save writes it into the record.
                         If Mid(rec, 9, 2) = "00" Then
                             RecRec = dtSubstituteAssignment.NewRow
                             RecRec("DateCol") = getDateFromCCYYMMDDString(Mid(rec, 1, 8))
@@ -258,7 +259,7 @@ Partial Public Class frmMain
                             RecRec("SubjGrd") = ""
                             RecRec("Pseudo") = ""
                             RecRec("TY") = ""
-                            RecRec("Day") = "   "
+                            RecRec("Day") = "    "
                             RecRec("P") = "00"
                             RecRec("Seq") = ""
                             dtSubstituteAssignment.Rows.Add(RecRec)

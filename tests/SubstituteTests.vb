@@ -8,6 +8,7 @@ Public Class SubstituteTests
     Private Const ANNA As String = "111223333"    ' substitute with assignments in fiscal year 2026
     Private Const BRIAN As String = "222334444"   ' substitute without assignments in 2026
     Private Const DAVID As String = "444556666"   ' teacher, not a substitute
+    Private Const GAIL As String = "777889999"    ' substitute whose weeks of 2025-10-20 (saved) and 2025-10-27 (checks) STT010 tests use
 
     Private Shared Function Main() As BRIVOZA.frmMain
         Return BRIVOZA.EntryPoint._mainForm
@@ -39,8 +40,11 @@ Public Class SubstituteTests
                     Main.treeMain.SelectedNode = node
                     GetType(Control).GetMethod("OnDoubleClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Main.treeMain, {EventArgs.Empty})
                 End Sub)
-        Dim w = p.NextModal()
-        ' The screen shows while its Load still waits for the server (DoEvents); steps start after it.
+        Return Settled(p, p.NextModal())
+    End Function
+
+    ''' <summary>A window shows while its Load may still wait for the server (DoEvents); steps start after it.</summary>
+    Private Shared Function Settled(ByVal p As RunningProgram, ByVal w As Form) As Form
         While p.OnUI(Function() New StackTrace().GetFrames().Any(Function(fr) fr.GetMethod().Name = "DoEvents"))
             Threading.Thread.Sleep(100)
         End While
@@ -64,6 +68,31 @@ Public Class SubstituteTests
         Return dt.Rows.Cast(Of DataRow).Where(Function(r) r.RowState <> DataRowState.Deleted).ToList
     End Function
 
+    ''' <summary>Enters a week-start date in STT010 and searches (Search button); the week's rows as "day teacher".</summary>
+    Private Shared Function FindWeek(ByVal f As BRIVOZA.frmSTT010, ByVal monday As Date) As List(Of String)
+        f.qdtpWeekStart.Value = monday
+        f.tsbFindData.PerformClick()
+        Return Rows(BRIVOZA.modGlobal.dtSubstituteAssignment).Select(Function(r) CDate(r("DateCol")).Day & " " & Trim(r("TeacherName").ToString)).OrderBy(Function(s) s).ToList
+    End Function
+
+    ''' <summary>The STT010 grid row of a day of the week shown.</summary>
+    Private Shared Function DayRow(ByVal f As BRIVOZA.frmSTT010, ByVal day As Integer) As Integer
+        Return f.qgrdWeek.Rows.Cast(Of DataGridViewRow).First(Function(r) CDate(r.Cells("DateCol").Value).Day = day).Index
+    End Function
+
+    ''' <summary>Enters values in a day's row as an ended edit does (Nothing leaves a cell as it is): Sch, TeacherName,
+    ''' SubjGrd, Pseudo, TY, Day, P.</summary>
+    Private Shared Sub EnterRow(ByVal f As BRIVOZA.frmSTT010, ByVal day As Integer, ByVal values As String())
+        Dim r = DayRow(f, day)
+        Dim cols = {"Sch", "TeacherName", "SubjGrd", "Pseudo", "TY", "Day", "P"}
+        f.qgrdWeek.CancelEdit()
+        Dim row = CType(f.qgrdWeek.Rows(r).DataBoundItem, DataRowView)
+        For c = 0 To cols.Length - 1
+            If values(c) IsNot Nothing Then row(cols(c)) = values(c)
+        Next
+        row.EndEdit()
+    End Sub
+
     ' J5: STT010 finds the substitute's week: the assignments and an empty row for each free work day.
     <Fact>
     Public Sub STT010_FindsTheWeekOfTheSelectedSubstitute()
@@ -73,12 +102,81 @@ Public Class SubstituteTests
         Try
             Assert.Equal("ANNA", p.OnUI(Function() f.qtxtFirst.Text))
             Assert.Equal("412 ELM ST", p.OnUI(Function() f.qtxtAddress.Text))
-            Dim week = p.OnUI(Function()
-                                  f.qdtpWeekStart.Value = New Date(2025, 10, 6)
-                                  f.tsbFindData.PerformClick()
-                                  Return Rows(BRIVOZA.modGlobal.dtSubstituteAssignment).Select(Function(r) CDate(r("DateCol")).Day & " " & Trim(r("TeacherName").ToString)).OrderBy(Function(s) s).ToList
-                              End Function)
-            Assert.Equal({"10 ", "6 DAVIS, CARLA R", "7 EVANS, DAVID L", "8 ", "9 "}, week)
+            Assert.Equal({"10 ", "6 DAVIS, CARLA R", "7 EVANS, DAVID L", "8 ", "9 "}, p.OnUI(Function() FindWeek(f, New Date(2025, 10, 6))))
+        Finally
+            p.OnUI(Sub() f.Close())
+        End Try
+    End Sub
+
+    ' J5: STT010 saves the week with Save and Close (02/02/01 then 02/02/02): a row loaded from the server (its
+    ' teacher checked by name, 10/03), a deleted row, a VACANCY row and a row whose teacher was chosen in the
+    ' employee lookup (search by name, Return); reopened, the week reads back as saved.
+    <Fact>
+    Public Sub STT010_SavesTheWeek_AndReadsItBack()
+        Dim p = RunningProgram.Instance()
+        SelectEmployee(p, GAIL)
+        Dim f = CType(OpenTask(p, "STT010"), BRIVOZA.frmSTT010)
+        Assert.Equal({"20 EVANS, DAVID L", "21 DAVIS, CARLA R", "22 ", "23 ", "24 "}, p.OnUI(Function() FindWeek(f, New Date(2025, 10, 20))))
+        p.Start(Sub()
+                    f.qgrdWeek.CurrentCell = f.qgrdWeek(2, DayRow(f, 23))
+                    GetType(DataGridView).GetMethod("OnCellClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f.qgrdWeek, {New DataGridViewCellEventArgs(2, DayRow(f, 23))})
+                End Sub)
+        Dim lookup = CType(Settled(p, p.NextModal()), BRIVOZA.frmEmployeeLookup)
+        p.OnUI(Sub()
+                   lookup.tabSearch.SelectedIndex = 2
+                   lookup.txtName.Text = "DAVIS"
+                   CallPrivate(lookup, "txtName_KeyDown", lookup.txtName, New KeyEventArgs(Keys.Enter))
+                   lookup.tlStrpBttnReturn.PerformClick()
+               End Sub)
+        While p.OnUI(Function() lookup.Visible)
+            Threading.Thread.Sleep(50)
+        End While
+        Assert.Equal("DAVIS, CARLA RUTH", p.OnUI(Function() f.qgrdWeek("TeacherName", DayRow(f, 23)).Value.ToString))
+        p.OnUI(Sub()
+                   f.qgrdWeek.ClearSelection()
+                   f.qgrdWeek.Rows(DayRow(f, 21)).Selected = True
+                   f.tsbDelete.PerformClick()
+                   EnterRow(f, 22, {"0301", "VACANCY", "ENG9", "P10001", "SI", Nothing, "02"})
+                   EnterRow(f, 23, {"0101", Nothing, "GR4", "P10002", "LI", "0010", Nothing})
+                   f.tsbSaveClose.PerformClick()
+               End Sub)
+        Assert.False(p.OnUI(Function() f.Visible), p.OnUI(Function() StatusText(f)))
+        Dim saved = File.ReadAllLines(Path.Combine(p.DataFolder, "stt_assignments.txt")).Where(Function(l) l.StartsWith("01|" & GAIL & "|202510")).ToList
+        Assert.Equal({"01|777889999|20251020|01|0201|444556666|EVANS, DAVID L|MATH7|P10002|SI|    |03|0012500",
+                      "01|777889999|20251022|01|0301||VACANCY|ENG9|P10001|SI|    |02|0012500",
+                      "01|777889999|20251023|01|0101|333445555|DAVIS, CARLA RUTH|GR4|P10002|LI|0010|00|0015000"}, saved)
+        Dim g = CType(OpenTask(p, "STT010"), BRIVOZA.frmSTT010)
+        Try
+            Assert.Equal({"20 EVANS, DAVID L", "21 ", "22 VACANCY", "23 DAVIS, CARLA RUTH", "24 "}, p.OnUI(Function() FindWeek(g, New Date(2025, 10, 20))))
+        Finally
+            p.OnUI(Sub() g.Close())
+        End Try
+    End Sub
+
+    ' J5 rules: Save stops at the first bad row with the check's message and sends nothing: a sub ID not in
+    ' PER-PAY (10/02) or not a substitute that year (04/01), a teacher name not found (10/03), a middle school
+    ' without periods (type from the locations), a pseudo code the finance server does not know (GLD 07/02).
+    <Fact>
+    Public Sub STT010_SaveChecksSubIDTeacherNameSchoolAndPseudoCode()
+        Dim p = RunningProgram.Instance()
+        SelectEmployee(p, GAIL)
+        Dim f = CType(OpenTask(p, "STT010"), BRIVOZA.frmSTT010)
+        Dim before = File.ReadAllText(Path.Combine(p.DataFolder, "stt_assignments.txt"))
+        Dim save = Function(values As String())
+                       Return p.OnUI(Function()
+                                         EnterRow(f, 27, values)
+                                         f.tsbSaveReportPreset.PerformClick()
+                                         Return StatusText(f)
+                                     End Function)
+                   End Function
+        Try
+            p.OnUI(Function() FindWeek(f, New Date(2025, 10, 27)))
+            Assert.Contains("Substitute ID not found in PER-PAY", save({"0101", "999999999", "GR1", "P10001", "SI", "0010", Nothing}))
+            Assert.Contains("No STT records found for this Sub ID", save({Nothing, DAVID, Nothing, Nothing, Nothing, Nothing, Nothing}))
+            Assert.Contains("The entered teacher was not found.", save({Nothing, "NOBODY", Nothing, Nothing, Nothing, Nothing, Nothing}))
+            Assert.Contains("Periods are required for middle and high schools.", save({"0201", BRIAN, Nothing, Nothing, Nothing, Nothing, Nothing}))
+            Assert.Contains("Invalid Pseudo value.", save({"0101", Nothing, Nothing, "P00000", Nothing, Nothing, Nothing}))
+            Assert.Equal(before, File.ReadAllText(Path.Combine(p.DataFolder, "stt_assignments.txt")))
         Finally
             p.OnUI(Sub() f.Close())
         End Try
@@ -201,9 +299,10 @@ Public Class SubstituteTests
         Assert.Contains("No assignment history records for this substitute in fiscal year 2026", p.OnUI(Function() StatusText(Main)))
     End Sub
 
-    ' J6: STT011 shows the substitute's totals and the year's history; another year is searched from the form.
+    ' J6: STT011 shows the substitute's totals and the year's history, outputs the grid (CSV) and prints the
+    ' screen; another year is searched from the form.
     <Fact>
-    Public Sub STT011_ShowsHistoryAndTotals_AndSearchesAnotherYear()
+    Public Sub STT011_ShowsHistoryAndTotals_OutputsAndPrints_AndSearchesAnotherYear()
         Dim p = RunningProgram.Instance()
         SelectEmployee(p, ANNA)
         Dim f = CType(OpenTask(p, "STT011"), BRIVOZA.frmSTT011)
@@ -211,6 +310,17 @@ Public Class SubstituteTests
             Dim history = Function() Rows(CType(f.qgrdAssnHistory.DataSource, DataTable)).Select(Function(r) CDate(r(0)).ToString("MMdd") & " " & Trim(r(2).ToString)).ToList
             Assert.Equal({"0915 BECKER, GAIL", "1006 DAVIS, CARLA R", "1007 EVANS, DAVID L"}, p.OnUI(history))
             Assert.Equal({"13.5", "3.0", "1.0"}, p.OnUI(Function() {f.qtxtTotalDays.Text, f.qtxtCurrentPer.Text, f.qtxtCurrentDaysLT.Text}))
+            Dim since = Now.AddSeconds(-1)
+            p.OnUI(Sub()
+                       f.tsbGridoutput.PerformClick()
+                       f.tsbPrintScreen.PerformClick()
+                   End Sub)
+            Dim csv = New DirectoryInfo(Path.GetTempPath).GetFiles("qgrdAssnHistory_*.csv").Where(Function(fi) fi.LastWriteTime >= since).Single
+            Dim lines = File.ReadAllLines(csv.FullName)
+            Assert.Equal(4, lines.Length)
+            Assert.StartsWith("Date,SCH,Teacher Name,", lines(0))
+            Assert.Contains("BECKER, GAIL", lines(1))
+            Assert.Contains("Printed to ", p.OnUI(Function() StatusText(f)))
             p.OnUI(Sub()
                        f.qtxtYear.Text = "25"
                        f.tsbFindData.PerformClick()

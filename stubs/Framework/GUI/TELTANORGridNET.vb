@@ -262,6 +262,13 @@ Namespace TELTANORSystem.GUI.Controls
             MyBase.OnCellMouseDown(e)
         End Sub
 
+        ''' <summary>A current cell whose row left the bound list (list cleared and filled again) has no column any
+        ''' more; Mono then fails leaving it when another cell is made current. .NET has no such cell to leave.</summary>
+        Protected Overrides Sub OnCellLeave(e As DataGridViewCellEventArgs)
+            If e.ColumnIndex < 0 OrElse e.RowIndex < 0 OrElse e.RowIndex >= Rows.Count Then Return
+            MyBase.OnCellLeave(e)
+        End Sub
+
         Private _inCellValidating As Boolean
 
         ''' <summary>A CellValidating handler may call EndEdit: Mono then raises CellValidating again for the same
