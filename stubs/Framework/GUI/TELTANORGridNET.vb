@@ -294,7 +294,13 @@ Namespace TELTANORSystem.GUI.Controls
             Return Rows.Add(values)
         End Function
 
+        ''' <summary>Removes the row (its record from the bound table when there is one, as Mono's RemoveAt leaves it there).</summary>
         Public Sub RemoveRow(row As Integer)
+            Dim drv As DataRowView = TryCast(Rows(row).DataBoundItem, DataRowView)
+            If drv IsNot Nothing Then
+                drv.Row.Table.Rows.Remove(drv.Row)
+                Return
+            End If
             Rows.RemoveAt(row)
         End Sub
 
