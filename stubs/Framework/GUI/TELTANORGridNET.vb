@@ -225,6 +225,22 @@ Namespace TELTANORSystem.GUI.Controls
             Return ColIndex
         End Function
 
+        ''' <summary>
+        ''' The first cell shown. Mono's DataGridView fills this only when it paints; like the Windows grid,
+        ''' a visible grid with rows gives the first visible cell of its first displayed row at once.
+        ''' </summary>
+        Public Shadows Property FirstDisplayedCell As DataGridViewCell
+            Get
+                If MyBase.FirstDisplayedCell IsNot Nothing OrElse Not Visible OrElse Rows.Count = 0 Then Return MyBase.FirstDisplayedCell
+                Dim col As DataGridViewColumn = Columns.Cast(Of DataGridViewColumn).Where(Function(c) c.Visible).OrderBy(Function(c) c.DisplayIndex).FirstOrDefault
+                If col Is Nothing Then Return Nothing
+                Return Me(col.Index, Math.Max(FirstDisplayedScrollingRowIndex, 0))
+            End Get
+            Set(value As DataGridViewCell)
+                MyBase.FirstDisplayedCell = value
+            End Set
+        End Property
+
         ''' <summary>Makes <paramref name="row"/> current, keeping the current column when it is visible.</summary>
         Public Sub GoToRow(row As Integer)
             If row < 0 OrElse row >= Rows.Count OrElse Not Rows(row).Visible Then Return
