@@ -50,7 +50,7 @@ Namespace TELTANORSystem.TELTANORNetBase
             TELTANORClass.UserSite = rec(5)
             TELTANORClass.ServerDataTypeOfSession = rec(6)
             TELTANORGlobal.ApplicationServerDataType = rec(6)
-            IO.Directory.CreateDirectory(IO.Path.Combine(TELTANORGlobal.TELTANORPathDataQCCUser, "Data"))
+            IO.Directory.CreateDirectory(TELTANORGlobal.TELTANORPathDataQCCUser)
         End Sub
 
         Friend Shared Sub CloseConnection()
