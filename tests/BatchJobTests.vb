@@ -14,15 +14,9 @@ Public Class BatchJobTests
     ''' <summary>Double-clicks the task's node in the main form's tree; the form it opens, if any.</summary>
     Private Shared Function OpenTask(Of T As Form)(ByVal p As RunningProgram, ByVal task As String) As T
         Return p.OnUI(Function()
-                          Dim tree = BRIVOZA.EntryPoint._mainForm.treeMain
-                          tree.SelectedNode = AllNodes(tree.Nodes).First(Function(n) n.Text.StartsWith(task & " "))
-                          GetType(Control).GetMethod("OnDoubleClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(tree, New Object() {EventArgs.Empty})
+                          RunningProgram.DoubleClickTask(task)
                           Return Application.OpenForms.OfType(Of T).LastOrDefault
                       End Function)
-    End Function
-
-    Private Shared Function AllNodes(ByVal c As TreeNodeCollection) As IEnumerable(Of TreeNode)
-        Return c.Cast(Of TreeNode).SelectMany(Function(n) {n}.Concat(AllNodes(n.Nodes)))
     End Function
 
     Private Shared Function Status(ByVal f As Form) As String

@@ -11,16 +11,8 @@ Public Class ReportTests
 
     ''' <summary>Double-clicks the task's node in the main form's tree; the report screen opens modal.</summary>
     Private Function OpenFromTree(ByVal task As String) As frmSTT110
-        p.Start(Sub()
-                    Dim tree = EntryPoint._mainForm.treeMain
-                    tree.SelectedNode = AllNodes(tree.Nodes).First(Function(n) n.Text.StartsWith(task & " "))
-                    GetType(Control).GetMethod("OnDoubleClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(tree, New Object() {EventArgs.Empty})
-                End Sub)
+        p.Start(Sub() RunningProgram.DoubleClickTask(task))
         Return CType(p.NextModal(), frmSTT110)
-    End Function
-
-    Private Shared Function AllNodes(ByVal c As TreeNodeCollection) As IEnumerable(Of TreeNode)
-        Return c.Cast(Of TreeNode).SelectMany(Function(n) {n}.Concat(AllNodes(n.Nodes)))
     End Function
 
     ''' <summary>Sets the inputs and presses Submit: the status line and the job row recorded under its number.</summary>

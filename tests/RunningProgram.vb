@@ -113,4 +113,15 @@ Public Class RunningProgram
         OnUI(Sub() window.DialogResult = result)
     End Sub
 
+    ''' <summary>Double-clicks the task's node in the main form's tree, as the user opens a task (run it on the UI thread).</summary>
+    Public Shared Sub DoubleClickTask(ByVal task As String)
+        Dim tree = BRIVOZA.EntryPoint._mainForm.treeMain
+        tree.SelectedNode = AllNodes(tree.Nodes).First(Function(n) n.Text.StartsWith(task & " "))
+        GetType(Control).GetMethod("OnDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(tree, New Object() {EventArgs.Empty})
+    End Sub
+
+    Private Shared Function AllNodes(ByVal c As TreeNodeCollection) As IEnumerable(Of TreeNode)
+        Return c.Cast(Of TreeNode).SelectMany(Function(n) {n}.Concat(AllNodes(n.Nodes)))
+    End Function
+
 End Class

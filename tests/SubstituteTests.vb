@@ -35,11 +35,7 @@ Public Class SubstituteTests
 
     ''' <summary>Double-clicks the task's node in the tree; the screen (or message box) it opens is returned.</summary>
     Private Shared Function OpenTask(ByVal p As RunningProgram, ByVal task As String) As Form
-        p.Start(Sub()
-                    Dim node = FindNode(Main.treeMain.Nodes, task)
-                    Main.treeMain.SelectedNode = node
-                    GetType(Control).GetMethod("OnDoubleClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Main.treeMain, {EventArgs.Empty})
-                End Sub)
+        p.Start(Sub() RunningProgram.DoubleClickTask(task))
         Return Settled(p, p.NextModal())
     End Function
 
@@ -49,15 +45,6 @@ Public Class SubstituteTests
             Threading.Thread.Sleep(100)
         End While
         Return w
-    End Function
-
-    Private Shared Function FindNode(ByVal nodes As TreeNodeCollection, ByVal task As String) As TreeNode
-        For Each n As TreeNode In nodes
-            If n.Text.StartsWith(task) Then Return n
-            Dim found = FindNode(n.Nodes, task)
-            If found IsNot Nothing Then Return found
-        Next
-        Return Nothing
     End Function
 
     Private Shared Function StatusText(ByVal f As Form) As String
@@ -292,10 +279,7 @@ Public Class SubstituteTests
         Assert.Equal("Selected Employee is not a Substitute Teacher", RunningProgram.MessageText(box))
         p.Answer(box)
         SelectEmployee(p, BRIAN)
-        p.OnUI(Sub()
-                   Main.treeMain.SelectedNode = FindNode(Main.treeMain.Nodes, "STT011")
-                   GetType(Control).GetMethod("OnDoubleClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Main.treeMain, {EventArgs.Empty})
-               End Sub)
+        p.OnUI(Sub() RunningProgram.DoubleClickTask("STT011"))
         Assert.Contains("No assignment history records for this substitute in fiscal year 2026", p.OnUI(Function() StatusText(Main)))
     End Sub
 
