@@ -142,7 +142,7 @@ End Class
 
     Private Shared _BFormatter As New System.Runtime.Serialization.Formatters.Binary.BinaryFormatter
     Private Shared _SerializationFolder As String = TELTANORGlobal.TELTANORPathDataQCCUser & "\Data\"
-    Private Shared ReadOnly _SaveName As String = "RecentlyViewedEmployeesManagerHRSTT"
+    Private Shared ReadOnly _SaveName As String = "RecentlyViewedEmployeesManager"
 
     <NonSerialized()> Private _RecentlyViewedEmployees As New Stack(Of Employee)
     <NonSerialized()> Private _SubQueueSize As Integer

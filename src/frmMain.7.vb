@@ -58,6 +58,7 @@ Partial Public Class frmMain
     Private Sub LoadMe()
 
         LoadDistrictDropdown()
+        EmployeeList = Employee.GetEmployeeList(_MySocketProxy, TELTANORClass.UserDiNo, TELTANORClass.UserName)
         ' The manager is loaded from the server only once per form instance.
         If _myRecentlyViewedEmployeesMgr Is Nothing Then
             LoadRecentlyViewedEmployeesManager()
@@ -237,9 +238,8 @@ Partial Public Class frmMain
 
 
         Dim bytes() As Byte
-        ' Encoding.Default is the machine's ANSI code page, so the string becomes the same bytes
-        ' only under the mapping it was saved with.
-        bytes = System.Text.Encoding.Default.GetBytes(Mysaved)
+        ' Each character goes back to the byte ByteArrayToString made it from (Chr on save, Asc here).
+        bytes = Array.ConvertAll(Mysaved.ToCharArray, Function(c) CByte(Asc(c)))
         Try
 
             fs.Write(bytes, 0, bytes.Length)

@@ -50,7 +50,7 @@ Namespace TELTANORSystem.TELTANORNetBase
             TELTANORClass.UserSite = rec(5)
             TELTANORClass.ServerDataTypeOfSession = rec(6)
             TELTANORGlobal.ApplicationServerDataType = rec(6)
-            IO.Directory.CreateDirectory(TELTANORGlobal.TELTANORPathDataQCCUser)
+            IO.Directory.CreateDirectory(IO.Path.Combine(TELTANORGlobal.TELTANORPathDataQCCUser, "Data"))
         End Sub
 
         Friend Shared Sub CloseConnection()

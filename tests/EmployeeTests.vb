@@ -1,0 +1,222 @@
+' J1-J4: employees on the main form - search by SSN / ext ref / name (HRELSX 02/01), select and step with
+' masking, "Selected Employee/List" (recently viewed, employee lists 03/01 and 03/05, clear, copy to grid), and
+' the recently viewed list kept across runs (QHRE/PROSET 08/02 save, 08/01 load) - plus the search-spec and
+' record-parsing rules they rest on.
+Imports System.IO
+Imports System.Reflection
+Imports TELTANORSystem.TELTANORNetBase
+Imports BRIVOZA
+
+Public Class EmployeeTests
+
+    Private Shared ReadOnly Property Main As frmMain
+        Get
+            Return EntryPoint._mainForm
+        End Get
+    End Property
+
+    ''' <summary>Raises a key press or click on a control as the user's keyboard or mouse does.</summary>
+    Private Shared Sub Raise(ByVal c As Control, ByVal method As String, ByVal e As EventArgs)
+        GetType(Control).GetMethod(method, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(c, New Object() {e})
+    End Sub
+
+    Private Shared Sub Call_(ByVal name As String)
+        GetType(frmMain).GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Instance, Nothing, Type.EmptyTypes, Nothing).Invoke(Main, Nothing)
+    End Sub
+
+    ''' <summary>Picks district, Include Terminated and tab, types the value and presses Enter (run on the UI thread).</summary>
+    Private Shared Sub TypeSearch(ByVal district As String, ByVal terminated As Boolean, ByVal tab As Integer, ByVal value As String)
+        Main.cboDistricts.SelectedItem = district
+        Main.chkTerminated.Checked = terminated
+        Main.tabSearch.SelectedIndex = tab
+        Dim box As Control = If(tab = 0, Main.mskSSN, If(tab = 1, CType(Main.txtExtRef, Control), Main.txtName))
+        box.Text = value
+        Raise(box, "OnKeyDown", New KeyEventArgs(Keys.Enter))
+    End Sub
+
+    ''' <summary>The results grid: raw SSN, the SSN/ext ref column as shown, the term date column.</summary>
+    Private Shared Function Rows() As String()
+        Return Main.grdResults.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(4).Tag) & " " & CStr(r.Cells(4).Value) & " " & CStr(r.Cells(11).Value)).ToArray
+    End Function
+
+    Private Shared Function Search(ByVal p As RunningProgram, ByVal district As String, ByVal terminated As Boolean, ByVal tab As Integer, ByVal value As String) As String()
+        Return p.OnUI(Function()
+                          TypeSearch(district, terminated, tab, value)
+                          Return Rows()
+                      End Function)
+    End Function
+
+    Private Shared Function RecentTags() As List(Of Object)
+        Dim cmb = Main.cmbRecentlyViewed1
+        Return Enumerable.Range(0, cmb.ListCount).Select(Function(i) cmb.ListItemTag(i)).ToList
+    End Function
+
+    ' J1
+    <Fact>
+    Public Sub Search_BySSNExtRefAndName_FollowsDistrictTerminatedFlagAndGETEMX()
+        Dim p = RunningProgram.Instance()
+        ' "Baker" sounds like BECKER too; active only; sorted by name; own district masked by GETEMX byte 11 ("5").
+        Assert.Equal({"111223333 000-00-3333 ", "777889999 000-00-9999 "}, Search(p, "01", False, 2, "Baker"))
+        ' "Last/, First" is the exact last name; Include Terminated brings the terminated one with her term date.
+        Assert.Equal({"555667777 000-00-7777 06302025"}, Search(p, "01", True, 2, "Baker/, E"))
+        Assert.Equal({"222334444 000-00-4444 "}, Search(p, "01", False, 0, "2223"))
+        ' Other district: GETEMX byte 12 ("L") shows the ext ref; the typed "203" is sent as "000203".
+        Assert.Equal({"345678912 000203 01312025"}, Search(p, "02", True, 1, "203"))
+        Assert.Equal("000203", p.OnUI(Function() Main.txtExtRef.Text))
+    End Sub
+
+    <Fact>
+    Public Sub Search_EmptyEntryMalformedNameOrNoMatch_GivesTheCodesMessages()
+        Dim p = RunningProgram.Instance()
+        Dim errors = p.OnUI(Function()
+                                TypeSearch("01", False, 2, "  ")
+                                Dim nameError = Main.ErrorProvider1.GetError(Main.txtName)
+                                TypeSearch("01", False, 1, "")
+                                Return {nameError, Main.ErrorProvider1.GetError(Main.txtExtRef)}
+                            End Function)
+        Assert.Equal({"Please type a name to search", "Please type an External reference number to search"}, errors)
+        ' A name with no last name (refused by the server) and a name nobody has end the same way.
+        For Each value In {", Anna", "Zzyzx"}
+            p.Start(Sub() TypeSearch("01", True, 2, value))
+            Dim box = p.NextModal()
+            Assert.Equal("No employees matching the specification were found", RunningProgram.MessageText(box))
+            p.Answer(box)
+        Next
+    End Sub
+
+    ' J2
+    <Fact>
+    Public Sub Select_ShowsPanelMaskedByGUIEMPID_AndStepsThroughResults()
+        Dim p = RunningProgram.Instance()
+        Search(p, "01", True, 2, "Baker")
+        Dim shown = p.OnUI(Function()
+                               Dim seen As New List(Of String)
+                               Dim note = Sub() seen.Add(Main.SelectedEmployee.SSN & " " & Main.lblSSNCaption.Text)
+                               Main.tsbLast.PerformClick() : note()
+                               Main.tsbPrevious.PerformClick() : note()
+                               Main.tsbFirst.PerformClick() : note()
+                               Main.tsbNext.PerformClick() : note()
+                               Main.grdResults.CurrentCell = Main.grdResults(0, 2)
+                               Main.tsbSelect.PerformClick() : note()
+                               Return seen
+                           End Function)
+        ' GUIEMPID "S*****@@@@": only the last four digits come from the SSN.
+        Assert.Equal({"777889999 SSN : ***-**-9999", "555667777 SSN : ***-**-7777", "111223333 SSN : ***-**-3333",
+                      "555667777 SSN : ***-**-7777", "777889999 SSN : ***-**-9999"}, shown)
+    End Sub
+
+    <Fact>
+    Public Sub Select_MaskingFollowsGUIEMPIDModesThenEMPMASK()
+        Dim p = RunningProgram.Instance()
+        Search(p, "01", False, 0, "1112")
+        Dim shown = p.OnUI(Function()
+                               Dim sec = EntryPoint._SecuritySettings
+                               Dim saved = {sec("GUIEMPID"), sec("EMPMASK")}
+                               Dim seen As New List(Of String)
+                               Try
+                                   For Each setting In {"1@@@******6", "2*********8", "#", "          6", ""}
+                                       sec("GUIEMPID") = setting
+                                       sec("EMPMASK") = "%"
+                                       Main.DisplayEmployee(Main.SelectedEmployee)
+                                       seen.Add(Main.lblSSNCaption.Text & If(Main.lblExtRefCaption.Visible, " / " & Main.lblExtRefCaption.Text, ""))
+                                   Next
+                               Finally
+                                   sec("GUIEMPID") = saved(0)
+                                   sec("EMPMASK") = saved(1)
+                               End Try
+                               Return seen
+                           End Function)
+        Assert.Equal({"SSN : 111-**-**** / Ext Ref# : 000101", "Ext Ref# : 00000101 / SSN : ***-**-****", "Ext Ref# : 000101",
+                      "SSN : 111-22-3333", "SSN : ***-**-3333"}, shown)
+    End Sub
+
+    ' J3
+    <Fact>
+    Public Sub SelectedEmployeeList_PicksListsAndRecentEmployees_ClearsAndCopiesToGrid()
+        Dim p = RunningProgram.Instance()
+        Search(p, "01", False, 0, "1112")
+        Dim listRows = p.OnUI(Function()
+                                  Dim tags = RecentTags()
+                                  Assert.Contains("Substitute teachers", tags.OfType(Of Employee.EMPLOYEE_LIST).Select(Function(l) Trim(l.Description)))
+                                  Main.cmbRecentlyViewed1.SelectedIndex = tags.FindIndex(Function(t) TypeOf t Is Employee.EMPLOYEE_LIST AndAlso Trim(CType(t, Employee.EMPLOYEE_LIST).Description) = "Teachers")
+                                  Return Rows().Select(Function(r) r.Substring(0, 9)).ToArray
+                              End Function)
+        ' Members come in key order (GetEmployeesInList sorts them).
+        Assert.Equal({"333445555", "444556666", "777889999"}, listRows)
+        Dim picked = p.OnUI(Function()
+                                Main.cmbRecentlyViewed1.SelectedIndex = RecentTags().FindIndex(Function(t) TypeOf t Is Employee AndAlso CType(t, Employee).SSN = "111223333")
+                                Dim ssn = Main.SelectedEmployee.SSN
+                                Raise(Main.picDeleteRecentlyViewedList, "OnClick", EventArgs.Empty)
+                                Return ssn & " " & RecentTags().OfType(Of Employee).Count
+                            End Function)
+        Assert.Equal("111223333 0", picked)
+
+        Search(p, "01", False, 0, "1112")
+        Search(p, "01", False, 0, "2223")
+        p.Start(Sub() Raise(Main.picAddListToGrid, "OnClick", EventArgs.Empty))
+        Dim dlg = CType(p.NextModal(), dlgCopyEmployeesFromListToGrid)
+        Assert.Equal(2, p.OnUI(Function() dlg.clbEmployees.CheckedItems.Count))
+        p.Answer(dlg, DialogResult.OK)
+        Dim until = Now.AddSeconds(20)
+        While p.OnUI(Function() Main.grdResults.Rows.Count) < 2 AndAlso Now < until
+            Threading.Thread.Sleep(100)
+        End While
+        Assert.Equal({"111223333", "222334444"}, p.OnUI(Function() Rows().Select(Function(r) r.Substring(0, 9)).ToArray))
+    End Sub
+
+    ' J4
+    <Fact>
+    Public Sub RecentlyViewed_SavedAtExitAndLoadedAtNextStart()
+        Dim p = RunningProgram.Instance()
+        Search(p, "01", False, 0, "4445")
+        Dim loaded = p.OnUI(Function()
+                                Call_("SaveSettings")
+                                ' The next start: settings read again, the form's manager not yet there, LoadMe as Load runs it.
+                                TELTANORStartup.GetSettings(TELTANORClass.UserName, "HRE", "HRSTT", "GENERAL", "", False, False)
+                                GetType(frmMain).GetProperty("_myRecentlyViewedEmployeesMgr", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(Main, Nothing)
+                                Main.cmbRecentlyViewed1.Clear()
+                                Call_("LoadMe")
+                                Return RecentTags().OfType(Of Employee).Select(Function(e) e.District & e.SSN).ToList
+                            End Function)
+        Assert.Contains("01444556666", loaded)
+        Assert.Contains("|RECENTLYVIEWED|", File.ReadAllText(Path.Combine(p.DataFolder, "savedobjects.txt")))
+    End Sub
+
+    ' Rules: the search spec's layout and the employee record's parsing and order.
+    <Fact>
+    Public Sub SearchSpec_LaysOutFieldsAndServerCodes()
+        Dim spec As New Employee.EMPLOYEE_SEARCH_SPEC With {
+            .District = "1", .SearchCategory = Employee.EMP_SEARCH_CATEGORY.SearchByAlternateID, .Value = "123",
+            .TermFlag = Employee.EMP_TERM_FLAG.Unspecified, .SearchCoverage = Employee.EMP_SEARCH_COVERAGE.Both,
+            .FiscalYear = "6", .Gender = TELTANORSystem.ConstantsAndStructures.TELTANOREnumerations.GENDERINFO.Female, .EmpID = "AB"}
+        Assert.Equal("S01SS" & "123".PadRight(40) & "-B06FAB  ", spec.ToString)
+        Assert.Equal("S01SS" & "123".PadRight(40) & " B06FAB  ", spec.ToString(True))
+        spec.District = " a" : spec.SearchType = Employee.EMP_SEARCH_TYPE.Advanced
+        spec.SearchCategory = Employee.EMP_SEARCH_CATEGORY.SearchByExternalReference : spec.TermFlag = Employee.EMP_TERM_FLAG.TerminatedOnly
+        Assert.Equal("A AER", spec.ToString(True).Substring(0, 5))
+        Assert.Equal("O", spec.ToString(True).Substring(45, 1))
+    End Sub
+
+    <Fact>
+    Public Sub EmpData_ParsesTheRecordAndSortsByKeyOrName()
+        Dim lines = File.ReadAllLines(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "seed", "employees.txt"))
+        Dim anna = Employee.EMP_DATA.FromString(lines(0))
+        Assert.Equal({"01", "111223333", "000101", "BAKER", "ANNA", "ANNIE", "SB", "N", "0101", "01", "10", "01"},
+                     {anna.District, anna.SSN, anna.ExtRef, Trim(anna.LName), Trim(anna.FName), Trim(anna.PName), anna.EmpType, anna.TermFlag, anna.WorkLocation, anna.BargainingUnit, anna.ReportCode, anna.LeaveGroup})
+        Assert.Equal(TELTANORSystem.ConstantsAndStructures.TELTANOREnumerations.GENDERINFO.Female, anna.Gender)
+        Dim ellen = Employee.EMP_DATA.FromString(lines(4))
+        Assert.Equal(New Date(2025, 6, 30), ellen.TermDate)
+        Dim shortRec = Employee.EMP_DATA.FromString("020123456789")
+        Assert.Equal({"123456789", "      ", Space(60)}, {shortRec.SSN, shortRec.ExtRef, shortRec.RFU})
+
+        Dim all = lines.Select(Function(l) Employee.EMP_DATA.FromString(l)).Reverse.ToArray
+        Array.Sort(all)
+        Assert.Equal("010111223333", all.First.DI0SSNKey)
+        Assert.Equal("020345678912", all.Last.DI0SSNKey)
+        Array.Sort(all, New Employee.EmployeeSorterByName)
+        Assert.Equal({"111223333", "555667777", "345678912", "777889999"}, all.Take(4).Select(Function(e) e.SSN).ToArray)
+        Assert.True(Employee.FromStructure(anna) = Employee.FromStructure(Employee.EMP_DATA.FromString(lines(0))))
+        Assert.False(Employee.FromStructure(anna) = Employee.FromStructure(shortRec))
+    End Sub
+
+End Class
