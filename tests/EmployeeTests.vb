@@ -4,7 +4,6 @@
 ' record-parsing rules they rest on.
 Imports System.IO
 Imports System.Reflection
-Imports TELTANORSystem.TELTANORNetBase
 Imports BRIVOZA
 
 Public Class EmployeeTests
@@ -18,10 +17,6 @@ Public Class EmployeeTests
     ''' <summary>Raises a key press or click on a control as the user's keyboard or mouse does.</summary>
     Private Shared Sub Raise(ByVal c As Control, ByVal method As String, ByVal e As EventArgs)
         GetType(Control).GetMethod(method, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(c, New Object() {e})
-    End Sub
-
-    Private Shared Sub Call_(ByVal name As String)
-        GetType(frmMain).GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Instance, Nothing, Type.EmptyTypes, Nothing).Invoke(Main, Nothing)
     End Sub
 
     ''' <summary>Picks district, Include Terminated and tab, types the value and presses Enter (run on the UI thread).</summary>
@@ -45,6 +40,12 @@ Public Class EmployeeTests
                           Return Rows()
                       End Function)
     End Function
+
+    ''' <summary>Searches and selects the first employee found, as Select does, so that he is recently viewed.</summary>
+    Private Shared Sub View(ByVal p As RunningProgram, ByVal ssn As String)
+        Search(p, "01", False, 0, ssn)
+        p.OnUI(Sub() Main.tsbSelect.PerformClick())
+    End Sub
 
     Private Shared Function RecentTags() As List(Of Object)
         Dim cmb = Main.cmbRecentlyViewed1
@@ -134,7 +135,7 @@ Public Class EmployeeTests
     <Fact>
     Public Sub SelectedEmployeeList_PicksListsAndRecentEmployees_ClearsAndCopiesToGrid()
         Dim p = RunningProgram.Instance()
-        Search(p, "01", False, 0, "1112")
+        View(p, "1112")
         Dim listRows = p.OnUI(Function()
                                   Dim tags = RecentTags()
                                   Assert.Contains("Substitute teachers", tags.OfType(Of Employee.EMPLOYEE_LIST).Select(Function(l) Trim(l.Description)))
@@ -151,8 +152,8 @@ Public Class EmployeeTests
                             End Function)
         Assert.Equal("111223333 0", picked)
 
-        Search(p, "01", False, 0, "1112")
-        Search(p, "01", False, 0, "2223")
+        View(p, "1112")
+        View(p, "2223")
         p.Start(Sub() Raise(Main.picAddListToGrid, "OnClick", EventArgs.Empty))
         Dim dlg = CType(p.NextModal(), dlgCopyEmployeesFromListToGrid)
         Assert.Equal(2, p.OnUI(Function() dlg.clbEmployees.CheckedItems.Count))
@@ -168,14 +169,9 @@ Public Class EmployeeTests
     <Fact>
     Public Sub RecentlyViewed_SavedAtExitAndLoadedAtNextStart()
         Dim p = RunningProgram.Instance()
-        Search(p, "01", False, 0, "4445")
+        View(p, "4445")
         Dim loaded = p.OnUI(Function()
-                                Call_("SaveSettings")
-                                ' The next start: settings read again, the form's manager not yet there, LoadMe as Load runs it.
-                                TELTANORStartup.GetSettings(TELTANORClass.UserName, "HRE", "HRSTT", "GENERAL", "", False, False)
-                                GetType(frmMain).GetProperty("_myRecentlyViewedEmployeesMgr", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(Main, Nothing)
-                                Main.cmbRecentlyViewed1.Clear()
-                                Call_("LoadMe")
+                                RunningProgram.Restart()
                                 Return RecentTags().OfType(Of Employee).Select(Function(e) e.District & e.SSN).ToList
                             End Function)
         Assert.Contains("01444556666", loaded)

@@ -120,6 +120,21 @@ Public Class RunningProgram
         GetType(Control).GetMethod("OnDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(tree, New Object() {EventArgs.Empty})
     End Sub
 
+    ''' <summary>Exit and the next start, on the UI thread: the main form's SaveSettings (what exit runs before End),
+    ''' then, after betweenRuns, the settings fetched again and the form's Load steps ApplySettings and LoadMe
+    ''' with no recently viewed manager yet.</summary>
+    Public Shared Sub Restart(Optional ByVal betweenRuns As Action = Nothing)
+        Dim f = BRIVOZA.EntryPoint._mainForm
+        Dim run = Sub(name As String) GetType(BRIVOZA.frmMain).GetMethod(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, Nothing)
+        run("SaveSettings")
+        If betweenRuns IsNot Nothing Then betweenRuns()
+        TELTANORSystem.TELTANORNetBase.TELTANORStartup.GetSettings(TELTANORSystem.TELTANORNetBase.TELTANORClass.UserName, "HRE", "HRSTT", "GENERAL", "", False, False)
+        GetType(BRIVOZA.frmMain).GetProperty("_myRecentlyViewedEmployeesMgr", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(f, Nothing)
+        f.cmbRecentlyViewed1.Clear()
+        run("ApplySettings")
+        run("LoadMe")
+    End Sub
+
     Private Shared Function AllNodes(ByVal c As TreeNodeCollection) As IEnumerable(Of TreeNode)
         Return c.Cast(Of TreeNode).SelectMany(Function(n) {n}.Concat(AllNodes(n.Nodes)))
     End Function
