@@ -123,8 +123,9 @@ Public Class MasterfileTests
         p.OnUI(Sub()
                    Dim rowOf As Func(Of String, Integer) = Function(code) w.qgrdWeek.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(CType(r.DataBoundItem, DataRowView)("TELTANORCode")) = code).Index
                    w.qgrdWeek("colSCSCode", rowOf("PERS")).Value = "1012"
-                   ' Flagged "D" as the Delete button does (its hiding of the bound row fails under WinForms).
-                   w.qgrdWeek("colCrossRefLineChanged", rowOf("CONF")).Value = "D"
+                   w.qgrdWeek.CurrentCell = w.qgrdWeek("colSCSCode", rowOf("CONF"))
+                   w.tsbDelete.PerformClick()
+                   Assert.False(w.qgrdWeek.Rows(rowOf("CONF")).Visible)
                    w.tsbSave.PerformClick()
                End Sub)
         Dim lines = Stored(p, "masterfile-crossref.txt")
@@ -280,10 +281,11 @@ Public Class MasterfileTests
                End Sub)
         Assert.Equal("S", Stored(p, "masterfile-authcodes.txt").Single(Function(l) l.Substring(15, 20).EndsWith("1002")).Substring(261, 1))
 
-        ' Flagged "D" as the Delete button does (its hiding of the bound row fails under WinForms).
         Dim status = p.OnUI(Function()
-                                g.Item("colACRecordChanged", rowOf("1009")).Value = "D"
-                                g.Item("colACRecordChanged", rowOf("1001")).Value = "D"
+                                For Each code In {"1009", "1001"}
+                                    g.CurrentCell = g.Item("colACCode", rowOf(code))
+                                    list.tsbDelete.PerformClick()
+                                Next
                                 list.tsbSave.PerformClick()
                                 Return list.SSManager.getStatusMessage
                             End Function)

@@ -79,12 +79,16 @@ Public Class RunningProgram
     Private _started As IAsyncResult
 
     ''' <summary>Waits until the step begun with Start has run to its end (a window it opened may close before
-    ''' the step ends), unless the step still waits on a modal window that is open.</summary>
+    ''' the step ends), unless the step still waits on a modal window that is open: open on two looks in a row,
+    ''' since a modal window that a step has just closed goes (and runs its closing) once its message loop turns.</summary>
     Private Sub WaitForStartedStep()
         If Not BRIVOZA.EntryPoint._mainForm.InvokeRequired Then Return
         Dim until = Now.AddSeconds(20)
+        Dim modalSeen As Boolean
         While _started IsNot Nothing AndAlso Not _started.IsCompleted AndAlso Now < until
-            If CBool(BRIVOZA.EntryPoint._mainForm.Invoke(Function() Application.OpenForms.Cast(Of Form).Any(Function(w) w.Visible AndAlso w.Modal))) Then Return
+            Dim modal = CBool(BRIVOZA.EntryPoint._mainForm.Invoke(Function() Application.OpenForms.Cast(Of Form).Any(Function(w) w.Visible AndAlso w.Modal)))
+            If modal AndAlso modalSeen Then Return
+            modalSeen = modal
             Thread.Sleep(50)
         End While
     End Sub

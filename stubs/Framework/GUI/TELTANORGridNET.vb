@@ -60,6 +60,46 @@ Namespace TELTANORSystem.GUI.Controls
             End Set
         End Property
 
+        Public Sub New()
+            RowTemplate = New GridRow()
+        End Sub
+
+        ''' <summary>
+        ''' The grid's rows. Once code has cleared the current cell, a bound row can be hidden even while
+        ''' the bound list's position is on it, as the program does before a delete (Mono's
+        ''' DataGridViewRow refuses to hide the position's row).
+        ''' </summary>
+        Private Class GridRow
+            Inherits DataGridViewRow
+
+            ''' <summary>DataGridViewBand's own Visible setter, called without DataGridViewRow's position check.</summary>
+            Private Shared ReadOnly _setBandVisible As Action(Of DataGridViewBand, Boolean) = BandVisibleSetter()
+
+            Private Shared Function BandVisibleSetter() As Action(Of DataGridViewBand, Boolean)
+                Dim m As New Reflection.Emit.DynamicMethod("SetBandVisible", Nothing, {GetType(DataGridViewBand), GetType(Boolean)}, GetType(GridRow), True)
+                Dim il = m.GetILGenerator()
+                il.Emit(Reflection.Emit.OpCodes.Ldarg_0)
+                il.Emit(Reflection.Emit.OpCodes.Ldarg_1)
+                il.Emit(Reflection.Emit.OpCodes.Call, GetType(DataGridViewBand).GetProperty("Visible").GetSetMethod())
+                il.Emit(Reflection.Emit.OpCodes.Ret)
+                Return CType(m.CreateDelegate(GetType(Action(Of DataGridViewBand, Boolean))), Action(Of DataGridViewBand, Boolean))
+            End Function
+
+            Public Overrides Property Visible As Boolean
+                Get
+                    Return MyBase.Visible
+                End Get
+                Set(value As Boolean)
+                    If value OrElse DataGridView Is Nothing OrElse DataGridView.CurrentCell IsNot Nothing OrElse DataBoundItem Is Nothing Then
+                        MyBase.Visible = value
+                    Else
+                        _setBandVisible(Me, False)
+                        DataGridView.Invalidate()
+                    End If
+                End Set
+            End Property
+        End Class
+
         Private Class BoundRowCollection
             Inherits DataGridViewRowCollection
 
