@@ -91,6 +91,31 @@ Public Class BatchJobTests
         p.OnUI(Sub() f.Close())
     End Sub
 
+    ' J11: a click on a row's lookup cell opens the GL account lookup; the account picked there fills the row
+    ' (through the form's own poller, BackgroundWorker2) with the percent left.
+    <Fact>
+    Public Sub SCS500_AccountLookup_FillsThePickedAccountAndThePercentLeft()
+        Dim p = RunningProgram.Instance()
+        Dim f = OpenTask(Of BRIVOZA.frmSCS500)(p, "SCS500")
+        Dim lookup = p.OnUI(Function()
+                                f.tlStrpBttnClear.PerformClick()
+                                f.grdMain.GotoCell(0, 0, False)
+                                GetType(Control).GetMethod("OnMouseClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f.grdMain, New Object() {New MouseEventArgs(MouseButtons.Left, 1, 5, 30, 0)})
+                                Return Application.OpenForms.Cast(Of Form).Last(Function(w) w.Text = "GL Account Lookup")
+                            End Function)
+        p.OnUI(Sub()
+                   Dim list = lookup.Controls.OfType(Of ListBox).First
+                   list.SelectedIndex = 2
+                   GetType(Control).GetMethod("OnDoubleClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(list, New Object() {EventArgs.Empty})
+               End Sub)
+        Dim until = Now.AddSeconds(10)
+        While p.OnUI(Function() CStr(f.grdMain(1, 0).Value)) = "" AndAlso Now < until
+            Threading.Thread.Sleep(100)
+        End While
+        Assert.Equal({"01650011105800", "100.000"}, p.OnUI(Function() {CStr(f.grdMain(1, 0).Value).Replace("-", ""), CStr(f.grdMain(2, 0).Value)}))
+        p.OnUI(Sub() f.Close())
+    End Sub
+
     ''' <summary>Clears the screen, enters the account rows and submits; gives the status message.</summary>
     Private Shared Function TrySubmit(ByVal p As RunningProgram, ByVal f As BRIVOZA.frmSCS500, ByVal ParamArray rows()() As String) As String
         Return p.OnUI(Function()

@@ -11,14 +11,6 @@ Public Class MainFormTests
         End Get
     End Property
 
-    ''' <summary>A single click on the task tree node of that name, as the mouse gives it.</summary>
-    Private Shared Sub ClickTree(ByVal name As String)
-        Dim node = Main.treeMain.Nodes.Find(name, True)(0)
-        Main.treeMain.SelectedNode = node
-        GetType(TreeView).GetMethod("OnNodeMouseClick", BindingFlags.NonPublic Or BindingFlags.Instance) _
-            .Invoke(Main.treeMain, New Object() {New TreeNodeMouseClickEventArgs(node, MouseButtons.Left, 1, 0, 0)})
-    End Sub
-
     Private Shared Function GridIDs() As List(Of String)
         Return Main.qgResults.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("NodeID").Value)).ToList
     End Function
@@ -56,7 +48,7 @@ Public Class MainFormTests
     <Fact>
     Public Sub Nodes_ListAddAndChange_FromTreeAndOptionsMenu()
         Dim p = RunningProgram.Instance()
-        p.OnUI(Sub() ClickTree("NodeNodes"))
+        p.OnUI(Sub() RunningProgram.ClickNode(Function(n) n.Name = "NodeNodes"))
         Dim ids = p.OnUI(Function() GridIDs())
         Assert.Contains("BUDGET", ids)
         Assert.DoesNotContain("ROUTE2", ids)
@@ -93,7 +85,7 @@ Public Class MainFormTests
     Public Sub Nodes_InspectShowsTheNodeReadOnlyWithItsPeers()
         Dim p = RunningProgram.Instance()
         p.OnUI(Sub()
-                   ClickTree("NodeNodes")
+                   RunningProgram.ClickNode(Function(n) n.Name = "NodeNodes")
                    SelectRow("BUDGET")
                    Main.tsmInspect.PerformClick()
                End Sub)
@@ -115,7 +107,7 @@ Public Class MainFormTests
         Dim p = RunningProgram.Instance()
         SeedNode(p, "DEL19", "Delete Me")
         p.OnUI(Sub()
-                   ClickTree("NodeNodes")
+                   RunningProgram.ClickNode(Function(n) n.Name = "NodeNodes")
                    SelectRow("DEL19")
                End Sub)
         p.Start(Sub() Main.tsmDelete.PerformClick())
@@ -138,7 +130,7 @@ Public Class MainFormTests
     Public Sub Nodes_SaveRefusesBlankNameAndExistingID()
         Dim p = RunningProgram.Instance()
         p.OnUI(Sub()
-                   ClickTree("NodeNodes")
+                   RunningProgram.ClickNode(Function(n) n.Name = "NodeNodes")
                    Main.tsmAddNew.PerformClick()
                    Dim f = NodeForm()
                    f.txtNode.Text = "BUDGET"
@@ -170,7 +162,7 @@ Public Class MainFormTests
     Public Sub Nodes_ColumnWidthIsKeptAsSetting()
         Dim p = RunningProgram.Instance()
         p.OnUI(Sub()
-                   ClickTree("NodeNodes")
+                   RunningProgram.ClickNode(Function(n) n.Name = "NodeNodes")
                    Main.qgResults.Columns("Name").Width = 251
                    Main.tsmGridRefresh.PerformClick()
                End Sub)
@@ -184,7 +176,7 @@ Public Class MainFormTests
     Public Sub GridOutputPrintScreenAndRefresh_FromOptionsMenu()
         Dim p = RunningProgram.Instance()
         p.OnUI(Sub()
-                   ClickTree("NodeNodes")
+                   RunningProgram.ClickNode(Function(n) n.Name = "NodeNodes")
                    Main.tsmGridOutput.PerformClick()
                End Sub)
         Dim csv = New DirectoryInfo(Path.GetTempPath()).GetFiles("qgResults_*.csv").OrderBy(Function(x) x.LastWriteTimeUtc).Last

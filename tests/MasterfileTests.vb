@@ -13,21 +13,8 @@ Public Class MasterfileTests
 
     ''' <summary>A single click on the tree node with this text, through the tree's own NodeMouseClick.</summary>
     Private Shared Sub ClickNode(ByVal p As RunningProgram, ByVal text As String)
-        p.OnUI(Sub()
-                   Dim node = FindNode(Main.treeMain.Nodes, text)
-                   Dim args As New TreeNodeMouseClickEventArgs(node, MouseButtons.Left, 1, 0, 0)
-                   GetType(TreeView).GetMethod("OnNodeMouseClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Main.treeMain, New Object() {args})
-               End Sub)
+        p.OnUI(Sub() RunningProgram.ClickNode(Function(n) n.Text = text))
     End Sub
-
-    Private Shared Function FindNode(ByVal nodes As TreeNodeCollection, ByVal text As String) As TreeNode
-        For Each n As TreeNode In nodes
-            If n.Text = text Then Return n
-            Dim c = FindNode(n.Nodes, text)
-            If c IsNot Nothing Then Return c
-        Next
-        Return Nothing
-    End Function
 
     ''' <summary>Clicks a main-form menu item that opens a modal screen and returns the screen.</summary>
     Private Shared Function OpenModal(ByVal p As RunningProgram, ByVal item As Func(Of ToolStripMenuItem)) As Form

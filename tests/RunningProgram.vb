@@ -48,10 +48,11 @@ Public Class RunningProgram
     End Sub
 
     ''' <summary>True once the main form is up and its Load has run to the end (the check runs from
-    ''' the top-level message loop, not from a DoEvents inside Load).</summary>
+    ''' the top-level message loop, not from a DoEvents inside Load). Mono has the handle before it
+    ''' knows the form's thread, and until then Invoke runs on the caller's thread.</summary>
     Private Shared Function MainFormShown() As Boolean
         Dim f = Application.OpenForms.OfType(Of BRIVOZA.frmMain).FirstOrDefault
-        If f Is Nothing OrElse Not f.IsHandleCreated Then Return False
+        If f Is Nothing OrElse Not f.IsHandleCreated OrElse Not f.InvokeRequired Then Return False
         Return CBool(f.Invoke(Function() f.Visible AndAlso f.treeMain.Nodes.Count > 0 AndAlso
                                   Not New StackTrace().GetFrames().Any(Function(fr) fr.GetMethod().Name = "DoEvents")))
     End Function
@@ -137,6 +138,14 @@ Public Class RunningProgram
         f.cmbRecentlyViewed1.Clear()
         run("ApplySettings")
         run("LoadMe")
+    End Sub
+
+    ''' <summary>Clicks the first tree node that matches, as the user picks a master file or the node list (run it on the UI thread).</summary>
+    Public Shared Sub ClickNode(ByVal match As Func(Of TreeNode, Boolean))
+        Dim tree = BRIVOZA.EntryPoint._mainForm.treeMain
+        Dim node = AllNodes(tree.Nodes).First(match)
+        tree.SelectedNode = node
+        GetType(TreeView).GetMethod("OnNodeMouseClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(tree, New Object() {New TreeNodeMouseClickEventArgs(node, MouseButtons.Left, 1, 0, 0)})
     End Sub
 
     Private Shared Function AllNodes(ByVal c As TreeNodeCollection) As IEnumerable(Of TreeNode)
