@@ -100,13 +100,13 @@ Public Class BatchJobTests
         Dim lookup = p.OnUI(Function()
                                 f.tlStrpBttnClear.PerformClick()
                                 f.grdMain.GotoCell(0, 0, False)
-                                GetType(Control).GetMethod("OnMouseClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f.grdMain, New Object() {New MouseEventArgs(MouseButtons.Left, 1, 5, 30, 0)})
+                                RunningProgram.Raise(f.grdMain, "OnMouseClick", New MouseEventArgs(MouseButtons.Left, 1, 5, 30, 0))
                                 Return Application.OpenForms.Cast(Of Form).Last(Function(w) w.Text = "GL Account Lookup")
                             End Function)
         p.OnUI(Sub()
                    Dim list = lookup.Controls.OfType(Of ListBox).First
                    list.SelectedIndex = 2
-                   GetType(Control).GetMethod("OnDoubleClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(list, New Object() {EventArgs.Empty})
+                   RunningProgram.Raise(list, "OnDoubleClick", EventArgs.Empty)
                End Sub)
         Dim until = Now.AddSeconds(10)
         While p.OnUI(Function() CStr(f.grdMain(1, 0).Value)) = "" AndAlso Now < until

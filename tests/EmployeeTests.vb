@@ -3,7 +3,6 @@
 ' the recently viewed list kept across runs (QHRE/PROSET 08/02 save, 08/01 load) - plus the search-spec and
 ' record-parsing rules they rest on.
 Imports System.IO
-Imports System.Reflection
 Imports BRIVOZA
 
 Public Class EmployeeTests
@@ -14,11 +13,6 @@ Public Class EmployeeTests
         End Get
     End Property
 
-    ''' <summary>Raises a key press or click on a control as the user's keyboard or mouse does.</summary>
-    Private Shared Sub Raise(ByVal c As Control, ByVal method As String, ByVal e As EventArgs)
-        GetType(Control).GetMethod(method, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(c, New Object() {e})
-    End Sub
-
     ''' <summary>Picks district, Include Terminated and tab, types the value and presses Enter (run on the UI thread).</summary>
     Private Shared Sub TypeSearch(ByVal district As String, ByVal terminated As Boolean, ByVal tab As Integer, ByVal value As String)
         Main.cboDistricts.SelectedItem = district
@@ -26,7 +20,7 @@ Public Class EmployeeTests
         Main.tabSearch.SelectedIndex = tab
         Dim box As Control = If(tab = 0, Main.mskSSN, If(tab = 1, CType(Main.txtExtRef, Control), Main.txtName))
         box.Text = value
-        Raise(box, "OnKeyDown", New KeyEventArgs(Keys.Enter))
+        RunningProgram.Raise(box, "OnKeyDown", New KeyEventArgs(Keys.Enter))
     End Sub
 
     ''' <summary>The results grid: raw SSN, the SSN/ext ref column as shown, the term date column.</summary>
@@ -147,14 +141,14 @@ Public Class EmployeeTests
         Dim picked = p.OnUI(Function()
                                 Main.cmbRecentlyViewed1.SelectedIndex = RecentTags().FindIndex(Function(t) TypeOf t Is Employee AndAlso CType(t, Employee).SSN = "111223333")
                                 Dim ssn = Main.SelectedEmployee.SSN
-                                Raise(Main.picDeleteRecentlyViewedList, "OnClick", EventArgs.Empty)
+                                RunningProgram.Raise(Main.picDeleteRecentlyViewedList, "OnClick", EventArgs.Empty)
                                 Return ssn & " " & RecentTags().OfType(Of Employee).Count
                             End Function)
         Assert.Equal("111223333 0", picked)
 
         View(p, "1112")
         View(p, "2223")
-        p.Start(Sub() Raise(Main.picAddListToGrid, "OnClick", EventArgs.Empty))
+        p.Start(Sub() RunningProgram.Raise(Main.picAddListToGrid, "OnClick", EventArgs.Empty))
         Dim dlg = CType(p.NextModal(), dlgCopyEmployeesFromListToGrid)
         Assert.Equal(2, p.OnUI(Function() dlg.clbEmployees.CheckedItems.Count))
         p.Answer(dlg, DialogResult.OK)

@@ -40,7 +40,7 @@ Public Class MasterfileTests
     ''' <summary>Double-clicks a row of a grid (column 1), as the user opens a row.</summary>
     Private Shared Sub DoubleClickRow(ByVal g As DataGridView, ByVal row As Integer)
         g.CurrentCell = g.Rows(row).Cells(1)
-        GetType(DataGridView).GetMethod("OnCellDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(g, New Object() {New DataGridViewCellEventArgs(1, row)})
+        RunningProgram.Raise(g, "OnCellDoubleClick", New DataGridViewCellEventArgs(1, row))
     End Sub
 
     Private Shared Function Stored(ByVal p As RunningProgram, ByVal file As String) As String()

@@ -118,11 +118,16 @@ Public Class RunningProgram
         OnUI(Sub() window.DialogResult = result)
     End Sub
 
+    ''' <summary>Raises a control's event through its own On... method, as the user's keyboard or mouse does (run it on the UI thread).</summary>
+    Public Shared Sub Raise(ByVal c As Control, ByVal method As String, ByVal e As EventArgs)
+        c.GetType.GetMethod(method, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance, Nothing, {e.GetType}, Nothing).Invoke(c, New Object() {e})
+    End Sub
+
     ''' <summary>Double-clicks the task's node in the main form's tree, as the user opens a task (run it on the UI thread).</summary>
     Public Shared Sub DoubleClickTask(ByVal task As String)
         Dim tree = BRIVOZA.EntryPoint._mainForm.treeMain
         tree.SelectedNode = AllNodes(tree.Nodes).First(Function(n) n.Text.StartsWith(task & " "))
-        GetType(Control).GetMethod("OnDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(tree, New Object() {EventArgs.Empty})
+        Raise(tree, "OnDoubleClick", EventArgs.Empty)
     End Sub
 
     ''' <summary>Exit and the next start, on the UI thread: the main form's SaveSettings (what exit runs before End),
@@ -145,7 +150,7 @@ Public Class RunningProgram
         Dim tree = BRIVOZA.EntryPoint._mainForm.treeMain
         Dim node = AllNodes(tree.Nodes).First(match)
         tree.SelectedNode = node
-        GetType(TreeView).GetMethod("OnNodeMouseClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(tree, New Object() {New TreeNodeMouseClickEventArgs(node, MouseButtons.Left, 1, 0, 0)})
+        Raise(tree, "OnNodeMouseClick", New TreeNodeMouseClickEventArgs(node, MouseButtons.Left, 1, 0, 0))
     End Sub
 
     Private Shared Function AllNodes(ByVal c As TreeNodeCollection) As IEnumerable(Of TreeNode)

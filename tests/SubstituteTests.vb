@@ -106,7 +106,7 @@ Public Class SubstituteTests
         Assert.Equal({"20 EVANS, DAVID L", "21 DAVIS, CARLA R", "22 ", "23 ", "24 "}, p.OnUI(Function() FindWeek(f, New Date(2025, 10, 20))))
         p.Start(Sub()
                     f.qgrdWeek.CurrentCell = f.qgrdWeek(2, DayRow(f, 23))
-                    GetType(DataGridView).GetMethod("OnCellClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f.qgrdWeek, {New DataGridViewCellEventArgs(2, DayRow(f, 23))})
+                    RunningProgram.Raise(f.qgrdWeek, "OnCellClick", New DataGridViewCellEventArgs(2, DayRow(f, 23)))
                 End Sub)
         Dim lookup = CType(Settled(p, p.NextModal()), BRIVOZA.frmEmployeeLookup)
         p.OnUI(Sub()
