@@ -1560,9 +1560,8 @@ Public Class frmEmpMaint
 
             EntryPoint._mainForm.ImportEmployee(sender, e, _emp)
             Me.Enabled = False
-            ' The employee chosen is shown; the main form selects it only in its results grid,
-            ' which the employee cross reference grid hides.
-            DisplayData(Employee.ToStructure(_emp))
+            ' The main form's SelectedEmployee is read after ImportEmployee has run.
+            DisplayData(_frmmain.SelectedEmployee)
             Me.Enabled = True
         Catch ex As Exception
 

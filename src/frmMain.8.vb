@@ -318,8 +318,8 @@ Partial Public Class frmMain
 
     ''' <summary>
     ''' The field order differs from the inquiry: district, "0", SSN, then fiscal year, with no week
-    ''' date. The method waits for its own reply, so that reply cannot end the wait of the second
-    ''' step; the reply's result is not returned.
+    ''' date. The method returns at once, without registering receive handlers or waiting for a
+    ''' reply.
     ''' </summary>
     Public Function SaveAssignmentDataFirst(ByVal District As String, ByVal SSN As String, ByVal SearchDate As Date) As String
         Dim RequestCode As String = ""
@@ -335,13 +335,9 @@ Partial Public Class frmMain
         _SocketCallBack.ResetRecords()
         _IsSearching = True
         AddHandler _SocketCallBack.NotifyServerTimeout, AddressOf HandleTimeout
-        AddHandler _SocketCallBack.NotifyProcessCommand, AddressOf ProcessSaveAssignmentData
 
         _MySocketProxy.TaskInfo = New ServerTaskInfo("HRE", "HRSTT", "GENERAL")
         _MySocketProxy.SendCommand(New ServerCommandInfo(_MySocketProxy.TaskInfo, "02", "02", "01", "Y", RequestCode))
-        Do While _IsSearching
-            Application.DoEvents()
-        Loop
         Return ""
 
     End Function

@@ -1291,7 +1291,7 @@ Module modGlobal
         _CK.CK_TaskApp = "HRE"
         _CK.CK_TaskModule = "HRSTT"
         _CK.CK_TaskTask = "GENERAL"
-        _CK.CK_Command = "04"
+        _CK.CK_Command = "02"
         _CK.CK_Option = "01"
         _CK.CK_ipStatus = "00"
         _CK.CK_ipEncrypt = "N"
