@@ -1,10 +1,7 @@
 ''' <summary>
-''' The mode a speed-link tray opens a data form in. The values match those of
-''' TELTANOREnumerations.DATA_FORM_MODE, so a mode from StringToDataFormMode converts directly.
+''' The mode a speed-link tray opens a data form in: Add for a new employee; otherwise the tray
+''' keeps the number of the DATA_FORM_MODE that StringToDataFormMode gives.
 ''' </summary>
 Public Enum DataFormMode
-    None = 0
-    Add = 1
-    Change = 2
-    Inspect = 3
+    Add
 End Enum

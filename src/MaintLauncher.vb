@@ -1,27 +1,12 @@
-Imports System.Collections.Generic
 Imports TELTANORSystem.ConstantsAndStructures
 Imports TELTANORSystem.ConstantsAndStructures.TELTANOREnumerations
 Imports TELTANORSystem.TELTANORNetBase
 
 ''' <summary>
-''' Builds, shows and tracks the maintenance screens. Every LaunchMaint returns the form it opened,
+''' Builds and shows the maintenance screens. Every LaunchMaint returns the form it opened,
 ''' or Nothing when no screen opens (the caller then shows its own message).
 ''' </summary>
 Public Class MaintLauncher
-
-    Private Shared _currLaunchedMaintsDictionary As New Dictionary(Of MaintRequest, Form)
-    ''' <summary>
-    ''' Forms opened by LaunchMaint that have not closed yet, keyed by the request object that opened
-    ''' them.
-    ''' </summary>
-    Public Shared Property CurrLaunchedMaintsDictionary() As Dictionary(Of MaintRequest, Form)
-        Get
-            Return _currLaunchedMaintsDictionary
-        End Get
-        Private Set(value As Dictionary(Of MaintRequest, Form))
-            _currLaunchedMaintsDictionary = value
-        End Set
-    End Property
 
     ''' <summary>
     ''' Tree-node launch (STT010, STT011, STT012, STT020), chosen by MReq.MaintName.
@@ -107,8 +92,6 @@ Public Class MaintLauncher
                     locMode = DATA_FORM_MODE.ADD_MODE.ToString
                 End If
                 Dim frm As New frmLocation(sender, MReq, locMode, key)
-                CurrLaunchedMaintsDictionary.Add(MReq, frm)
-                AddHandler frm.FormClosed, Sub(s As Object, e As FormClosedEventArgs) CurrLaunchedMaintsDictionary.Remove(MReq)
                 frm.ShowForm(sender)
                 Return frm
 
@@ -160,12 +143,10 @@ Public Class MaintLauncher
     End Function
 
     ''' <summary>
-    ''' Registers the form until it closes, then shows it through ShowForm (modal when the sender is
-    ''' a Form), keeping the mode its constructor set.
+    ''' Shows the form through ShowForm (modal when the sender is a Form), keeping the mode its
+    ''' constructor set.
     ''' </summary>
     Private Shared Function ShowMaintForm(sender As Object, MReq As MaintRequest, frm As VirtualMaintForm) As Form
-        CurrLaunchedMaintsDictionary.Add(MReq, frm)
-        AddHandler frm.DataFormClosed, Sub(s As Object, e As EventArgs) CurrLaunchedMaintsDictionary.Remove(MReq)
         frm.ShowForm(sender, frm.Mode)
         Return frm
     End Function

@@ -10,8 +10,8 @@ Partial Public Class ReportLauncher
     Public Shared Function LaunchReport(sender As Object, refNode As LinkNode, RReq As ReportRequest) As VirtualReportForm
         If RReq Is Nothing OrElse RReq.RepName Is Nothing Then Return Nothing
 
-        Dim openForm As VirtualReportForm = Nothing
-        If CurrLaunchedReportsDictionary.TryGetValue(RReq, openForm) AndAlso Not openForm.IsDisposed Then
+        Dim openForm As VirtualReportForm = CurrLaunchedReportsDictionary.FirstOrDefault(Function(kv) kv.Key = RReq).Value
+        If openForm IsNot Nothing AndAlso Not openForm.IsDisposed Then
             If openForm.WindowState = FormWindowState.Minimized Then openForm.WindowState = FormWindowState.Normal
             openForm.Activate()
             Return openForm

@@ -96,9 +96,6 @@ Public Class ReportRequest
     Public Overloads Function Equals(other As ReportRequest) As Boolean Implements IEquatable(Of ReportRequest).Equals
         Return Me.RepName = other.RepName
     End Function
-    Public Overrides Function GetHashCode() As Integer
-        Return If(RepName, "").GetHashCode
-    End Function
     Public Shared Operator =(ByVal a As ReportRequest, ByVal b As ReportRequest) As Boolean
         Return a.Equals(b)
     End Operator

@@ -3,34 +3,28 @@ Imports TELTANORSystem.TELTANORNetBase
 ''' <summary>
 ''' The user's USERSEC settings for this program, read as EntryPoint.GetUserSecurity reads its
 ''' records: TELTANORClass.ProcessRequestForUSERSEC(recordName, 1, 70), one 70-character record
-''' per name. Each record is read once, on first use, and kept. Flags are "Y"/"N" (read with
-''' HPYesNoToBoolean); a missing record reads as blanks, which denies every flag.
+''' per name, read from the server at each use. Flags are "Y"/"N" (read with HPYesNoToBoolean); a
+''' missing record reads as blanks, which denies every flag.
 ''' </summary>
 Public NotInheritable Class UserSecurityManager
 
     Private Const USERSEC_RECORD_LENGTH As Integer = 70
-
-    Private Shared _Records As New Dictionary(Of String, String)
 
     Private Sub New()
         ' Shared members only
     End Sub
 
     ''' <summary>
-    ''' The record of the given name, blank-filled to 70 characters. A failed request is kept as
-    ''' blanks too, so it is not repeated.
+    ''' The record of the given name, blank-filled to 70 characters; blanks when the request fails.
     ''' </summary>
     Private Shared Function GetRecord(ByVal recordName As String) As String
-        If _Records.ContainsKey(recordName) Then Return _Records(recordName)
         Dim rec As String = Nothing
         Try
             rec = TELTANORClass.ProcessRequestForUSERSEC(recordName, 1, USERSEC_RECORD_LENGTH)
         Catch ex As Exception
             rec = Nothing
         End Try
-        rec = CoreRoutines.GetFixedLengthString(rec, USERSEC_RECORD_LENGTH, " "c, True)
-        _Records(recordName) = rec
-        Return rec
+        Return CoreRoutines.GetFixedLengthString(rec, USERSEC_RECORD_LENGTH, " "c, True)
     End Function
 
     Private Shared Function Field(ByVal recordName As String, ByVal start As Integer, ByVal length As Integer) As String
@@ -224,7 +218,6 @@ Public NotInheritable Class UserSecurityManager
     ''' position 1 = automatic PAF logging (Y/N).
     ''' </summary>
     Friend Class USERSEC_GUIPAF_DI
-        Public District As String
         Public AutoPAFLoggingEnabled As Boolean
 
         ''' <summary>
@@ -234,7 +227,6 @@ Public NotInheritable Class UserSecurityManager
             If String.IsNullOrEmpty(Trim(dist)) Then dist = TELTANORClass.UserDiNo
             Dim n As Integer = DistrictNumber(dist)
             Dim result As New USERSEC_GUIPAF_DI
-            result.District = dist
             If n < 0 Then Return result
             result.AutoPAFLoggingEnabled = HPYesNoToBoolean(Field("GUIPAF" & n.ToString("00"), 1, 1))
             Return result

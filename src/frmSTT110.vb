@@ -91,12 +91,6 @@ Public Class frmSTT110
         End Get
     End Property
 
-    Public ReadOnly Property ReportOption() As ReportTitleOption
-        Get
-            Return _repOption
-        End Get
-    End Property
-
     ''' <summary>
     ''' The report name (STT110...STT180); it is also the preset key.
     ''' </summary>
