@@ -40,6 +40,12 @@ Public Class Program
         End Get
     End Property
 
+    Public ReadOnly Property Address As String
+        Get
+            Return CType(_listener.LocalEndpoint, IPEndPoint).Address.ToString
+        End Get
+    End Property
+
     ''' <summary>Adds the handler of a request verb, or of a task command as "APP/MODULE CMD/OPTION".</summary>
     Public Sub Handle(ByVal key As String, ByVal handler As Func(Of Request, List(Of String())))
         _handlers(key) = handler

@@ -19,8 +19,8 @@ Public Class Services
                                       Return store.Rows("security.txt").Where(Function(x) x(0).Equals(r.Field(1), StringComparison.OrdinalIgnoreCase) AndAlso x(1) = r.Field(2) AndAlso x(2) = r.Field(3)) _
                                                   .Select(Function(x) New String() {"SEC", x(3), x(4), x(5)}).ToList
                                   End Function)
-        ' Every module is served here: the answer is this server's own address, and the client keeps its port.
-        server.Handle("MODULESERVER", Function(r) One("SRV", "127.0.0.1", ""))
+        ' Every module is served here: the answer is the address this server listens on, and the client keeps its port.
+        server.Handle("MODULESERVER", Function(r) One("SRV", server.Address, ""))
         ' settings.txt: user|app|module|task|section|key|value|description
         server.Handle("XDSGET", Function(r)
                                     Return store.Rows("settings.txt").Where(Function(x) SameOwner(x, r)) _

@@ -73,7 +73,6 @@ Namespace TELTANORSystem.ConstantsAndStructures
             ChangeDataChange
             DFMChange
             EDIT_MODE
-            EditMode
             UPDATE_MODE
             MODIFY_ONLY
             INSPECT
@@ -82,7 +81,6 @@ Namespace TELTANORSystem.ConstantsAndStructures
             INQUIRE
             INQUERY_MODE
             QUERY_MODE
-            ViewOnlyMode
             VIEW_DATA
             [ReadOnly]
             BrowseMode

@@ -134,17 +134,15 @@ Namespace TELTANORSystem.TELTANORNetBase
 
     ''' <summary>There is no printer here: PrintForm writes the form's picture to a PNG file in the user's folder.</summary>
     Public Class TELTANORFormPrinter
-        Public Shared Property LastPrintFile As String
-
         Public Shared Sub PrintForm(ByVal theForm As Form, ByVal fitToPage As Boolean, ByVal landscape As Boolean)
             Dim folder = Path.Combine(TELTANORGlobal.TELTANORPathDataQCCUser, "print")
             Directory.CreateDirectory(folder)
             Using bmp As New Bitmap(Math.Max(1, theForm.Width), Math.Max(1, theForm.Height))
                 theForm.DrawToBitmap(bmp, New Rectangle(0, 0, bmp.Width, bmp.Height))
-                LastPrintFile = Path.Combine(folder, theForm.Name & "_" & Now.ToString("yyyyMMdd_HHmmss_fff") & ".png")
-                bmp.Save(LastPrintFile, Imaging.ImageFormat.Png)
+                Dim file = Path.Combine(folder, theForm.Name & "_" & Now.ToString("yyyyMMdd_HHmmss_fff") & ".png")
+                bmp.Save(file, Imaging.ImageFormat.Png)
+                TELTANORStatusStripManager.setStatusMessage(theForm, "Printed to " & file)
             End Using
-            TELTANORStatusStripManager.setStatusMessage(theForm, "Printed to " & LastPrintFile)
         End Sub
     End Class
 

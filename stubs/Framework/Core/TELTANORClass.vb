@@ -15,10 +15,8 @@ Namespace TELTANORSystem.TELTANORNetBase
         Public Property Port As Integer
         Public Property Server As String = "127.0.0.1"
         Friend Property ServerDataTypeOfSession As String = ""
-        Friend Property MainForm As Form
-
+        ''' <summary>Nothing in the stand-in needs the main form.</summary>
         Public Sub RegisterMainForm(ByVal theForm As Form)
-            MainForm = theForm
         End Sub
 
         ''' <summary>The user's security string for the key (CHGDIS0, EMPMASK, ...), from position start for length characters.</summary>

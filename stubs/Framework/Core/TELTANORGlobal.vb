@@ -90,12 +90,6 @@ Namespace TELTANORSystem.TELTANORNetBase
             _statusLines.Add(Now.ToString("HH:mm:ss") & "  " & message)
         End Sub
 
-        Public ReadOnly Property StatusLines As List(Of String)
-            Get
-                Return _statusLines
-            End Get
-        End Property
-
         ''' <summary>Shows the status lines gathered so far.</summary>
         Public Sub ShowStatus(Optional ByVal title As String = "Client server activity")
             Dim f As New Form With {.Text = title, .Size = New Size(600, 400), .StartPosition = FormStartPosition.CenterParent}

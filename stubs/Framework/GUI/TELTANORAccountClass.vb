@@ -123,14 +123,6 @@ Namespace TELTANORSystem.GUI.Controls
             LoadDropList()
         End Sub
 
-        Private Function RawLength() As Integer
-            Dim total As Integer = 0
-            For i As Integer = 0 To _fldCount - 1
-                total += _fldLen(i)
-            Next
-            Return total
-        End Function
-
         Private Function DelimiterAfter(index As Integer) As String
             If index >= _fldCount - 1 Then Return ""
             Return _fldDelimiter(index)
