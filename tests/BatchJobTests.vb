@@ -1,7 +1,6 @@
 ' J11-J13: the SCS batch jobs (SCS500 authorization code generation, SCS510 export, the frmReport jobs
 ' SCS300/310/400/410/520/530), opened from the task tree and submitted to the server stand-in.
 Imports System.IO
-Imports System.Reflection
 
 Public Class BatchJobTests
 
@@ -32,16 +31,14 @@ Public Class BatchJobTests
         Return text
     End Function
 
-    ''' <summary>Sets the user's USERSEC record on the server and lets the program read it anew.</summary>
-    Private Shared Sub SetUserSec(ByVal p As RunningProgram, ByVal key As String, ByVal value As String)
-        Dim f = Path.Combine(p.DataFolder, "usersec.txt")
-        Dim lines = File.ReadAllLines(f).Where(Function(l) Not l.StartsWith("JDOE|" & key & "|")).ToList
-        lines.Add("JDOE|" & key & "|" & value)
-        File.WriteAllLines(f, lines)
-        p.OnUI(Sub()
-                   Dim cache = CType(GetType(BRIVOZA.UserSecurityManager).GetField("_Records", BindingFlags.NonPublic Or BindingFlags.Static).GetValue(Nothing), Collections.IDictionary)
-                   cache.Remove(key)
-               End Sub)
+    ''' <summary>Gives the user's record on the server the data type and starts the program again as a command line
+    ''' that names a report does (sign-in, sockets), closing that report's screen.</summary>
+    Private Shared Sub SignInWithDataType(ByVal p As RunningProgram, ByVal dataType As String)
+        Dim f = Path.Combine(p.DataFolder, "users.txt")
+        File.WriteAllLines(f, File.ReadAllLines(f).Select(Function(l) If(l.StartsWith("JDOE|"), l.Substring(0, l.LastIndexOf("|"c) + 1) & dataType, l)).ToArray)
+        p.Start(Sub() BRIVOZA.EntryPoint.main(p.Arguments.Concat({"STT170"}).ToArray))
+        Dim report = p.NextModal()
+        p.OnUI(Sub() report.Close())
     End Sub
 
     Private Const SCS500_SEC As String = "3YYYN  3230AUTHGEN"
@@ -152,17 +149,12 @@ Public Class BatchJobTests
     Public Sub SCS500_SecurityGates_HideRefuseAndBlockSubmit()
         Dim p = RunningProgram.Instance()
         Try
-            ' "0": the task is left out of the tree.
-            SetUserSec(p, "SCS500", "0" & SCS500_SEC.Substring(1))
-            Dim kept = p.OnUI(Function() CType(GetType(BRIVOZA.frmMain).GetMethod("getAllSupportedLinkNodes", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(BRIVOZA.EntryPoint._mainForm, Nothing), BRIVOZA.LinkNode()))
-            Assert.DoesNotContain(kept, Function(n) Trim(n.ModuleOrTaskName) = "SCS500")
-            Assert.Contains(kept, Function(n) Trim(n.ModuleOrTaskName) = "SCS510")
             ' "1": the screen does not open.
-            SetUserSec(p, "SCS500", "1" & SCS500_SEC.Substring(1))
+            p.SetUserSec("SCS500", "1" & SCS500_SEC.Substring(1))
             Dim msg = SubmitAndAnswer(p, Sub() OpenTask(Of BRIVOZA.frmSCS500)(p, "SCS500"))
             Assert.Equal("You do not have access to Authorization Code Generation", msg)
             ' "2": the screen opens, submit is refused.
-            SetUserSec(p, "SCS500", "2" & SCS500_SEC.Substring(1))
+            p.SetUserSec("SCS500", "2" & SCS500_SEC.Substring(1))
             Dim f = OpenTask(Of BRIVOZA.frmSCS500)(p, "SCS500")
             Assert.Equal("You do not have access to launch this job.", p.OnUI(Function()
                                                                                   f.tlStrpBttnSubmit.PerformClick()
@@ -171,7 +163,7 @@ Public Class BatchJobTests
                                                                                   Return s
                                                                               End Function))
             ' No maintenance, no additional entries, export immediately by default with the user's file.
-            SetUserSec(p, "SCS500", "3NNYY  3230MYCODES")
+            p.SetUserSec("SCS500", "3NNYY  3230MYCODES")
             f = OpenTask(Of BRIVOZA.frmSCS500)(p, "SCS500")
             p.OnUI(Sub()
                        Assert.False(f.tlStrpBttnSubmit.Enabled)
@@ -181,8 +173,17 @@ Public Class BatchJobTests
                        Assert.Equal("MYCODES", f.qtxtFile.Text)
                        f.Close()
                    End Sub)
+            ' "0": the task is left out of the tree at the next start.
+            p.SetUserSec("SCS500", "0" & SCS500_SEC.Substring(1))
+            Dim tasks = p.OnUI(Function()
+                                   RunningProgram.Restart()
+                                   Return RunningProgram.AllNodes(BRIVOZA.EntryPoint._mainForm.treeMain.Nodes).Select(Function(n) n.Text.Split(" "c)(0)).ToList
+                               End Function)
+            Assert.DoesNotContain("SCS500", tasks)
+            Assert.Contains("SCS510", tasks)
         Finally
-            SetUserSec(p, "SCS500", SCS500_SEC)
+            p.SetUserSec("SCS500", SCS500_SEC)
+            p.OnUI(Sub() RunningProgram.Restart())
         End Try
     End Sub
 
@@ -252,8 +253,7 @@ Public Class BatchJobTests
         Dim p = RunningProgram.Instance()
         Dim f = OpenTask(Of BRIVOZA.frmReport)(p, "SCS310")
         Dim before = Jobs(p).Count
-        Dim dataType = p.OnUI(Function() BRIVOZA.EntryPoint._MySocketProxy.ServerDataType)
-        p.OnUI(Sub() BRIVOZA.EntryPoint._MySocketProxy.ServerDataType = "QDBI")
+        SignInWithDataType(p, "QDBI")
         Try
             ' XREFEXP.001 is on the server: No keeps the job back, Yes sends it.
             Dim msg = SubmitAndAnswer(p, Sub() f.tlStrpBttnSubmit.PerformClick(), DialogResult.No)
@@ -268,7 +268,7 @@ Public Class BatchJobTests
             p.OnUI(Sub() f.SCS310.qtxtFile.Text = "NEWXREF")
             Assert.StartsWith("Job Submission Successful", SubmitAndAnswer(p, Sub() f.tlStrpBttnSubmit.PerformClick()))
         Finally
-            p.OnUI(Sub() BRIVOZA.EntryPoint._MySocketProxy.ServerDataType = dataType)
+            SignInWithDataType(p, "SQL")
         End Try
         p.OnUI(Sub() f.Close())
     End Sub

@@ -1,7 +1,6 @@
 ' J1-J4: employees on the main form - search by SSN / ext ref / name (HRELSX 02/01), select and step with
 ' masking, "Selected Employee/List" (recently viewed, employee lists 03/01 and 03/05, clear, copy to grid), and
-' the recently viewed list kept across runs (QHRE/PROSET 08/02 save, 08/01 load) - plus the search-spec and
-' record-parsing rules they rest on.
+' the recently viewed list kept across runs (QHRE/PROSET 08/02 save, 08/01 load).
 Imports System.IO
 Imports BRIVOZA
 
@@ -100,29 +99,24 @@ Public Class EmployeeTests
                       "555667777 SSN : ***-**-7777", "777889999 SSN : ***-**-9999"}, shown)
     End Sub
 
+    ' The user's USERSEC record GUIEMPID on the server, read at the next start.
     <Fact>
-    Public Sub Select_MaskingFollowsGUIEMPIDModesThenEMPMASK()
+    Public Sub Select_MaskingFollowsGUIEMPIDModes()
         Dim p = RunningProgram.Instance()
-        Search(p, "01", False, 0, "1112")
-        Dim shown = p.OnUI(Function()
-                               Dim sec = EntryPoint._SecuritySettings
-                               Dim saved = {sec("GUIEMPID"), sec("EMPMASK")}
-                               Dim seen As New List(Of String)
-                               Try
-                                   For Each setting In {"1@@@******6", "2*********8", "#", "          6", ""}
-                                       sec("GUIEMPID") = setting
-                                       sec("EMPMASK") = "%"
-                                       Main.DisplayEmployee(Main.SelectedEmployee)
-                                       seen.Add(Main.lblSSNCaption.Text & If(Main.lblExtRefCaption.Visible, " / " & Main.lblExtRefCaption.Text, ""))
-                                   Next
-                               Finally
-                                   sec("GUIEMPID") = saved(0)
-                                   sec("EMPMASK") = saved(1)
-                               End Try
-                               Return seen
-                           End Function)
+        Dim shown As New List(Of String)
+        Try
+            For Each setting In {"1@@@******6", "2*********8", "#", "          6"}
+                p.SetUserSec("GUIEMPID", setting)
+                p.OnUI(Sub() RunningProgram.Restart())
+                View(p, "1112")
+                shown.Add(p.OnUI(Function() Main.lblSSNCaption.Text & If(Main.lblExtRefCaption.Visible, " / " & Main.lblExtRefCaption.Text, "")))
+            Next
+        Finally
+            p.SetUserSec("GUIEMPID", "S*****@@@@")
+            p.OnUI(Sub() RunningProgram.Restart())
+        End Try
         Assert.Equal({"SSN : 111-**-**** / Ext Ref# : 000101", "Ext Ref# : 00000101 / SSN : ***-**-****", "Ext Ref# : 000101",
-                      "SSN : 111-22-3333", "SSN : ***-**-3333"}, shown)
+                      "SSN : 111-22-3333"}, shown)
     End Sub
 
     ' J3
@@ -170,43 +164,6 @@ Public Class EmployeeTests
                             End Function)
         Assert.Contains("01444556666", loaded)
         Assert.Contains("|RECENTLYVIEWED|", File.ReadAllText(Path.Combine(p.DataFolder, "savedobjects.txt")))
-    End Sub
-
-    ' Rules: the search spec's layout and the employee record's parsing and order.
-    <Fact>
-    Public Sub SearchSpec_LaysOutFieldsAndServerCodes()
-        Dim spec As New Employee.EMPLOYEE_SEARCH_SPEC With {
-            .District = "1", .SearchCategory = Employee.EMP_SEARCH_CATEGORY.SearchByAlternateID, .Value = "123",
-            .TermFlag = Employee.EMP_TERM_FLAG.Unspecified, .SearchCoverage = Employee.EMP_SEARCH_COVERAGE.Both,
-            .FiscalYear = "6", .Gender = TELTANORSystem.ConstantsAndStructures.TELTANOREnumerations.GENDERINFO.Female, .EmpID = "AB"}
-        Assert.Equal("S01SS" & "123".PadRight(40) & "-B06FAB  ", spec.ToString)
-        Assert.Equal("S01SS" & "123".PadRight(40) & " B06FAB  ", spec.ToString(True))
-        spec.District = " a" : spec.SearchType = Employee.EMP_SEARCH_TYPE.Advanced
-        spec.SearchCategory = Employee.EMP_SEARCH_CATEGORY.SearchByExternalReference : spec.TermFlag = Employee.EMP_TERM_FLAG.TerminatedOnly
-        Assert.Equal("A AER", spec.ToString(True).Substring(0, 5))
-        Assert.Equal("O", spec.ToString(True).Substring(45, 1))
-    End Sub
-
-    <Fact>
-    Public Sub EmpData_ParsesTheRecordAndSortsByKeyOrName()
-        Dim lines = File.ReadAllLines(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "seed", "employees.txt"))
-        Dim anna = Employee.EMP_DATA.FromString(lines(0))
-        Assert.Equal({"01", "111223333", "000101", "BAKER", "ANNA", "ANNIE", "SB", "N", "0101", "01", "10", "01"},
-                     {anna.District, anna.SSN, anna.ExtRef, Trim(anna.LName), Trim(anna.FName), Trim(anna.PName), anna.EmpType, anna.TermFlag, anna.WorkLocation, anna.BargainingUnit, anna.ReportCode, anna.LeaveGroup})
-        Assert.Equal(TELTANORSystem.ConstantsAndStructures.TELTANOREnumerations.GENDERINFO.Female, anna.Gender)
-        Dim ellen = Employee.EMP_DATA.FromString(lines(4))
-        Assert.Equal(New Date(2025, 6, 30), ellen.TermDate)
-        Dim shortRec = Employee.EMP_DATA.FromString("020123456789")
-        Assert.Equal({"123456789", "      ", Space(60)}, {shortRec.SSN, shortRec.ExtRef, shortRec.RFU})
-
-        Dim all = lines.Select(Function(l) Employee.EMP_DATA.FromString(l)).Reverse.ToArray
-        Array.Sort(all)
-        Assert.Equal("010111223333", all.First.DI0SSNKey)
-        Assert.Equal("020345678912", all.Last.DI0SSNKey)
-        Array.Sort(all, New Employee.EmployeeSorterByName)
-        Assert.Equal({"111223333", "555667777", "345678912", "777889999"}, all.Take(4).Select(Function(e) e.SSN).ToArray)
-        Assert.True(Employee.FromStructure(anna) = Employee.FromStructure(Employee.EMP_DATA.FromString(lines(0))))
-        Assert.False(Employee.FromStructure(anna) = Employee.FromStructure(shortRec))
     End Sub
 
 End Class

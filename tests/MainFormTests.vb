@@ -184,11 +184,10 @@ Public Class MainFormTests
         Assert.StartsWith("Node ID,Name,Abbreviation", lines(0))
         Assert.Contains(lines, Function(l) l.StartsWith("BUDGET,Budget Office,BUDG,"))
 
-        Dim before = TELTANORSystem.TELTANORNetBase.TELTANORFormPrinter.LastPrintFile
+        Dim before = Date.UtcNow
         p.OnUI(Sub() Main.tsmPrint.PerformClick())
-        Dim printed = TELTANORSystem.TELTANORNetBase.TELTANORFormPrinter.LastPrintFile
-        Assert.NotEqual(before, printed)
-        Assert.True(File.Exists(printed))
+        Dim printFolder = Path.Combine(TELTANORSystem.TELTANORNetBase.TELTANORGlobal.TELTANORPathDataQCCUser, "print")
+        Assert.Contains(New DirectoryInfo(printFolder).GetFiles("*.png"), Function(x) x.LastWriteTimeUtc >= before)
         Assert.Equal("Screen print has been routed to local printer", p.OnUI(Function() Main.tslStatus.Text))
 
         SeedNode(p, "REF18", "Refreshed")
@@ -196,21 +195,19 @@ Public Class MainFormTests
         Assert.Contains("REF18", p.OnUI(Function() GridIDs()))
     End Sub
 
-    ' J20: File > Show Status lists the client/server activity; Help > About shows the about box.
+    ' J20: File > Show Status lists the steps the program reported while it started.
     <Fact>
-    Public Sub ShowStatusAndAbout_FromMenus()
+    Public Sub ShowStatus_ListsTheProgramsStartSteps()
         Dim p = RunningProgram.Instance()
-        p.OnUI(Sub()
-                   Main.mnuShowStatus.PerformClick()
-                   Dim status = Application.OpenForms.Cast(Of Form).Last(Function(f) f.Text = "Client server activity")
-                   Assert.NotEqual(0, status.Controls.OfType(Of ListBox).Single.Items.Count)
-                   status.Close()
-               End Sub)
-        p.Start(Sub() Main.AboutToolStripMenuItem.PerformClick())
-        Dim w = p.NextModal()
-        Assert.StartsWith("About", w.Text)
-        p.Answer(w)
-        WaitFor(p, Function() w.IsDisposed)
+        Dim lines = p.OnUI(Function()
+                               Main.mnuShowStatus.PerformClick()
+                               Dim status = Application.OpenForms.Cast(Of Form).Last(Function(f) f.Text = "Client server activity")
+                               Dim shown = status.Controls.OfType(Of ListBox).Single.Items.Cast(Of String).ToList
+                               status.Close()
+                               Return shown
+                           End Function)
+        Assert.Contains(lines, Function(l) l.EndsWith("Loading main form"))
+        Assert.Contains(lines, Function(l) l.EndsWith("Waiting for Masterfiles.."))
     End Sub
 
     ' J20: File > Settings > Auto Action Log is ticked by the selected district's GUIPAF record

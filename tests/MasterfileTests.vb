@@ -132,6 +132,7 @@ Public Class MasterfileTests
         Assert.Equal("DescCode", p.OnUI(Function() w.colCode.DisplayMember))
         CloseDiscarding(p, w)
         p.OnUI(Sub() RunningProgram.Restart())
+        ClickNode(p, "ST14 SCS Cross Reference")
         w = CType(OpenModal(p, Function() Main.tsmAddNew), frmCrossReference)
         Assert.Equal(frmCrossReference.MasterfileSortMode.ByName, p.OnUI(Function() w.SortMode))
         p.OnUI(Sub() w.tsmSortByCode.PerformClick())

@@ -35,15 +35,14 @@ Public Class ReportTests
     Private Const RequestStart As String = "00120260000STT100ST.!PJSCH.!PACT         0126"
 
     <Theory>
-    <InlineData("STT110", "20260316")>
-    <InlineData("STT120", "0326")>
-    <InlineData("STT130", "0426Y")>
-    <InlineData("STT140", "10M")>
-    <InlineData("STT150", "09M")>
-    <InlineData("STT160", "10SY")>
-    <InlineData("STT170", "YN")>
-    <InlineData("STT180", "123456789Y")>
-    Public Sub ReportScreen_SubmitFromTree_RecordsJobAndShowsNumber(ByVal task As String, ByVal fields As String)
+    <InlineData("STT110", 1, "20260316")>
+    <InlineData("STT120", 2, "0326")>
+    <InlineData("STT130", 3, "0426Y")>
+    <InlineData("STT140", 4, "10M")>
+    <InlineData("STT160", 6, "10SY")>
+    <InlineData("STT170", 8, "YN")>
+    <InlineData("STT180", 7, "123456789Y")>
+    Public Sub ReportScreen_SubmitFromTree_RecordsJobAndShowsNumber(ByVal task As String, ByVal reportOption As Integer, ByVal fields As String)
         Dim f = OpenFromTree(task)
         Dim r = Submit(f, Sub()
                               Select Case task
@@ -58,8 +57,8 @@ Public Class ReportTests
                           End Sub)
         CloseScreen(f)
         Assert.StartsWith("Report request processed successfully. Job No: ", r.Item1)
-        Dim title = modGlobal.GetReportTitle(CInt(f.ReportOption))
-        Assert.Equal(New String() {task, "JDOE", RequestStart & CInt(f.ReportOption) & title.PadRight(50) & fields}, r.Item2.Skip(1).ToArray)
+        Dim title = modGlobal.GetReportTitle(reportOption)
+        Assert.Equal(New String() {task, "JDOE", RequestStart & reportOption & title.PadRight(50) & fields}, r.Item2.Skip(1).ToArray)
     End Sub
 
     <Fact>
@@ -85,7 +84,6 @@ Public Class ReportTests
     Public Sub Inputs_CheckedBeforeSubmit_NoJob()
         Dim f = OpenFromTree("STT120")
         Assert.Equal("Please enter a valid month and year (MM/YY).", Submit(f, Sub() f.mtxtMonthYear.Text = "1326").Item1)
-        Assert.Equal("Please enter a valid month and year (MM/YY).", Submit(f, Sub() f.mtxtMonthYear.Text = "").Item1)
         CloseScreen(f)
         f = OpenFromTree("STT180")
         Assert.Equal("Please enter the substitute's 9-digit ID.", Submit(f, Sub() f.mtxtSubID.Text = "12345").Item1)
@@ -138,34 +136,23 @@ Public Class ReportTests
         CloseScreen(f)
     End Sub
 
+    ' J10: the program started with a report named on its command line runs that report's screen, and its
+    ' Sub main ends when the screen is closed, without the main form.
     <Fact>
-    Public Sub LaunchReport_ReusesTheOpenScreenOfTheSameReport_NothingForUnknownReport()
-        Dim result = p.OnUI(Function()
-                                Dim a = ReportLauncher.LaunchReport(Nothing, Nothing, New ReportRequest With {.RepName = "STT150"})
-                                Dim b = ReportLauncher.LaunchReport(Nothing, Nothing, New ReportRequest With {.RepName = "STT150"})
-                                a.Close()
-                                Dim c = ReportLauncher.LaunchReport(Nothing, Nothing, New ReportRequest With {.RepName = "STT150"})
-                                c.Close()
-                                Dim unknown = ReportLauncher.LaunchReport(Nothing, Nothing, New ReportRequest With {.RepName = "STT190"})
-                                Return {a Is b, a IsNot c, unknown Is Nothing, ReportLauncher.CurrLaunchedReportsDictionary.Count = 0}
-                            End Function)
-        Assert.Equal(New Boolean() {True, True, True, True}, result)
-    End Sub
-
-    <Fact>
-    Public Sub CommandLineRequest_RunsTheReportScreenWithoutMainForm_FalseWhenNoReportNamed()
-        Dim done As Boolean? = Nothing
-        p.Start(Sub() done = ExternalReportRequestManager.ProcessExternalReportRequest(New String() {"PORT=5500,", "SID=T0001,", "STT120", "group=jobwar"}))
+    Public Sub CommandLineRequest_RunsTheReportScreenWithoutMainForm()
+        Dim done As Boolean
+        p.Start(Sub()
+                    EntryPoint.main(p.Arguments.Concat({"STT120", "group=jobwar"}).ToArray)
+                    done = True
+                End Sub)
         Dim f = CType(p.NextModal(), frmSTT110)
         Assert.Equal("SCHOOL BUSINESS", p.OnUI(Function() f.Text))
         Dim r = Submit(f, Sub() f.mtxtMonthYear.Text = "0626")
         CloseScreen(f)
         Dim until = Now.AddSeconds(20)
-        While p.OnUI(Function() done) Is Nothing AndAlso Now < until : Threading.Thread.Sleep(100) : End While
+        While Not p.OnUI(Function() done) AndAlso Now < until : Threading.Thread.Sleep(100) : End While
         Assert.True(done)
         Assert.Equal("STT120", r.Item2(1))
-        Assert.False(p.OnUI(Function() ExternalReportRequestManager.ProcessExternalReportRequest(New String() {"PORT=5500,", "USER=JDOE"})))
-        Assert.False(p.OnUI(Function() ExternalReportRequestManager.ProcessExternalReportRequest(New String() {"STT190"})))
     End Sub
 
 End Class

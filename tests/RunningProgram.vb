@@ -13,6 +13,8 @@ Public Class RunningProgram
 
     Public ReadOnly Server As StubServer.Program
     Public ReadOnly DataFolder As String
+    ''' <summary>The command line the program was started with.</summary>
+    Public ReadOnly Arguments As String()
     Private _uiThread As Thread
     Private _error As Exception
 
@@ -28,7 +30,8 @@ Public Class RunningProgram
         DataFolder = Path.Combine(Path.GetTempPath(), "brivoza-test-" & Guid.NewGuid.ToString("N"))
         Server = New StubServer.Program(DataFolder)
         Server.Start(0)
-        Dim args = New String() {"PORT=" & Server.Port & ",", "SID=T0001,", "SERVER=127.0.0.1,", "USER=JDOE"}
+        Arguments = {"PORT=" & Server.Port & ",", "SID=T0001,", "SERVER=127.0.0.1,", "USER=JDOE"}
+        Dim args = Arguments
         _uiThread = New Thread(Sub()
                                    Try
                                        BRIVOZA.EntryPoint.main(args)
@@ -131,8 +134,8 @@ Public Class RunningProgram
     End Sub
 
     ''' <summary>Exit and the next start, on the UI thread: the main form's SaveSettings (what exit runs before End),
-    ''' then, after betweenRuns, the settings fetched again and the form's Load steps ApplySettings and LoadMe
-    ''' with no recently viewed manager yet.</summary>
+    ''' then, after betweenRuns, the settings and the user security read again and the form's Load (settings,
+    ''' task tree, LoadMe) with no recently viewed manager yet.</summary>
     Public Shared Sub Restart(Optional ByVal betweenRuns As Action = Nothing)
         Dim f = BRIVOZA.EntryPoint._mainForm
         Dim run = Sub(name As String) GetType(BRIVOZA.frmMain).GetMethod(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, Nothing)
@@ -141,8 +144,17 @@ Public Class RunningProgram
         TELTANORSystem.TELTANORNetBase.TELTANORStartup.GetSettings(TELTANORSystem.TELTANORNetBase.TELTANORClass.UserName, "HRE", "HRSTT", "GENERAL", "", False, False)
         GetType(BRIVOZA.frmMain).GetProperty("_myRecentlyViewedEmployeesMgr", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(f, Nothing)
         f.cmbRecentlyViewed1.Clear()
-        run("ApplySettings")
-        run("LoadMe")
+        BRIVOZA.EntryPoint._SecuritySettings.Clear()
+        BRIVOZA.EntryPoint.GetUserSecurity()
+        Raise(f, "OnLoad", EventArgs.Empty)
+    End Sub
+
+    ''' <summary>Sets the user's USERSEC record in the server stand-in's data.</summary>
+    Public Sub SetUserSec(ByVal key As String, ByVal value As String)
+        Dim f = Path.Combine(DataFolder, "usersec.txt")
+        Dim lines = File.ReadAllLines(f).Where(Function(l) Not l.StartsWith("JDOE|" & key & "|")).ToList
+        lines.Add("JDOE|" & key & "|" & value)
+        File.WriteAllLines(f, lines)
     End Sub
 
     ''' <summary>Clicks the first tree node that matches, as the user picks a master file or the node list (run it on the UI thread).</summary>
@@ -153,7 +165,7 @@ Public Class RunningProgram
         Raise(tree, "OnNodeMouseClick", New TreeNodeMouseClickEventArgs(node, MouseButtons.Left, 1, 0, 0))
     End Sub
 
-    Private Shared Function AllNodes(ByVal c As TreeNodeCollection) As IEnumerable(Of TreeNode)
+    Public Shared Function AllNodes(ByVal c As TreeNodeCollection) As IEnumerable(Of TreeNode)
         Return c.Cast(Of TreeNode).SelectMany(Function(n) {n}.Concat(AllNodes(n.Nodes)))
     End Function
 
