@@ -76,6 +76,7 @@ Partial Public Class Employee
             .ADDRESS = New ADDRESSINFO With {
                 .Line1 = _PerPay.Street,
                 .City = _PerPay.City,
+                .State = _PerPay.State,
                 .ZIP = _PerPay.ZipCode
             }
         }

@@ -91,9 +91,10 @@ Public Class MaintLauncher
         If MReq Is Nothing OrElse MReq.ModID Is Nothing Then Return Nothing
         Select Case Trim(MReq.ModID).ToUpper
             Case "ST14"
-                ' frmCrossReference lists the district's job codes (_JobCodes) as it is built.
+                ' frmCrossReference lists the district's job codes (_JobCodes) and locations (dtLocationsSelect) as it is built.
                 Dim mainForm As frmMain = TryCast(MReq.Caller, frmMain)
                 If mainForm IsNot Nothing Then mainForm.GetJobCodeRecords(_MySocketProxy, TELTANORClass.UserDiNo)
+                If mainForm IsNot Nothing Then mainForm.GetSchools(TELTANORClass.UserDiNo)
                 Dim frm As New frmCrossReference(sender, MReq, mode, key)
                 frm.EMPMASK = GetEMPMASK()
                 Return ShowMaintForm(sender, MReq, frm)

@@ -307,11 +307,11 @@ Public Class frmCrossReference : Inherits VirtualMaintForm
 
     Public Overrides Function ValidateData() As Boolean
         For j As Integer = 0 To qgrdWeek.RowCount - 1
-            ' Only rows flagged "A" or "Yes" are checked, and only when code, SCS code or status
+            ' Only rows flagged "Add" or "Yes" are checked, and only when code, SCS code or status
             ' is filled; a row with all three blank passes. Item(0), Item(1) and Item(4) are
             ' colCode, colSCSCode and colStatus by Columns index, which user column reordering
             ' does not change. The first failing row stops the check and gets focus.
-            If qgrdWeek("colCrossRefLineChanged", j).Value.ToString = "A" Or qgrdWeek("colCrossRefLineChanged", j).Value.ToString = "Yes" Then
+            If qgrdWeek("colCrossRefLineChanged", j).Value.ToString = "Add" Or qgrdWeek("colCrossRefLineChanged", j).Value.ToString = "Yes" Then
                 If (Not qgrdWeek.Item(0, j).Value Is Nothing AndAlso qgrdWeek.Item(0, j).Value.ToString <> "") OrElse _
                                       (Not qgrdWeek.Item(1, j).Value Is Nothing AndAlso qgrdWeek.Item(1, j).Value.ToString <> "") OrElse _
                                       (Not qgrdWeek.Item(4, j).Value Is Nothing AndAlso qgrdWeek.Item(4, j).Value.ToString <> "") Then
@@ -330,10 +330,10 @@ Public Class frmCrossReference : Inherits VirtualMaintForm
                         qgrdWeek.GotoCell(j, 4, True)
                         Return False
                     End If
-                    ' The code-length rule applies only to rows flagged "A". Absence reasons,
+                    ' The code-length rule applies only to rows flagged "Add". Absence reasons,
                     ' ethnic types and languages need 2 characters, job classes 6, and locations
                     ' and calendars 4. Other types get no length check.
-                    If qgrdWeek("colCrossRefLineChanged", j).Value.ToString = "A" Then
+                    If qgrdWeek("colCrossRefLineChanged", j).Value.ToString = "Add" Then
                         Select Case strCurrentType
                             Case "MAR ", "MET ", "MLA "
                                 If qgrdWeek.Item(0, j).Value.ToString.Length <> 2 Then

@@ -36,6 +36,9 @@ Partial Public Class frmMain
         Dim selNode As LinkNode = TryCast(e.Node, LinkNode)
         If selNode IsNot Nothing Then
             _selectedNode = selNode
+            ' NodeNodes shows the node grid's group box (GroupBox3) in the results area in place of the search results.
+            GroupBox2.Visible = e.Node.Name <> "NodeNodes"
+            GroupBox3.Bounds = GroupBox2.Bounds
             'Masterfile Locations
 
             Select Case Trim(selNode.MasterFileID)
@@ -165,7 +168,7 @@ Partial Public Class frmMain
                     End Try
 
 
-                ' Any other node shows search results, where change and inspect are turned off.
+                ' Any other node shows search results (NodeNodes its node grid), where change and inspect are turned off.
                 Case Else
                     qgrdLocations.Visible = False
                     grdResults.Visible = True

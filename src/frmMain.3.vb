@@ -105,6 +105,7 @@ Partial Public Class frmMain  'NOT global only to module
 
     Public Sub New()
         InitializeComponent()
+        Me.KeyPreview = True
         Application.EnableVisualStyles()
     End Sub
 

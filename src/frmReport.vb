@@ -819,6 +819,7 @@ Public Class frmReport
         Dim ii As Integer
         ' This reads slots 0 to UBound - 1, so the spare top slot left by ReDim Preserve is
         ' skipped.
+        frmJobScript.RichTextBox1.Clear()
         For ii = 1 To UBound(holdJobScript)
             frmJobScript.RichTextBox1.Text += holdJobScript(ii - 1)
         Next

@@ -744,13 +744,13 @@ Partial Public Class frmSTT010
                         qgrdWeek.CurrentCell = qgrdWeek("DateCol", counter)
                         Exit Sub
                     Else
-                        ' The upper bound is the Monday computed from the week-start date by
+                        ' The upper bound is the Friday after the Monday computed from the week-start date by
                         ' AddDays(-(DayOfWeek - 1)), so a Wednesday start (DayOfWeek 3) gives
-                        ' AddDays(-2). Only dates from the start through that bound are looked up
+                        ' AddDays(-2 + 4). Only dates from the start through that bound are looked up
                         ' in dtWorkDay. Any other date skips the workday check and goes straight
                         ' to the per-day count.
                         If CDate(qgrdWeek("DateCol", counter).Value.ToString) < qdtpWeekStart.DateOnScreen _
-                                Or CDate(qgrdWeek("DateCol", counter).Value.ToString) > qdtpWeekStart.DateOnScreen.AddDays(((qdtpWeekStart.DateOnScreen.DayOfWeek - 1) * -1)) Then
+                                Or CDate(qgrdWeek("DateCol", counter).Value.ToString) > qdtpWeekStart.DateOnScreen.AddDays(((qdtpWeekStart.DateOnScreen.DayOfWeek - 1) * -1) + 4) Then
                         Else
                             ' Rows.Find takes a date because dtWorkDay is keyed on WeekDay. Every
                             ' date that reaches this lookup is expected to have a row, since dr is
@@ -1350,7 +1350,7 @@ Partial Public Class frmSTT010
 
     End Sub
 
-    Private Sub qdtpWeekStart_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs)
+    Private Sub qdtpWeekStart_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles qdtpWeekStart.Validating
         'Return to the first date of the week
         'Added for LGH143
         If IsDate(qdtpWeekStart.DateOnScreen) Then

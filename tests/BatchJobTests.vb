@@ -244,6 +244,7 @@ Public Class BatchJobTests
                                 End Function)
             Assert.Contains(" !JOB " & task & "ST,JDOE #J" & job(0), script)
             Assert.Contains(" !EOJ", script)
+            Assert.Equal(script.IndexOf(" !EOJ"), script.LastIndexOf(" !EOJ"))
         Next
     End Sub
 

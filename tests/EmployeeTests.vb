@@ -41,6 +41,12 @@ Public Class EmployeeTests
         p.OnUI(Sub() Main.tsbSelect.PerformClick())
     End Sub
 
+    ''' <summary>A key press reaching the control as the keyboard's does, through its window procedure (run it on the UI thread).</summary>
+    Private Shared Sub PressKey(ByVal c As Control, ByVal key As Keys)
+        Dim m = Message.Create(c.Handle, &H100, New IntPtr(key), IntPtr.Zero)
+        c.GetType.GetMethod("WndProc", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(c, New Object() {m})
+    End Sub
+
     Private Shared Function RecentTags() As List(Of Object)
         Dim cmb = Main.cmbRecentlyViewed1
         Return Enumerable.Range(0, cmb.ListCount).Select(Function(i) cmb.ListItemTag(i)).ToList
@@ -98,6 +104,21 @@ Public Class EmployeeTests
         ' GUIEMPID "S*****@@@@": only the last four digits come from the SSN.
         Assert.Equal({"777889999 SSN : ***-**-9999", "555667777 SSN : ***-**-7777", "111223333 SSN : ***-**-3333",
                       "555667777 SSN : ***-**-7777", "777889999 SSN : ***-**-9999"}, shown)
+    End Sub
+
+    ' J1: F1 in the name box shows the name formats; the form sees the key first (KeyPreview), as it must for
+    ' Ctrl+Enter on the results, which selects the highlighted employee.
+    <Fact>
+    Public Sub Search_F1InTheNameBoxShowsTheNameFormats()
+        Dim p = RunningProgram.Instance()
+        p.Start(Sub()
+                    Main.tabSearch.SelectedIndex = 2
+                    RunningProgram.Raise(Main.txtName, "OnEnter", EventArgs.Empty)
+                    PressKey(Main.txtName, Keys.F1)
+                End Sub)
+        Dim box = p.NextModal(5)
+        Assert.StartsWith("Enter last name/first name of the employee", RunningProgram.MessageText(box))
+        p.Answer(box)
     End Sub
 
     <Fact>

@@ -47,12 +47,12 @@ Public Class MasterfileTests
         Return IO.File.ReadAllLines(IO.Path.Combine(p.DataFolder, file))
     End Function
 
-    ' J14: ST13 lists the district's locations; Change opens frmLocation with the chosen record; Inspect
-    ' (on the "School Location Type Maintenance" node) opens frmLocationQDBI.
+    ' J14: the ST13 node lists the district's locations; Change opens frmLocation with the chosen record; Inspect
+    ' opens frmLocationQDBI.
     <Fact>
     Public Sub Locations_ListChangeAndInspect()
         Dim p = RunningProgram.Instance()
-        ClickNode(p, "ST13 Locations")
+        p.OnUI(Sub() RunningProgram.ClickNode(Function(n) TypeOf n Is LinkNode AndAlso Trim(CType(n, LinkNode).MasterFileID) = "ST13"))
         Dim codes = p.OnUI(Function() Main.qgrdLocations.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(0).Value)).ToList)
         Assert.Equal(New String() {"0101", "0201", "0301", "9001"}, codes.ToArray)
         Assert.Equal(1, p.OnUI(Function() modGlobal.dtLocations.PrimaryKey.Length))
@@ -63,13 +63,12 @@ Public Class MasterfileTests
         Assert.Equal("VALLEY HIGH", p.OnUI(Function() w.qtxtName.Text))
         CloseModal(p, w)
 
-        ClickNode(p, "School Location Type Maintenance")
         Dim q = OpenModal(p, Function() Main.tsmInspect)
         Assert.IsType(Of frmLocationQDBI)(q)
         CloseModal(p, q)
     End Sub
 
-    ' J15: ST14 lists the six types; frmCrossReference adds a code of a type, kept by the server.
+    ' J15: ST14 lists the six types; frmCrossReference adds a code of a type (a language, two characters), kept by the server.
     <Fact>
     Public Sub CrossReference_ListAndAdd()
         Dim p = RunningProgram.Instance()
@@ -79,20 +78,61 @@ Public Class MasterfileTests
         Assert.Contains("MJB:T01000", types)
         Assert.Contains("LOC:0101", types)
 
-        p.OnUI(Sub() Main.grdCrossReference.CurrentCell = Main.grdCrossReference.Rows(0).Cells(0))
+        p.OnUI(Sub() Main.grdCrossReference.CurrentCell = TypeRow("MLA").Cells(0))
         Dim w = CType(OpenModal(p, Function() Main.tsmAddNew), frmCrossReference)
         p.OnUI(Sub()
                    w.tsbAdd.PerformClick()
                    Dim r = modGlobal.dtCrossReferenceDisp.Rows(modGlobal.dtCrossReferenceDisp.Rows.Count - 1)
-                   r("TELTANORCode") = "JURY"
-                   r("SCScode") = "1003"
+                   r("TELTANORCode") = "VI"
+                   r("SCScode") = "2003"
                    r("Status") = "A"
                    w.SaveData()
                End Sub)
         Dim rows = p.OnUI(Function() modGlobal.dtCrossReferenceDisp.Rows.Cast(Of DataRow).Select(Function(r) CStr(r("TELTANORCode")).Trim & "=" & CStr(r("SCScode")).Trim).ToList)
-        Assert.Contains("JURY=1003", rows)
-        Assert.Contains(IO.File.ReadAllLines(IO.Path.Combine(p.DataFolder, "masterfile-crossref.txt")), Function(l) l.StartsWith("001MAR JURY    1003"))
+        Assert.Contains("VI=2003", rows)
+        Assert.Contains(IO.File.ReadAllLines(IO.Path.Combine(p.DataFolder, "masterfile-crossref.txt")), Function(l) l.StartsWith("001MLA VI      2003"))
         CloseModal(p, w)
+    End Sub
+
+    ''' <summary>The main form's cross reference row of a type (run it on the UI thread).</summary>
+    Private Shared Function TypeRow(ByVal type As String) As DataGridViewRow
+        Return Main.grdCrossReference.Rows.Cast(Of DataGridViewRow).First(Function(r) Trim(CStr(r.Cells(0).Value)) = type)
+    End Function
+
+    ' J15 rule: an added row goes through the save checks: without an SCS code it is refused and not stored.
+    <Fact>
+    Public Sub CrossReference_AddedRowWithoutSCSCodeIsRefused()
+        Dim p = RunningProgram.Instance()
+        ClickNode(p, "ST14 SCS Cross Reference")
+        Dim before = Stored(p, "masterfile-crossref.txt")
+        p.OnUI(Sub() Main.grdCrossReference.CurrentCell = TypeRow("MAR").Cells(0))
+        Dim w = CType(OpenModal(p, Function() Main.tsmAddNew), frmCrossReference)
+        Dim status = p.OnUI(Function()
+                                w.tsbAdd.PerformClick()
+                                Dim r = modGlobal.dtCrossReferenceDisp.Rows(modGlobal.dtCrossReferenceDisp.Rows.Count - 1)
+                                r("TELTANORCode") = "JURY"
+                                r("Status") = "A"
+                                w.tsbSave.PerformClick()
+                                Return String.Join("|", w.Controls.OfType(Of StatusStrip).SelectMany(Function(s) s.Items.Cast(Of ToolStripItem)).Select(Function(i) i.Text))
+                            End Function)
+        Assert.Contains("SCS Code is required.", status)
+        Assert.Equal(before, Stored(p, "masterfile-crossref.txt"))
+        CloseDiscarding(p, w)
+    End Sub
+
+    ' J15: ST14 opened before ST13 (no locations read yet, as at a fresh start): Add New on a LOC row lists the
+    ' district's locations, and the main form's commands work afterwards.
+    <Fact>
+    Public Sub CrossReference_AddOnALocRow_BeforeST13_ListsTheLocations()
+        Dim p = RunningProgram.Instance()
+        p.OnUI(Sub() modGlobal.dtLocationsSelect = New DataTable("LocationSelect"))
+        ClickNode(p, "ST14 SCS Cross Reference")
+        p.OnUI(Sub() Main.grdCrossReference.CurrentCell = TypeRow("LOC").Cells(0))
+        Dim w = CType(OpenModal(p, Function() Main.tsmAddNew), frmCrossReference)
+        Dim listed = p.OnUI(Function() CType(w.colCode.DataSource, DataTable).Rows.Cast(Of DataRow).Select(Function(r) Trim(CStr(r("Value")))).ToList)
+        Assert.Contains("0301", listed)
+        CloseDiscarding(p, w)
+        Assert.True(p.OnUI(Function() Main.tsMain.Enabled))
     End Sub
 
     ' J15: on frmCrossReference a changed SCS code is saved (07/03) and a deleted row removed (07/04);

@@ -89,6 +89,7 @@ Public Class SubstituteTests
         Try
             Assert.Equal("ANNA", p.OnUI(Function() f.qtxtFirst.Text))
             Assert.Equal("412 ELM ST", p.OnUI(Function() f.qtxtAddress.Text))
+            Assert.Equal("CA", p.OnUI(Function() f.qtxtState.Text))
             Assert.Equal({"10 ", "6 DAVIS, CARLA R", "7 EVANS, DAVID L", "8 ", "9 "}, p.OnUI(Function() FindWeek(f, New Date(2025, 10, 6))))
         Finally
             p.OnUI(Sub() f.Close())
@@ -163,6 +164,29 @@ Public Class SubstituteTests
             Assert.Contains("The entered teacher was not found.", save({Nothing, "NOBODY", Nothing, Nothing, Nothing, Nothing, Nothing}))
             Assert.Contains("Periods are required for middle and high schools.", save({"0201", BRIAN, Nothing, Nothing, Nothing, Nothing, Nothing}))
             Assert.Contains("Invalid Pseudo value.", save({"0101", Nothing, Nothing, "P00000", Nothing, Nothing, Nothing}))
+            Assert.Equal(before, File.ReadAllText(Path.Combine(p.DataFolder, "stt_assignments.txt")))
+        Finally
+            p.OnUI(Sub() f.Close())
+        End Try
+    End Sub
+
+    ' J5 rule: a row dated on a day of the shown week that is not a workday (Thanksgiving) stops the save; the
+    ' week-start date moves back to its Monday when the user leaves it, so a late start date still checks the week.
+    <Fact>
+    Public Sub STT010_SaveRefusesADayThatIsNotAWorkday()
+        Dim p = RunningProgram.Instance()
+        SelectEmployee(p, GAIL)
+        Dim f = CType(OpenTask(p, "STT010"), BRIVOZA.frmSTT010)
+        Dim before = File.ReadAllText(Path.Combine(p.DataFolder, "stt_assignments.txt"))
+        Try
+            Dim status = p.OnUI(Function()
+                                    FindWeek(f, New Date(2025, 11, 28))
+                                    RunningProgram.Raise(f.qdtpWeekStart, "OnValidating", New System.ComponentModel.CancelEventArgs())
+                                    EnterRow(f, 27, {"0301", "VACANCY", "ENG9", "P10001", "SI", Nothing, "02"})
+                                    f.tsbSaveReportPreset.PerformClick()
+                                    Return StatusText(f)
+                                End Function)
+            Assert.Contains("This is not a workday.", status)
             Assert.Equal(before, File.ReadAllText(Path.Combine(p.DataFolder, "stt_assignments.txt")))
         Finally
             p.OnUI(Sub() f.Close())
@@ -294,6 +318,7 @@ Public Class SubstituteTests
             Dim history = Function() Rows(CType(f.qgrdAssnHistory.DataSource, DataTable)).Select(Function(r) CDate(r(0)).ToString("MMdd") & " " & Trim(r(2).ToString)).ToList
             Assert.Equal({"0915 BECKER, GAIL", "1006 DAVIS, CARLA R", "1007 EVANS, DAVID L"}, p.OnUI(history))
             Assert.Equal({"13.5", "3.0", "1.0"}, p.OnUI(Function() {f.qtxtTotalDays.Text, f.qtxtCurrentPer.Text, f.qtxtCurrentDaysLT.Text}))
+            Assert.Equal("1.0", p.OnUI(Function() f.qgrdAssnHistory(6, 1).FormattedValue.ToString))
             Dim since = Now.AddSeconds(-1)
             p.OnUI(Sub()
                        f.tsbGridoutput.PerformClick()

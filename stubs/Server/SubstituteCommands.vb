@@ -136,12 +136,12 @@ Public Class SubstituteCommands
                 Trim(rec.Substring(110, 2)), rec.Substring(112, 4), rec.Substring(116, 2), rec.Substring(118, 7)}
     End Function
 
-    ''' <summary>The STT_D_ASSIGNMENT record (84) of the history and the teacher-name check.</summary>
+    ''' <summary>The STT_D_ASSIGNMENT record (86) of the history and the teacher-name check.</summary>
     Private Shared Function HistoryRecord(ByVal dist As String, ByVal ssn As String, ByVal ccyy As String, ByVal dateText As String,
                                           ByVal school As String, ByVal name As String, ByVal subj As String, ByVal pseudo As String,
                                           ByVal type As String, ByVal day As String, ByVal periods As String) As String
         Return ("0" & dist) & Fixed(ssn, 9) & Fixed(ccyy, 4) & Fixed(dateText, 8) & Fixed(school, 4) & Fixed(name, 30) &
-               Fixed(subj, 10) & Fixed(pseudo, 10) & Fixed(type, 2) & CInt(Num(day)).ToString("00") & Fixed(periods, 2)
+               Fixed(subj, 10) & Fixed(pseudo, 10) & Fixed(type, 2) & CInt(Num(day)).ToString("0000") & Fixed(periods, 2)
     End Function
 
     ''' <summary>The PER-PAY record (618) of an employee, with the roster address when there is one.</summary>

@@ -113,7 +113,7 @@ Namespace TELTANORSystem.Databases.PERPAY
     End Structure
 
     ''' <summary>
-    ''' Substitute assignment record. Layout (size 84); widths are plain choices:
+    ''' Substitute assignment record. Layout (size 86); widths are plain choices:
     '''    1   3  (district, not read)
     '''    4   9  StasSubSsn        number
     '''   13   4  (year, not read)
@@ -123,15 +123,15 @@ Namespace TELTANORSystem.Databases.PERPAY
     '''   59  10  StasSubjectGrade  text
     '''   69  10  StasPseudo        text
     '''   79   2  StasSatType       text    "LI", "LO", ...
-    '''   81   2  StasAssignDay     number
-    '''   83   2  StasAssignPeriod  text
+    '''   81   4  StasAssignDay     number, 1 implied decimal (tenths, as STT010 saves the Day: "0010" = 1.0)
+    '''   85   2  StasAssignPeriod  text
     ''' A structure made with New (no argument) has every text member Nothing; src reads a Nothing
     ''' StasTeacherName as "no record found".
     ''' </summary>
     Public Structure STT_D_ASSIGNMENT
         Implements IMasterfileRetriever
 
-        Private Const RecordSize As Integer = 84
+        Private Const RecordSize As Integer = 86
         Private _record As String
 
         Public Property StasSubSsn As Integer
@@ -141,7 +141,7 @@ Namespace TELTANORSystem.Databases.PERPAY
         Public Property StasSubjectGrade As String
         Public Property StasPseudo As String
         Public Property StasSatType As String
-        Public Property StasAssignDay As Integer
+        Public Property StasAssignDay As Double
         Public Property StasAssignPeriod As String
 
         ''' <summary>A blank record (text "", numbers 0, dates Nothing). The argument is not used;
@@ -170,8 +170,8 @@ Namespace TELTANORSystem.Databases.PERPAY
             StasSubjectGrade = GetText(_record, 59, 10)
             StasPseudo = GetText(_record, 69, 10)
             StasSatType = GetText(_record, 79, 2)
-            StasAssignDay = GetInt(_record, 81, 2)
-            StasAssignPeriod = GetText(_record, 83, 2)
+            StasAssignDay = GetDouble(_record, 81, 4, 1)
+            StasAssignPeriod = GetText(_record, 85, 2)
         End Sub
 
         Public Function ToRecord() As String Implements IMasterfileRetriever.ToRecord
@@ -183,8 +183,8 @@ Namespace TELTANORSystem.Databases.PERPAY
             PutText(b, 59, 10, StasSubjectGrade)
             PutText(b, 69, 10, StasPseudo)
             PutText(b, 79, 2, StasSatType)
-            PutLong(b, 81, 2, StasAssignDay)
-            PutText(b, 83, 2, StasAssignPeriod)
+            PutDouble(b, 81, 4, 1, StasAssignDay)
+            PutText(b, 85, 2, StasAssignPeriod)
             Return b.ToString()
         End Function
     End Structure
