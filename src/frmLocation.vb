@@ -243,7 +243,7 @@ Public Class frmLocation : Inherits VirtualMaintForm
     End Sub
 
     ' This function will close the form
-    Public Overrides Sub CloseForm()
+    Public Overrides Sub CloseForm() Handles tsmClose.Click
         Me.Close()
     End Sub
 

@@ -215,7 +215,7 @@ Public Class frmLocationQDBI
 
     End Sub
 
-    Public Overrides Sub CloseForm()
+    Public Overrides Sub CloseForm() Handles tsmClose.Click
 
         Me.Close()
 

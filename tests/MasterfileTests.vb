@@ -61,11 +61,13 @@ Public Class MasterfileTests
         Dim w = CType(OpenModal(p, Function() Main.tsmChange), frmLocation)
         Assert.Equal("Change Location", p.OnUI(Function() w.Text))
         Assert.Equal("VALLEY HIGH", p.OnUI(Function() w.qtxtName.Text))
-        CloseModal(p, w)
+        ' File > Close (F12) closes each screen.
+        p.OnUI(Sub() w.tsmClose.PerformClick())
+        Assert.False(p.OnUI(Function() w.Visible))
 
-        Dim q = OpenModal(p, Function() Main.tsmInspect)
-        Assert.IsType(Of frmLocationQDBI)(q)
-        CloseModal(p, q)
+        Dim q = CType(OpenModal(p, Function() Main.tsmInspect), frmLocationQDBI)
+        p.OnUI(Sub() q.tsmClose.PerformClick())
+        Assert.False(p.OnUI(Function() q.Visible))
     End Sub
 
     ' J15: ST14 lists the six types; frmCrossReference adds a code of a type (a language, two characters), kept by the server.
