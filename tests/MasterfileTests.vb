@@ -69,7 +69,7 @@ Public Class MasterfileTests
         CloseModal(p, q)
     End Sub
 
-    ' J15: ST14 lists the six types; frmCrossReference adds a code of a type, kept by the server.
+    ' J15: ST14 lists the six types; frmCrossReference adds a code picked from the type's list, kept by the server.
     <Fact>
     Public Sub CrossReference_ListAndAdd()
         Dim p = RunningProgram.Instance()
@@ -83,19 +83,18 @@ Public Class MasterfileTests
         Dim w = CType(OpenModal(p, Function() Main.tsmAddNew), frmCrossReference)
         p.OnUI(Sub()
                    w.tsbAdd.PerformClick()
-                   Dim r = modGlobal.dtCrossReferenceDisp.Rows(modGlobal.dtCrossReferenceDisp.Rows.Count - 1)
-                   r("TELTANORCode") = "JURY"
-                   r("SCScode") = "1003"
-                   r("Status") = "A"
-                   w.SaveData()
+                   Dim r = w.qgrdWeek.RowCount - 1
+                   RunningProgram.EnterCell(w.qgrdWeek("colCode", r), "JURY")
+                   RunningProgram.EnterCell(w.qgrdWeek("colSCSCode", r), "1003")
+                   w.tsbSave.PerformClick()
                End Sub)
         Dim rows = p.OnUI(Function() modGlobal.dtCrossReferenceDisp.Rows.Cast(Of DataRow).Select(Function(r) CStr(r("TELTANORCode")).Trim & "=" & CStr(r("SCScode")).Trim).ToList)
         Assert.Contains("JURY=1003", rows)
-        Assert.Contains(IO.File.ReadAllLines(IO.Path.Combine(p.DataFolder, "masterfile-crossref.txt")), Function(l) l.StartsWith("001MAR JURY    1003"))
+        Assert.Contains(Stored(p, "masterfile-crossref.txt"), Function(l) l.StartsWith("001MAR JURY    1003 "))
         CloseModal(p, w)
     End Sub
 
-    ' J15: on frmCrossReference a changed SCS code is saved (07/03) and a deleted row removed (07/04);
+    ' J15: on frmCrossReference the first row, deleted, is removed (07/04) and a changed SCS code is saved (07/03);
     ' every code read back is found in the code list (the record pads codes to 8).
     <Fact>
     Public Sub CrossReference_ChangeAndDelete()
@@ -109,15 +108,15 @@ Public Class MasterfileTests
         Assert.All(codes, Sub(c) Assert.Contains(c, listed))
         p.OnUI(Sub()
                    Dim rowOf As Func(Of String, Integer) = Function(code) w.qgrdWeek.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(CType(r.DataBoundItem, DataRowView)("TELTANORCode")) = code).Index
-                   w.qgrdWeek("colSCSCode", rowOf("PERS")).Value = "1012"
-                   w.qgrdWeek.CurrentCell = w.qgrdWeek("colSCSCode", rowOf("CONF"))
+                   w.qgrdWeek.CurrentCell = w.qgrdWeek("colSCSCode", 0)
                    w.tsbDelete.PerformClick()
-                   Assert.False(w.qgrdWeek.Rows(rowOf("CONF")).Visible)
+                   w.tsbSave.PerformClick()
+                   RunningProgram.EnterCell(w.qgrdWeek("colSCSCode", rowOf("PERS")), "1012")
                    w.tsbSave.PerformClick()
                End Sub)
         Dim lines = Stored(p, "masterfile-crossref.txt")
         Assert.Contains(lines, Function(l) l.StartsWith("001MAR PERS    1012            0000000000000000AJDOE"))
-        Assert.DoesNotContain(lines, Function(l) l.StartsWith("001MAR CONF "))
+        Assert.DoesNotContain(lines, Function(l) l.StartsWith("001MAR ADMN "))
         CloseDiscarding(p, w)
     End Sub
 
@@ -168,8 +167,8 @@ Public Class MasterfileTests
     End Function
 
     ' J16: SC16 lists the district's codes; Add New opens frmAuthMaint, whose Add opens the detail screen
-    ' in add mode (status "A"); Save adds the code (08/02, 534-character record) and its line (08/12,
-    ' 180-character record).
+    ' in add mode (status "A"), where a line added and deleted (never saved) goes; Save adds the code (08/02,
+    ' 534-character record) and its line (08/12, 180-character record; sequence 2, after the deleted one).
     <Fact>
     Public Sub AuthCodes_ListAndAddCodeWithLine()
         Dim p = RunningProgram.Instance()
@@ -179,6 +178,12 @@ Public Class MasterfileTests
         Dim list As frmAuthMaint = Nothing
         Dim d = NewAuthCode(p, list)
         Assert.Equal("A", p.OnUI(Function() CStr(d.qcmbStatus.SelectedValue)))
+        Assert.Equal(0, p.OnUI(Function()
+                                   d.tsbAdd.PerformClick()
+                                   d.grdAuthDetails.CurrentCell = d.grdAuthDetails("Account", 0)
+                                   d.tsbDelete.PerformClick()
+                                   Return d.grdAuthDetails.RowCount
+                               End Function))
         Assert.Equal("Update Complete", SaveWithLines(p, d, "00000000000000001003", "01-0000-1110-5800=100"))
         Dim header = Stored(p, "masterfile-authcodes.txt").Single(Function(l) l.Substring(15, 20) = "00000000000000001003")
         Assert.Equal(534, header.Length)
@@ -190,7 +195,7 @@ Public Class MasterfileTests
         Assert.Equal("JDOE", header.Substring(478, 8).Trim)
         Dim line = Stored(p, "masterfile-authlines.txt").Single(Function(l) l.Substring(7, 20) = "00000000000000001003")
         Assert.Equal("0012026", line.Substring(0, 7))
-        Assert.Equal("00000001", line.Substring(27, 8))
+        Assert.Equal("00000002", line.Substring(27, 8))
         Assert.Equal("01000011105800", line.Substring(35, 50).Trim)
         Assert.Equal("0100000", line.Substring(85, 7))
         CloseDiscarding(p, d)
@@ -261,12 +266,14 @@ Public Class MasterfileTests
         Dim g = list.grdAuthorizationCodes
         Dim rowOf As Func(Of String, Integer) = Function(code) g.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells("colACCode").Value).EndsWith(code)).Index
         p.OnUI(Sub()
-                   g.Item("colACCheckBox", rowOf("1002")).Value = "1"
+                   RunningProgram.EnterCell(g("colACCheckBox", rowOf("1002")), "True")
+                   RunningProgram.EnterCell(g("colACCheckBox", rowOf("1009")), "True")
                    list.qcmbStatusChange.SelectedValue = "S"
                    list.btnChangeSelected.PerformClick()
                    list.tsbSave.PerformClick()
                End Sub)
-        Assert.Equal("S", Stored(p, "masterfile-authcodes.txt").Single(Function(l) l.Substring(15, 20).EndsWith("1002")).Substring(261, 1))
+        Dim statusOf = Function(code As String) Stored(p, "masterfile-authcodes.txt").Single(Function(l) l.Substring(15, 20).EndsWith(code)).Substring(261, 1)
+        Assert.Equal("A S S", statusOf("1001") & " " & statusOf("1002") & " " & statusOf("1009"))
 
         Dim status = p.OnUI(Function()
                                 For Each code In {"1009", "1001"}

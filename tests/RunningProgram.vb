@@ -123,6 +123,22 @@ Public Class RunningProgram
         c.GetType.GetMethod(method, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance, Nothing, {e.GetType}, Nothing).Invoke(c, New Object() {e})
     End Sub
 
+    ''' <summary>Enters a value in a grid cell as the user does (run it on the UI thread): makes the cell current; a tick-box
+    ''' cell is clicked when its tick is to change ("True"/"False"); otherwise the edit begins and the value is typed into the
+    ''' editing box, or in a list cell the item whose shown text starts with it is picked; then the edit ends.</summary>
+    Public Shared Sub EnterCell(ByVal cell As DataGridViewCell, ByVal value As String)
+        Dim g = cell.DataGridView
+        g.CurrentCell = cell
+        If TypeOf cell Is DataGridViewCheckBoxCell Then
+            If CBool(cell.EditedFormattedValue) <> CBool(value) Then Raise(g, "OnCellContentClick", New DataGridViewCellEventArgs(cell.ColumnIndex, cell.RowIndex))
+        Else
+            g.BeginEdit(True)
+            Dim list = TryCast(g.EditingControl, ComboBox)
+            If list Is Nothing Then g.EditingControl.Text = value Else list.SelectedIndex = list.FindString(value)
+        End If
+        g.EndEdit()
+    End Sub
+
     ''' <summary>Double-clicks the task's node in the main form's tree, as the user opens a task (run it on the UI thread).</summary>
     Public Shared Sub DoubleClickTask(ByVal task As String)
         Dim tree = BRIVOZA.EntryPoint._mainForm.treeMain

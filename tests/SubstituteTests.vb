@@ -1,7 +1,6 @@
 ' J5-J8: the substitute tasks STT010, STT011, STT012 and STT020, opened by a double-click in the task tree
 ' (MaintLauncher) for the employee selected in the main form, against the server stand-in.
 Imports System.IO
-Imports System.Reflection
 
 Public Class SubstituteTests
 
@@ -14,16 +13,12 @@ Public Class SubstituteTests
         Return BRIVOZA.EntryPoint._mainForm
     End Function
 
-    Private Shared Sub CallPrivate(ByVal target As Object, ByVal name As String, ByVal ParamArray args() As Object)
-        target.GetType.GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(target, args)
-    End Sub
-
     ''' <summary>Searches the employee by SSN in the main form (Enter in the SSN box) and selects the result.</summary>
     Private Shared Sub SelectEmployee(ByVal p As RunningProgram, ByVal ssn As String)
         p.OnUI(Sub()
                    Main.tabSearch.SelectedIndex = 0
                    Main.mskSSN.Text = ssn
-                   CallPrivate(Main, "mskSSN_KeyDown", Main.mskSSN, New KeyEventArgs(Keys.Enter))
+                   RunningProgram.Raise(Main.mskSSN, "OnKeyDown", New KeyEventArgs(Keys.Enter))
                End Sub)
         Threading.Thread.Sleep(500)
         p.OnUI(Sub()
@@ -67,17 +62,13 @@ Public Class SubstituteTests
         Return f.qgrdWeek.Rows.Cast(Of DataGridViewRow).First(Function(r) CDate(r.Cells("DateCol").Value).Day = day).Index
     End Function
 
-    ''' <summary>Enters values in a day's row as an ended edit does (Nothing leaves a cell as it is): Sch, TeacherName,
-    ''' SubjGrd, Pseudo, TY, Day, P.</summary>
+    ''' <summary>Enters values in a day's row as the user does, cell by cell: typed, or in a list cell the item shown
+    ''' picked (Nothing leaves a cell as it is): Sch, TeacherName, SubjGrd, Pseudo, TY, Day, P.</summary>
     Private Shared Sub EnterRow(ByVal f As BRIVOZA.frmSTT010, ByVal day As Integer, ByVal values As String())
-        Dim r = DayRow(f, day)
         Dim cols = {"Sch", "TeacherName", "SubjGrd", "Pseudo", "TY", "Day", "P"}
-        f.qgrdWeek.CancelEdit()
-        Dim row = CType(f.qgrdWeek.Rows(r).DataBoundItem, DataRowView)
         For c = 0 To cols.Length - 1
-            If values(c) IsNot Nothing Then row(cols(c)) = values(c)
+            If values(c) IsNot Nothing Then RunningProgram.EnterCell(f.qgrdWeek(cols(c), DayRow(f, day)), values(c))
         Next
-        row.EndEdit()
     End Sub
 
     ' J5: STT010 finds the substitute's week: the assignments and an empty row for each free work day.
@@ -112,7 +103,7 @@ Public Class SubstituteTests
         p.OnUI(Sub()
                    lookup.tabSearch.SelectedIndex = 2
                    lookup.txtName.Text = "DAVIS"
-                   CallPrivate(lookup, "txtName_KeyDown", lookup.txtName, New KeyEventArgs(Keys.Enter))
+                   RunningProgram.Raise(lookup.txtName, "OnKeyDown", New KeyEventArgs(Keys.Enter))
                    lookup.tlStrpBttnReturn.PerformClick()
                End Sub)
         While p.OnUI(Function() lookup.Visible)
@@ -123,8 +114,8 @@ Public Class SubstituteTests
                    f.qgrdWeek.ClearSelection()
                    f.qgrdWeek.Rows(DayRow(f, 21)).Selected = True
                    f.tsbDelete.PerformClick()
-                   EnterRow(f, 22, {"0301", "VACANCY", "ENG9", "P10001", "SI", Nothing, "02"})
-                   EnterRow(f, 23, {"0101", Nothing, "GR4", "P10002", "LI", "0010", Nothing})
+                   EnterRow(f, 22, {"0301", "VACANCY", "ENG9", "P10001", "SI", Nothing, "2"})
+                   EnterRow(f, 23, {"0101", Nothing, "GR4", "P10002", "LI", "1.0", Nothing})
                    f.tsbSaveClose.PerformClick()
                End Sub)
         Assert.False(p.OnUI(Function() f.Visible), p.OnUI(Function() StatusText(f)))
@@ -158,7 +149,7 @@ Public Class SubstituteTests
                    End Function
         Try
             p.OnUI(Function() FindWeek(f, New Date(2025, 10, 27)))
-            Assert.Contains("Substitute ID not found in PER-PAY", save({"0101", "999999999", "GR1", "P10001", "SI", "0010", Nothing}))
+            Assert.Contains("Substitute ID not found in PER-PAY", save({"0101", "999999999", "GR1", "P10001", "SI", "1.0", Nothing}))
             Assert.Contains("No STT records found for this Sub ID", save({Nothing, DAVID, Nothing, Nothing, Nothing, Nothing, Nothing}))
             Assert.Contains("The entered teacher was not found.", save({Nothing, "NOBODY", Nothing, Nothing, Nothing, Nothing, Nothing}))
             Assert.Contains("Periods are required for middle and high schools.", save({"0201", BRIAN, Nothing, Nothing, Nothing, Nothing, Nothing}))
@@ -236,7 +227,7 @@ Public Class SubstituteTests
                    End Function
         Assert.Equal({"0001 BAKER, ANNA M O", "0002 CARTER, BRIAN J O"}, p.OnUI(Function() find(f)))
         p.OnUI(Sub()
-                   f.qgrdWeek("colJobStatus", 1).Value = "C"
+                   RunningProgram.EnterCell(f.qgrdWeek("colJobStatus", 1), "Cancelled")
                    f.tsbSaveClose.PerformClick()
                End Sub)
         Assert.False(p.OnUI(Function() f.Visible))

@@ -122,7 +122,8 @@ Namespace TELTANORSystem.GUI.Controls
                     If _grid.CurrentCell IsNot Nothing AndAlso _grid.CurrentCell.RowIndex = index Then _grid.CurrentCell = Nothing
                     item.Delete()
                 Else
-                    MyBase.RemoveAt(index)
+                    ' Mono's RemoveAt calls Remove, which comes back here: an unbound row goes through the base Remove.
+                    MyBase.Remove(Me(index))
                 End If
             End Sub
         End Class
@@ -288,11 +289,51 @@ Namespace TELTANORSystem.GUI.Controls
             _rebinding = True
             Try
                 Dim ds = DataSource
+                ' Mono's re-binding ends an open edit into the data (row 0 after the list is dropped): cancel it.
+                CancelEdit()
                 DataSource = Nothing
                 DataSource = ds
             Finally
                 _rebinding = False
             End Try
+        End Sub
+
+        ''' <summary>An ended edit stores, as on .NET, a list cell's picked item's ValueMember value and a tick-box cell's
+        ''' TrueValue or FalseValue (Mono stores the item's shown text, and True or False, and raises no CellParsing).</summary>
+        Protected Overrides Sub OnCellEndEdit(e As DataGridViewCellEventArgs)
+            Dim cell = If(e.RowIndex >= 0 AndAlso e.ColumnIndex >= 0, Me(e.ColumnIndex, e.RowIndex), Nothing)
+            Dim list = TryCast(cell, DataGridViewComboBoxCell)
+            Dim tick = TryCast(cell, DataGridViewCheckBoxCell)
+            If list IsNot Nothing AndAlso list.DataSource IsNot Nothing AndAlso list.ValueMember <> "" AndAlso list.DisplayMember <> "" Then
+                For Each entry In ListBindingHelper.GetList(list.DataSource)
+                    Dim props = TypeDescriptor.GetProperties(entry)
+                    If CStr(props(list.DisplayMember).GetValue(entry) & "") = CStr(cell.Value & "") Then
+                        cell.Value = props(list.ValueMember).GetValue(entry)
+                        Exit For
+                    End If
+                Next
+            ElseIf tick IsNot Nothing AndAlso cell.Value IsNot Nothing Then
+                Dim v = cell.Value.ToString
+                If v = Boolean.TrueString AndAlso tick.TrueValue IsNot Nothing Then cell.Value = tick.TrueValue
+                If v = Boolean.FalseString AndAlso tick.FalseValue IsNot Nothing Then cell.Value = tick.FalseValue
+            End If
+            MyBase.OnCellEndEdit(e)
+        End Sub
+
+        ''' <summary>Mono binds the grid again when its window is made (before the form's Load), ending an edit opened
+        ''' before (EditOnEnter) into the data, and opens one on the first cell, whose editor then lacks the lists Load
+        ''' fills. .NET opens no edit until the grid is entered: both are cancelled.</summary>
+        Protected Overrides Sub OnHandleCreated(e As EventArgs)
+            CancelEdit()
+            MyBase.OnHandleCreated(e)
+            CancelEdit()
+        End Sub
+
+        ''' <summary>Clearing the current cell leaves its row: .NET then ends the row's edit in the bound list, so what was
+        ''' written to the row reaches the table; Mono leaves it pending (the first row's edit from binding too).</summary>
+        Protected Overrides Sub OnCurrentCellChanged(e As EventArgs)
+            If CurrentCell Is Nothing AndAlso DataSource IsNot Nothing Then BindingContext(DataSource, DataMember).EndCurrentEdit()
+            MyBase.OnCurrentCellChanged(e)
         End Sub
 
         Protected Overrides Sub OnCellMouseDown(e As DataGridViewCellMouseEventArgs)
