@@ -171,7 +171,7 @@ Public Class MainFormTests
     End Sub
 
     ' J18: Grid Output writes the node grid shown (headers and rows) to a CSV file; Print Screen writes
-    ' the form's picture through the stand-in printer and says so; Refresh Grid reads the grid again.
+    ' the form's picture (not one colour) through the stand-in printer and says so; Refresh Grid reads the grid again.
     <Fact>
     Public Sub GridOutputPrintScreenAndRefresh_FromOptionsMenu()
         Dim p = RunningProgram.Instance()
@@ -188,7 +188,10 @@ Public Class MainFormTests
         p.OnUI(Sub() Main.tsmPrint.PerformClick())
         Dim printed = TELTANORSystem.TELTANORNetBase.TELTANORFormPrinter.LastPrintFile
         Assert.NotEqual(before, printed)
-        Assert.True(File.Exists(printed))
+        Using png As New Drawing.Bitmap(printed)
+            Dim first = png.GetPixel(0, 0)
+            Assert.True(Enumerable.Range(0, png.Width * png.Height \ 7).Any(Function(i) png.GetPixel(i * 7 Mod png.Width, i * 7 \ png.Width) <> first), "The picture is one colour")
+        End Using
         Assert.Equal("Screen print has been routed to local printer", p.OnUI(Function() Main.tslStatus.Text))
 
         SeedNode(p, "REF18", "Refreshed")

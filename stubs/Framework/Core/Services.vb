@@ -140,7 +140,10 @@ Namespace TELTANORSystem.TELTANORNetBase
             Dim folder = Path.Combine(TELTANORGlobal.TELTANORPathDataQCCUser, "print")
             Directory.CreateDirectory(folder)
             Using bmp As New Bitmap(Math.Max(1, theForm.Width), Math.Max(1, theForm.Height))
-                theForm.DrawToBitmap(bmp, New Rectangle(0, 0, bmp.Width, bmp.Height))
+                ' The form's area of the screen (Mono's DrawToBitmap paints only the form's background).
+                Using g = Graphics.FromImage(bmp)
+                    g.CopyFromScreen(theForm.Bounds.Location, Point.Empty, bmp.Size)
+                End Using
                 LastPrintFile = Path.Combine(folder, theForm.Name & "_" & Now.ToString("yyyyMMdd_HHmmss_fff") & ".png")
                 bmp.Save(LastPrintFile, Imaging.ImageFormat.Png)
             End Using
