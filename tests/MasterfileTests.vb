@@ -291,7 +291,8 @@ Public Class MasterfileTests
     End Sub
 
     ' J17: SC22 lists the employee cross references; Change opens frmEmpMaint on the selected one, Next
-    ' steps through the grid, Save changes the record (09/03, 139 characters).
+    ' steps through the grid, Save changes the record (09/03, 139 characters); Next after Save starts again
+    ' at the first row (the grid, filled again by the save, has no current row).
     <Fact>
     Public Sub EmpXref_ChangeStepAndSave()
         Dim p = RunningProgram.Instance()
@@ -307,6 +308,8 @@ Public Class MasterfileTests
                    f.tsbSave.PerformClick()
                End Sub)
         Assert.Equal("CARTER, BRIAN J", p.OnUI(Function() f.qtxtEmpName.Text))
+        p.OnUI(Sub() f.tsbNext.PerformClick())
+        Assert.Equal("BAKER, ANNA M", p.OnUI(Function() f.qtxtEmpName.Text))
         Dim rec = Stored(p, "masterfile-empxref.txt").Single(Function(l) l.Substring(3, 9) = "222334444")
         Assert.Equal(139, rec.Length)
         Assert.Equal("001222334444A000000102CAL1", rec.Substring(0, 26))

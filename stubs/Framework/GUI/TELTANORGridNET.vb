@@ -395,7 +395,8 @@ Namespace TELTANORSystem.GUI.Controls
             If row < 0 OrElse row >= Rows.Count OrElse Not Rows(row).Visible Then Return
             Dim col As Integer = ColIndex
             If col < 0 OrElse Not Columns(col).Visible Then
-                Dim first As DataGridViewColumn = Columns.GetFirstColumn(DataGridViewElementStates.Visible)
+                ' Mono's Columns.GetFirstColumn(Visible) finds none.
+                Dim first = Columns.Cast(Of DataGridViewColumn).Where(Function(c) c.Visible).OrderBy(Function(c) c.DisplayIndex).FirstOrDefault
                 If first Is Nothing Then Return
                 col = first.Index
             End If
