@@ -872,8 +872,9 @@ Public Class frmCrossReference : Inherits VirtualMaintForm
     Private Sub tsbAdd_Click(sender As Object, e As EventArgs) Handles tsmAdd.Click, tsbAdd.Click
         dtCrossReferenceDisp.Rows.Add()
         ' The new table row is taken to be the last grid row. Its "Add" flag keeps
-        ' CellValueChanged from marking it "Yes".
+        ' CellValueChanged from marking it "Yes"; its status (read-only) is "A", a newly entered record.
         qgrdWeek("colCrossRefLineChanged", qgrdWeek.RowCount - 1).Value = "Add"
+        qgrdWeek("colStatus", qgrdWeek.RowCount - 1).Value = "A"
         qgrdWeek.GoToRow(qgrdWeek.RowCount - 1)
         _isDirty = True
 

@@ -87,7 +87,6 @@ Public Class MasterfileTests
                    Dim r = w.qgrdWeek.RowCount - 1
                    RunningProgram.EnterCell(w.qgrdWeek("colCode", r), "VI")
                    RunningProgram.EnterCell(w.qgrdWeek("colSCSCode", r), "2003")
-                   RunningProgram.EnterCell(w.qgrdWeek("colStatus", r), "Newly")
                    w.tsbSave.PerformClick()
                End Sub)
         Dim rows = p.OnUI(Function() modGlobal.dtCrossReferenceDisp.Rows.Cast(Of DataRow).Select(Function(r) CStr(r("TELTANORCode")).Trim & "=" & CStr(r("SCScode")).Trim).ToList)
@@ -113,7 +112,6 @@ Public Class MasterfileTests
                                 w.tsbAdd.PerformClick()
                                 Dim r = w.qgrdWeek.RowCount - 1
                                 RunningProgram.EnterCell(w.qgrdWeek("colCode", r), "JURY")
-                                RunningProgram.EnterCell(w.qgrdWeek("colStatus", r), "Newly")
                                 w.tsbSave.PerformClick()
                                 Return String.Join("|", w.Controls.OfType(Of StatusStrip).SelectMany(Function(s) s.Items.Cast(Of ToolStripItem)).Select(Function(i) i.Text))
                             End Function)
