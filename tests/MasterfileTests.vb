@@ -76,7 +76,7 @@ Public Class MasterfileTests
         Dim p = RunningProgram.Instance()
         ClickNode(p, "ST14 SCS Cross Reference")
         Dim types = p.OnUI(Function() modGlobal.dtCrossReference.Rows.Cast(Of DataRow).Select(Function(r) CStr(r("Type")).Trim & ":" & CStr(r("TELTANORCode")).Trim).ToList)
-        Assert.Contains("MAR:ILL", types)
+        Assert.Contains("MAR:IL", types)
         Assert.Contains("MJB:T01000", types)
         Assert.Contains("LOC:0101", types)
 
@@ -111,7 +111,7 @@ Public Class MasterfileTests
         Dim status = p.OnUI(Function()
                                 w.tsbAdd.PerformClick()
                                 Dim r = w.qgrdWeek.RowCount - 1
-                                RunningProgram.EnterCell(w.qgrdWeek("colCode", r), "JURY")
+                                RunningProgram.EnterCell(w.qgrdWeek("colCode", r), "JD")
                                 w.tsbSave.PerformClick()
                                 Return String.Join("|", w.Controls.OfType(Of StatusStrip).SelectMany(Function(s) s.Items.Cast(Of ToolStripItem)).Select(Function(i) i.Text))
                             End Function)
@@ -145,19 +145,19 @@ Public Class MasterfileTests
         Dim w = CType(OpenModal(p, Function() Main.tsmChange), frmCrossReference)
         Dim listed = p.OnUI(Function() CType(w.colCode.DataSource, DataTable).Rows.Cast(Of DataRow).Select(Function(r) CStr(r("Value"))).ToList)
         Dim codes = p.OnUI(Function() modGlobal.dtCrossReferenceDisp.Rows.Cast(Of DataRow).Select(Function(r) CStr(r("TELTANORCode"))).ToList)
-        Assert.Contains("ILL", codes)
+        Assert.Contains("IL", codes)
         Assert.All(codes, Sub(c) Assert.Contains(c, listed))
         p.OnUI(Sub()
                    Dim rowOf As Func(Of String, Integer) = Function(code) w.qgrdWeek.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(CType(r.DataBoundItem, DataRowView)("TELTANORCode")) = code).Index
                    w.qgrdWeek.CurrentCell = w.qgrdWeek("colSCSCode", 0)
                    w.tsbDelete.PerformClick()
                    w.tsbSave.PerformClick()
-                   RunningProgram.EnterCell(w.qgrdWeek("colSCSCode", rowOf("PERS")), "1012")
+                   RunningProgram.EnterCell(w.qgrdWeek("colSCSCode", rowOf("PN")), "1012")
                    w.tsbSave.PerformClick()
                End Sub)
         Dim lines = Stored(p, "masterfile-crossref.txt")
-        Assert.Contains(lines, Function(l) l.StartsWith("001MAR PERS    1012            0000000000000000AJDOE"))
-        Assert.DoesNotContain(lines, Function(l) l.StartsWith("001MAR ADMN "))
+        Assert.Contains(lines, Function(l) l.StartsWith("001MAR PN      1012            0000000000000000AJDOE"))
+        Assert.DoesNotContain(lines, Function(l) l.StartsWith("001MAR AD "))
         CloseDiscarding(p, w)
     End Sub
 
@@ -195,7 +195,7 @@ Public Class MasterfileTests
                           d.qtxtEmpAccessID.Text = "000000103"
                           d.qtxtEmpName.Text = "DAVIS, CARLA R"
                           d.qtxtLocation.Text = "0101"
-                          d.qtxtReason.Text = "JURY"
+                          d.qtxtReason.Text = "JD"
                           For Each line In lines
                               d.tsbAdd.PerformClick()
                               Dim r = d.grdAuthDetails.RowCount - 1
