@@ -134,7 +134,8 @@ Public Class SubstituteTests
 
     ' J5 rules: Save stops at the first bad row with the check's message and sends nothing: a sub ID not in
     ' PER-PAY (10/02) or not a substitute that year (04/01), a teacher name not found (10/03), a middle school
-    ' without periods (type from the locations), a pseudo code the finance server does not know (GLD 07/02).
+    ' without periods (type from the locations), a pseudo code the finance server does not know (GLD 07/02),
+    ' a day that is not a workday.
     <Fact>
     Public Sub STT010_SaveChecksSubIDTeacherNameSchoolAndPseudoCode()
         Dim p = RunningProgram.Instance()
@@ -155,29 +156,13 @@ Public Class SubstituteTests
             Assert.Contains("The entered teacher was not found.", save({Nothing, "NOBODY", Nothing, Nothing, Nothing, Nothing, Nothing}))
             Assert.Contains("Periods are required for middle and high schools.", save({"0201", BRIAN, Nothing, Nothing, Nothing, Nothing, Nothing}))
             Assert.Contains("Invalid Pseudo value.", save({"0101", Nothing, Nothing, "P00000", Nothing, Nothing, Nothing}))
-            Assert.Equal(before, File.ReadAllText(Path.Combine(p.DataFolder, "stt_assignments.txt")))
-        Finally
-            p.OnUI(Sub() f.Close())
-        End Try
-    End Sub
-
-    ' J5 rule: a row dated on a day of the shown week that is not a workday (Thanksgiving) stops the save; the
-    ' week-start date moves back to its Monday when the user leaves it, so a late start date still checks the week.
-    <Fact>
-    Public Sub STT010_SaveRefusesADayThatIsNotAWorkday()
-        Dim p = RunningProgram.Instance()
-        SelectEmployee(p, GAIL)
-        Dim f = CType(OpenTask(p, "STT010"), BRIVOZA.frmSTT010)
-        Dim before = File.ReadAllText(Path.Combine(p.DataFolder, "stt_assignments.txt"))
-        Try
-            Dim status = p.OnUI(Function()
-                                    FindWeek(f, New Date(2025, 11, 28))
-                                    RunningProgram.Raise(f.qdtpWeekStart, "OnValidating", New System.ComponentModel.CancelEventArgs())
-                                    EnterRow(f, 27, {"0301", "VACANCY", "ENG9", "P10001", "SI", Nothing, "02"})
-                                    f.tsbSaveReportPreset.PerformClick()
-                                    Return StatusText(f)
-                                End Function)
-            Assert.Contains("This is not a workday.", status)
+            ' A day of the week shown that is not a workday (Thanksgiving); the week-start date moves back to its Monday
+            ' when the user leaves it, so a late start date still checks the whole week.
+            p.OnUI(Sub()
+                       FindWeek(f, New Date(2025, 11, 28))
+                       RunningProgram.Raise(f.qdtpWeekStart, "OnValidating", New System.ComponentModel.CancelEventArgs())
+                   End Sub)
+            Assert.Contains("This is not a workday.", save({"0301", "VACANCY", "ENG9", "P10001", "SI", Nothing, "02"}))
             Assert.Equal(before, File.ReadAllText(Path.Combine(p.DataFolder, "stt_assignments.txt")))
         Finally
             p.OnUI(Sub() f.Close())
