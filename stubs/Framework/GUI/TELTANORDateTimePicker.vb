@@ -19,6 +19,12 @@ Namespace TELTANORSystem.GUI.Controls
         Private _savedCustomFormat As String
         Private _style As TELTANORDatePickerStyle = TELTANORDatePickerStyle.NotSpecified
 
+        ''' <summary>Mono's drop-down calendar draws no days at the default 8.25 pt font (its rows come out shorter
+        ''' than the text); at 8 pt it draws them.</summary>
+        Public Sub New()
+            CalendarFont = New Font(CalendarFont.FontFamily, 8)
+        End Sub
+
         ''' <summary>What to show when given a date outside MinDate..MaxDate: Current shows today.</summary>
         Public Property DateOnError As TELTANORDateOnErrorSpecs = TELTANORDateOnErrorSpecs.NotSet
 
