@@ -82,6 +82,8 @@ Public Class SubstituteTests
             Assert.Equal("412 ELM ST", p.OnUI(Function() f.qtxtAddress.Text))
             Assert.Equal("CA", p.OnUI(Function() f.qtxtState.Text))
             Assert.Equal({"10 ", "6 DAVIS, CARLA R", "7 EVANS, DAVID L", "8 ", "9 "}, p.OnUI(Function() FindWeek(f, New Date(2025, 10, 6))))
+            ' The list cells show their items' text, as the user reads them.
+            Assert.Equal("1.0", p.OnUI(Function() CStr(f.qgrdWeek("Day", DayRow(f, 6)).FormattedValue)))
         Finally
             p.OnUI(Sub() f.Close())
         End Try

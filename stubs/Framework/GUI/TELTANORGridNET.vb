@@ -304,14 +304,9 @@ Namespace TELTANORSystem.GUI.Controls
             Dim cell = If(e.RowIndex >= 0 AndAlso e.ColumnIndex >= 0, Me(e.ColumnIndex, e.RowIndex), Nothing)
             Dim list = TryCast(cell, DataGridViewComboBoxCell)
             Dim tick = TryCast(cell, DataGridViewCheckBoxCell)
-            If list IsNot Nothing AndAlso list.DataSource IsNot Nothing AndAlso list.ValueMember <> "" AndAlso list.DisplayMember <> "" Then
-                For Each entry In ListBindingHelper.GetList(list.DataSource)
-                    Dim props = TypeDescriptor.GetProperties(entry)
-                    If CStr(props(list.DisplayMember).GetValue(entry) & "") = CStr(cell.Value & "") Then
-                        cell.Value = props(list.ValueMember).GetValue(entry)
-                        Exit For
-                    End If
-                Next
+            If IsListWithMembers(list) Then
+                Dim picked = ListItemField(list, list.DisplayMember, cell.Value, list.ValueMember)
+                If picked IsNot Nothing Then cell.Value = picked
             ElseIf tick IsNot Nothing AndAlso cell.Value IsNot Nothing Then
                 Dim v = cell.Value.ToString
                 If v = Boolean.TrueString AndAlso tick.TrueValue IsNot Nothing Then cell.Value = tick.TrueValue
@@ -319,6 +314,29 @@ Namespace TELTANORSystem.GUI.Controls
             End If
             MyBase.OnCellEndEdit(e)
         End Sub
+
+        ''' <summary>A list cell shows its item's DisplayMember text, as on .NET (Mono shows the stored value).</summary>
+        Protected Overrides Sub OnCellFormatting(e As DataGridViewCellFormattingEventArgs)
+            MyBase.OnCellFormatting(e)
+            If e.RowIndex < 0 OrElse e.ColumnIndex < 0 OrElse e.FormattingApplied OrElse e.Value Is Nothing Then Return
+            Dim list = TryCast(Me(e.ColumnIndex, e.RowIndex), DataGridViewComboBoxCell)
+            If Not IsListWithMembers(list) Then Return
+            Dim shown = ListItemField(list, list.ValueMember, e.Value, list.DisplayMember)
+            If shown IsNot Nothing Then e.Value = shown : e.FormattingApplied = True
+        End Sub
+
+        Private Shared Function IsListWithMembers(ByVal list As DataGridViewComboBoxCell) As Boolean
+            Return list IsNot Nothing AndAlso list.DataSource IsNot Nothing AndAlso list.ValueMember <> "" AndAlso list.DisplayMember <> ""
+        End Function
+
+        ''' <summary>The toMember field of the list cell's item whose fromMember field reads as value; Nothing when none does.</summary>
+        Private Shared Function ListItemField(ByVal list As DataGridViewComboBoxCell, ByVal fromMember As String, ByVal value As Object, ByVal toMember As String) As Object
+            For Each entry In ListBindingHelper.GetList(list.DataSource)
+                Dim props = TypeDescriptor.GetProperties(entry)
+                If CStr(props(fromMember).GetValue(entry) & "") = CStr(value & "") Then Return props(toMember).GetValue(entry)
+            Next
+            Return Nothing
+        End Function
 
         ''' <summary>Mono binds the grid again when its window is made (before the form's Load), ending an edit opened
         ''' before (EditOnEnter) into the data, and opens one on the first cell, whose editor then lacks the lists Load
