@@ -310,6 +310,9 @@ Public Class MasterfileTests
         p.OnUI(Sub()
                    RunningProgram.EnterCell(g("colACCheckBox", rowOf("1002")), "True")
                    RunningProgram.EnterCell(g("colACCheckBox", rowOf("1009")), "True")
+                   ' A tick taken back is not changed.
+                   RunningProgram.EnterCell(g("colACCheckBox", rowOf("1001")), "True")
+                   RunningProgram.EnterCell(g("colACCheckBox", rowOf("1001")), "False")
                    list.qcmbStatusChange.SelectedValue = "S"
                    list.btnChangeSelected.PerformClick()
                    list.tsbSave.PerformClick()

@@ -325,6 +325,37 @@ Namespace TELTANORSystem.GUI.Controls
             If shown IsNot Nothing Then e.Value = shown : e.FormattingApplied = True
         End Sub
 
+        ''' <summary>A tick-box cell whose TrueValue is not True (such as "1") is drawn ticked when it holds it; Mono reads only
+        ''' True/False, so it draws such a cell unticked.</summary>
+        Protected Overrides Sub OnCellPainting(e As DataGridViewCellPaintingEventArgs)
+            MyBase.OnCellPainting(e)
+            Dim tick = TickCellWithValues(e.ColumnIndex, e.RowIndex)
+            If e.Handled OrElse tick Is Nothing OrElse TypeOf e.Value Is Boolean Then Return
+            e.Paint(e.ClipBounds, e.PaintParts And Not DataGridViewPaintParts.ContentForeground)
+            CheckBoxRenderer.DrawCheckBox(e.Graphics, New Point(e.CellBounds.X + (e.CellBounds.Width - 13) \ 2, e.CellBounds.Y + (e.CellBounds.Height - 13) \ 2),
+                                          If(CStr(e.Value & "") = CStr(tick.TrueValue), VisualStyles.CheckBoxState.CheckedNormal, VisualStyles.CheckBoxState.UncheckedNormal))
+            e.Handled = True
+        End Sub
+
+        ''' <summary>A click on such a tick-box cell turns it from what it holds (Mono turns a "1" to ticked again) and the
+        ''' change is ended into the cell at once, so it is drawn as it now stands.</summary>
+        Protected Overrides Sub OnCellContentClick(e As DataGridViewCellEventArgs)
+            Dim tick = TickCellWithValues(e.ColumnIndex, e.RowIndex)
+            If tick IsNot Nothing AndAlso Not TypeOf tick.Value Is Boolean Then
+                tick.EditingCellFormattedValue = (CStr(tick.Value & "") = CStr(tick.TrueValue))
+                tick.EditingCellValueChanged = True
+            End If
+            MyBase.OnCellContentClick(e)
+            If tick IsNot Nothing Then EndEdit()
+        End Sub
+
+        Private Function TickCellWithValues(ByVal col As Integer, ByVal row As Integer) As DataGridViewCheckBoxCell
+            If col < 0 OrElse row < 0 Then Return Nothing
+            Dim tick = TryCast(Me(col, row), DataGridViewCheckBoxCell)
+            If tick Is Nothing OrElse tick.TrueValue Is Nothing OrElse TypeOf tick.TrueValue Is Boolean Then Return Nothing
+            Return tick
+        End Function
+
         Private Shared Function IsListWithMembers(ByVal list As DataGridViewComboBoxCell) As Boolean
             Return list IsNot Nothing AndAlso list.DataSource IsNot Nothing AndAlso list.ValueMember <> "" AndAlso list.DisplayMember <> ""
         End Function
