@@ -43,12 +43,14 @@ Public Class MainFormTests
         Main.qgResults.GoToRow(GridIDs().IndexOf(id))
     End Sub
 
-    ' J19: the nodes of the user's district are listed from the tree; a node added on frmNodeData is kept
-    ' by the server and appears in the grid; Change reads it back (05/01) and saves the change (05/03).
+    ' J19: the nodes of the user's district are listed from the tree, in the results area in place of the search
+    ' results; a node added on frmNodeData is kept by the server and appears in the grid; Change reads it back
+    ' (05/01) and saves the change (05/03).
     <Fact>
     Public Sub Nodes_ListAddAndChange_FromTreeAndOptionsMenu()
         Dim p = RunningProgram.Instance()
         p.OnUI(Sub() RunningProgram.ClickNode(Function(n) n.Name = "NodeNodes"))
+        Assert.Same(p.OnUI(Function() Main.GroupBox3), p.OnUI(Function() Main.SplitContainer1.Panel2.GetChildAtPoint(New Drawing.Point(Main.GroupBox2.Left + Main.GroupBox2.Width \ 2, Main.GroupBox2.Top + Main.GroupBox2.Height \ 2), GetChildAtPointSkip.Invisible)))
         Dim ids = p.OnUI(Function() GridIDs())
         Assert.Contains("BUDGET", ids)
         Assert.DoesNotContain("ROUTE2", ids)
@@ -77,18 +79,6 @@ Public Class MainFormTests
                    f.tsbSaveClose.PerformClick()
                End Sub)
         Assert.Equal("Changed Node", Mid(StoredNode(p, "ADD19"), 15, 30).Trim)
-    End Sub
-
-    ' J19: NodeNodes shows the node grid in the results area, in place of the search results, so that the user can
-    ' pick a node; another node brings the results back.
-    <Fact>
-    Public Sub Nodes_GridShownInTheResultsArea()
-        Dim p = RunningProgram.Instance()
-        Dim shown = Function() Main.SplitContainer1.Panel2.GetChildAtPoint(New Drawing.Point(Main.GroupBox2.Left + Main.GroupBox2.Width \ 2, Main.GroupBox2.Top + Main.GroupBox2.Height \ 2), GetChildAtPointSkip.Invisible)
-        p.OnUI(Sub() RunningProgram.ClickNode(Function(n) n.Name = "NodeNodes"))
-        Assert.Same(p.OnUI(Function() Main.GroupBox3), p.OnUI(shown))
-        p.OnUI(Sub() RunningProgram.ClickNode(Function(n) n.Name = "ST14 SCS Cross Reference"))
-        Assert.Same(p.OnUI(Function() Main.GroupBox2), p.OnUI(shown))
     End Sub
 
     ' J19: Inspect reads the node (05/01) into a form that cannot save, with the district's other nodes

@@ -70,7 +70,8 @@ Public Class MasterfileTests
         Assert.False(p.OnUI(Function() q.Visible))
     End Sub
 
-    ' J15: ST14 lists the six types; frmCrossReference adds a code picked from the type's list (a language, two characters), kept by the server.
+    ' J15: ST14 lists the six types; frmCrossReference adds a code picked from the type's list (a language, two characters),
+    ' refused without an SCS code (nothing stored), then kept by the server.
     <Fact>
     Public Sub CrossReference_ListAndAdd()
         Dim p = RunningProgram.Instance()
@@ -82,11 +83,17 @@ Public Class MasterfileTests
 
         p.OnUI(Sub() Main.grdCrossReference.CurrentCell = TypeRow("MLA").Cells(0))
         Dim w = CType(OpenModal(p, Function() Main.tsmAddNew), frmCrossReference)
+        Dim before = Stored(p, "masterfile-crossref.txt")
+        Dim refused = p.OnUI(Function()
+                                 w.tsbAdd.PerformClick()
+                                 RunningProgram.EnterCell(w.qgrdWeek("colCode", w.qgrdWeek.RowCount - 1), "VI")
+                                 w.tsbSave.PerformClick()
+                                 Return String.Join("|", w.Controls.OfType(Of StatusStrip).SelectMany(Function(s) s.Items.Cast(Of ToolStripItem)).Select(Function(i) i.Text))
+                             End Function)
+        Assert.Contains("SCS Code is required.", refused)
+        Assert.Equal(before, Stored(p, "masterfile-crossref.txt"))
         p.OnUI(Sub()
-                   w.tsbAdd.PerformClick()
-                   Dim r = w.qgrdWeek.RowCount - 1
-                   RunningProgram.EnterCell(w.qgrdWeek("colCode", r), "VI")
-                   RunningProgram.EnterCell(w.qgrdWeek("colSCSCode", r), "2003")
+                   RunningProgram.EnterCell(w.qgrdWeek("colSCSCode", w.qgrdWeek.RowCount - 1), "2003")
                    w.tsbSave.PerformClick()
                End Sub)
         Dim rows = p.OnUI(Function() modGlobal.dtCrossReferenceDisp.Rows.Cast(Of DataRow).Select(Function(r) CStr(r("TELTANORCode")).Trim & "=" & CStr(r("SCScode")).Trim).ToList)
@@ -99,26 +106,6 @@ Public Class MasterfileTests
     Private Shared Function TypeRow(ByVal type As String) As DataGridViewRow
         Return Main.grdCrossReference.Rows.Cast(Of DataGridViewRow).First(Function(r) Trim(CStr(r.Cells(0).Value)) = type)
     End Function
-
-    ' J15 rule: an added row goes through the save checks: without an SCS code it is refused and not stored.
-    <Fact>
-    Public Sub CrossReference_AddedRowWithoutSCSCodeIsRefused()
-        Dim p = RunningProgram.Instance()
-        ClickNode(p, "ST14 SCS Cross Reference")
-        Dim before = Stored(p, "masterfile-crossref.txt")
-        p.OnUI(Sub() Main.grdCrossReference.CurrentCell = TypeRow("MAR").Cells(0))
-        Dim w = CType(OpenModal(p, Function() Main.tsmAddNew), frmCrossReference)
-        Dim status = p.OnUI(Function()
-                                w.tsbAdd.PerformClick()
-                                Dim r = w.qgrdWeek.RowCount - 1
-                                RunningProgram.EnterCell(w.qgrdWeek("colCode", r), "JD")
-                                w.tsbSave.PerformClick()
-                                Return String.Join("|", w.Controls.OfType(Of StatusStrip).SelectMany(Function(s) s.Items.Cast(Of ToolStripItem)).Select(Function(i) i.Text))
-                            End Function)
-        Assert.Contains("SCS Code is required.", status)
-        Assert.Equal(before, Stored(p, "masterfile-crossref.txt"))
-        CloseDiscarding(p, w)
-    End Sub
 
     ' J15: ST14 opened before ST13 (no locations read yet, as at a fresh start): Add New on a LOC row lists the
     ' district's locations, and the main form's commands work afterwards.
