@@ -301,16 +301,15 @@ Namespace TELTANORSystem.GUI.Controls
         ''' <summary>An ended edit stores, as on .NET, a list cell's picked item's ValueMember value and a tick-box cell's
         ''' TrueValue or FalseValue (Mono stores the item's shown text, and True or False, and raises no CellParsing).</summary>
         Protected Overrides Sub OnCellEndEdit(e As DataGridViewCellEventArgs)
-            Dim cell = If(e.RowIndex >= 0 AndAlso e.ColumnIndex >= 0, Me(e.ColumnIndex, e.RowIndex), Nothing)
-            Dim list = TryCast(cell, DataGridViewComboBoxCell)
-            Dim tick = TryCast(cell, DataGridViewCheckBoxCell)
+            Dim list = If(e.RowIndex >= 0 AndAlso e.ColumnIndex >= 0, TryCast(Me(e.ColumnIndex, e.RowIndex), DataGridViewComboBoxCell), Nothing)
+            Dim tick = TickCellWithValues(e.ColumnIndex, e.RowIndex)
             If IsListWithMembers(list) Then
-                Dim picked = ListItemField(list, list.DisplayMember, cell.Value, list.ValueMember)
-                If picked IsNot Nothing Then cell.Value = picked
-            ElseIf tick IsNot Nothing AndAlso cell.Value IsNot Nothing Then
-                Dim v = cell.Value.ToString
-                If v = Boolean.TrueString AndAlso tick.TrueValue IsNot Nothing Then cell.Value = tick.TrueValue
-                If v = Boolean.FalseString AndAlso tick.FalseValue IsNot Nothing Then cell.Value = tick.FalseValue
+                Dim picked = ListItemField(list, list.DisplayMember, list.Value, list.ValueMember)
+                If picked IsNot Nothing Then list.Value = picked
+            ElseIf tick IsNot Nothing AndAlso tick.Value IsNot Nothing Then
+                Dim v = tick.Value.ToString
+                If v = Boolean.TrueString Then tick.Value = tick.TrueValue
+                If v = Boolean.FalseString AndAlso tick.FalseValue IsNot Nothing Then tick.Value = tick.FalseValue
             End If
             MyBase.OnCellEndEdit(e)
         End Sub
