@@ -34,11 +34,11 @@ Friend Module CensusFD_Change
                         arrList.Add(concat)
                     End If
                     concat = ""
+                Case "_"
+                    noparse = True
                 Case <> "|"
                     'Adds the chars until the pipe is reached
                     concat = concat & CStr(c)
-                Case "_"
-                    noparse = True
             End Select
         Next
 
@@ -87,11 +87,11 @@ Friend Module CensusFD_Change
                         arrList.Add(concat)
                     End If
                     concat = ""
+                Case "_"
+                    noparse = True
                 Case <> "|"
                     'Adds the chars until the pipe is reached
                     concat = concat & CStr(c)
-                Case "_"
-                    noparse = True
             End Select
         Next
 
