@@ -478,6 +478,7 @@ End Class
 
         'Remove the handlers first
         RemoveHandler EntryPoint._SocketCallBack.NotifyReceiveComplete, AddressOf LinkNode.ProcessLinkNodeRetrieval
+        RemoveHandler EntryPoint._SocketCallBack.NotifyServerTimeout, AddressOf HandleTimeout
 
         '--- Indicate we are processing the records ---
         _IsProcessing = True
@@ -499,6 +500,10 @@ End Class
 
         'Split the records accordingly
         Dim TaskBuffers() As String = SplitRecords(TaskRecords, BUFFER_LENGTH)
+        If TaskBuffers Is Nothing Then
+            _IsProcessing = False
+            Exit Sub
+        End If
 
         'Start parsing the data into Taskstack objects
         ReDim _SearchResults(0)
@@ -521,12 +526,12 @@ End Class
 
         For Each buffer As String In RecordBuffers
             Dim iChar As Integer = 1
-            ' CInt rounds half to even, so a 400-character buffer gives 2 slots of 160, and so
-            ' does a 240-character one. If no slot is taken, the result is Nothing.
-            For s As Integer = 0 To CInt(buffer.Length / RecordLen) - 1
+            ' Integer division drops any partial slot, so a 400-character buffer gives 2 slots of
+            ' 160 and a 240-character one gives 1. If no slot is taken, the result is Nothing.
+            For s As Integer = 0 To (buffer.Length \ RecordLen) - 1
 
                 ' A slot whose first character is a space or "0" is treated as empty and not
-                ' added. The read position iChar moves on only when a record is taken.
+                ' added. The read position iChar moves on after every slot.
                 If Not Mid(buffer, iChar, 1) = " " Then
                     If Not Mid(buffer, iChar, 1) = "0" Then
 
@@ -534,9 +539,9 @@ End Class
                         ReDim Preserve TaskStackRecords(iNames - 1)
                         Call Mid(buffer, iChar, RecordLen)
                         TaskStackRecords(iNames - 1) = Mid(buffer, iChar, RecordLen)
-                        iChar = iChar + RecordLen
                     End If
                 End If
+                iChar = iChar + RecordLen
             Next s
         Next buffer
 
@@ -561,8 +566,31 @@ End Class
     End Function
 
     Public Overrides Function Clone() As Object
-        ' MemberwiseClone is shallow, so the copy shares its HotKey object with the original.
-        Return MemberwiseClone()
+        ' The base clone builds fresh tree node state; the fields are then copied, so the copy
+        ' shares its HotKey object with the original.
+        Dim copy As LinkNode = CType(MyBase.Clone(), LinkNode)
+        With copy
+            ._RecordType = _RecordType
+            ._MasterFileID = _MasterFileID
+            ._filler_1 = _filler_1
+            ._Description = _Description
+            ._Version = _Version
+            ._Category_1 = _Category_1
+            ._Category_2 = _Category_2
+            ._Category_3 = _Category_3
+            ._Category_RFU = _Category_RFU
+            ._ModuleOrTaskFlag = _ModuleOrTaskFlag
+            ._ModuleOrTaskName = _ModuleOrTaskName
+            ._filler_2 = _filler_2
+            ._TitleBarDescription = _TitleBarDescription
+            ._AdditionalRFU = _AdditionalRFU
+            ._SecurityFlag = _SecurityFlag
+            ._enabled = _enabled
+            ._writable = _writable
+            ._HotKey = _HotKey
+            ._RequiresLogging = _RequiresLogging
+        End With
+        Return copy
     End Function
 
     Public Overrides Function ToString() As String
@@ -676,6 +704,7 @@ Public Class LogonUser
         ' The receive handler is removed first, so later replies on the shared callback do not run
         ' this again.
         RemoveHandler EntryPoint._SocketCallBack.NotifyReceiveComplete, AddressOf ProcessIDtoNameData
+        RemoveHandler EntryPoint._SocketCallBack.NotifyServerTimeout, AddressOf HandleTimeout
         _IsGettingHash = False
         _IsProcessing = True
         ' Each ID-to-name record is 48 characters. The ID is read from characters 3 to 10 and the

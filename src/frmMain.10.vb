@@ -92,6 +92,7 @@ Partial Public Class frmMain
         AddHandler _SocketCallBack.NotifyReceiveComplete, AddressOf ProcessSchoolData
         AddHandler _SocketCallBack.NotifyProcessCommand, AddressOf ProcessSchoolData
 
+        RemoveHandler _SocketCallBack.NotifyServerTimeout, AddressOf HandleTimeout
         AddHandler _SocketCallBack.NotifyServerTimeout, AddressOf HandleTimeout
 
         _MySocketProxy.TaskInfo = New ServerTaskInfo("HRE", _
@@ -252,6 +253,7 @@ Partial Public Class frmMain
 
 
         AddHandler _SocketCallBack.NotifyReceiveComplete, AddressOf ProcessAbsenceType
+        RemoveHandler _SocketCallBack.NotifyServerTimeout, AddressOf HandleTimeout
         AddHandler _SocketCallBack.NotifyServerTimeout, AddressOf HandleTimeout
 
         _MySocketProxy.TaskInfo = New ServerTaskInfo("HRE", _
@@ -493,6 +495,7 @@ Partial Public Class frmMain
 
         AddHandler _SocketCallBack.NotifyReceiveComplete, AddressOf ProcessEmpMaint
         AddHandler _SocketCallBack.NotifyProcessCommand, AddressOf ProcessEmpMaint
+        RemoveHandler _SocketCallBack.NotifyServerTimeout, AddressOf HandleTimeout
         AddHandler _SocketCallBack.NotifyServerTimeout, AddressOf HandleTimeout
 
         _MySocketProxy.TaskInfo = New ServerTaskInfo("HRE", _

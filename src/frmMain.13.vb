@@ -342,6 +342,7 @@ Partial Public Class frmMain
       _IsSearching = True
       AddHandler EntryPoint._GLSCB.NotifyReceiveComplete, AddressOf ProcessPseudoCode
       AddHandler EntryPoint._GLSCB.NotifyProcessCommand, AddressOf ProcessPseudoCode
+      RemoveHandler EntryPoint._GLSCB.NotifyServerTimeout, AddressOf HandleTimeout
       AddHandler EntryPoint._GLSCB.NotifyServerTimeout, AddressOf HandleTimeout
 
       EntryPoint._GLSocketProxy.TaskInfo = New ServerTaskInfo("GLD", "GLD", "GENERAL")

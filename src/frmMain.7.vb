@@ -595,6 +595,7 @@ Partial Public Class frmMain
 
         AddHandler _SocketCallBack.NotifyReceiveComplete, AddressOf ProcessAuthorizationHeaders
         AddHandler _SocketCallBack.NotifyProcessCommand, AddressOf ProcessAuthorizationHeaders
+        RemoveHandler _SocketCallBack.NotifyServerTimeout, AddressOf HandleTimeout
         AddHandler _SocketCallBack.NotifyServerTimeout, AddressOf HandleTimeout
 
         ' Start Task

@@ -148,6 +148,7 @@ Partial Public Class frmMain
         ' ProcessSaveAssignmentData.
         AddHandler EntryPoint._SocketCallBack.NotifyReceiveComplete, AddressOf ProcessSaveAssignmentData
         AddHandler EntryPoint._SocketCallBack.NotifyProcessCommand, AddressOf ProcessSaveAssignmentData
+        RemoveHandler EntryPoint._SocketCallBack.NotifyServerTimeout, AddressOf HandleTimeout
         AddHandler EntryPoint._SocketCallBack.NotifyServerTimeout, AddressOf HandleTimeout
         EntryPoint._MySocketProxy.TaskInfo = New ServerTaskInfo("HRE", "HRSTT", "GENERAL")
         EntryPoint._MySocketProxy.SendCommand(New ServerCommandInfo(EntryPoint._MySocketProxy.TaskInfo, "02", "02", "02", "Y", strRecord.ToString()))
@@ -217,6 +218,7 @@ Partial Public Class frmMain
         _IsSearching = True
         AddHandler EntryPoint._SocketCallBack.NotifyReceiveComplete, AddressOf ProcessNameData
         AddHandler EntryPoint._SocketCallBack.NotifyProcessCommand, AddressOf ProcessNameData
+        RemoveHandler EntryPoint._SocketCallBack.NotifyServerTimeout, AddressOf HandleTimeout
         AddHandler EntryPoint._SocketCallBack.NotifyServerTimeout, AddressOf HandleTimeout
 
         EntryPoint._MySocketProxy.TaskInfo = New ServerTaskInfo("HRE", "HRSTT", "GENERAL")
@@ -331,6 +333,7 @@ Partial Public Class frmMain
 
         AddHandler EntryPoint._SocketCallBack.NotifyReceiveComplete, AddressOf ProcessCrossRef
         AddHandler EntryPoint._SocketCallBack.NotifyProcessCommand, AddressOf ProcessCrossRef
+        RemoveHandler EntryPoint._SocketCallBack.NotifyServerTimeout, AddressOf HandleTimeout
         AddHandler EntryPoint._SocketCallBack.NotifyServerTimeout, AddressOf HandleTimeout
 
         EntryPoint._MySocketProxy.TaskInfo = New ServerTaskInfo("HRE", "HRSTT", "GENERAL")
