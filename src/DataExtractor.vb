@@ -68,10 +68,11 @@ Public Class DataExtractor
         dpx.GetData()
         Application.DoEvents()
 
-        ' No messages are pumped here. GetData has already returned, so this exits only if an
+        ' No messages are pumped here. GetData has already returned, so an answer exists only if an
         ' insert callback set bDoneChecking during that call.
-        Do                    'wait for DPX to have an Answer
-        Loop Until bDoneChecking
+        If Not bDoneChecking Then    'DPX gave no Answer
+            Return False
+        End If
 
         If Not bValid Then
             Return bValid
@@ -110,8 +111,9 @@ Public Class DataExtractor
             dpx.GetData()
             Application.DoEvents()
 
-            Do                    'wait for DPX to have an Answer(Takes longer with STT)
-            Loop Until bDoneChecking
+            If Not bDoneChecking Then    'DPX gave no Answer for STT
+                Return False
+            End If
 
             If Not bValid Then
                 Return bValid
