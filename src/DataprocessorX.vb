@@ -110,9 +110,12 @@ Public Class DataprocessorX
         AddStatus(0, strError)
         _errorAdded = True
         Dim records() As String = Nothing
-        _InsertRecordDelegate.Invoke(records, False)
+        If _InsertRecordDelegate IsNot Nothing Then
+            _InsertRecordDelegate.Invoke(records, False)
+        End If
         _errorAdded = True
         remAccumEventHandels()
+        _IsProcessing = False
     End Sub
 
     ' Search Event to handle receive event from server
@@ -180,7 +183,7 @@ Public Class DataprocessorX
                     Dim intsize As Int32
                     Dim extract As String
                     For j As Integer = LBound(records) To UBound(records)
-                        Do While records(j).Length > 0
+                        Do While records(j) IsNot Nothing AndAlso records(j).Length > 0
                             extract = Mid$(records(j), 1, 2)
                             ' A blank or one-character tag drops the rest of this record.
                             If extract.Trim.Length < 2 Then
