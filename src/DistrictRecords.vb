@@ -49,11 +49,12 @@ Public Class DistrictRecords
         Dim dv As New DataView(_DistrictsDataSet, findstr, "No", DataViewRowState.CurrentRows)
         For Each dr As DataRowView In dv
             Dim c As PERPAY.DISTRICT
-            c = New PERPAY.DISTRICT
+            c = Nothing
             ' A DataObject that cannot be converted is ignored.
             Try
                 c = dr("DataObject")
             Catch ex As System.Exception
+                Continue For
             End Try
             If Not IsNothing(c) Then
                 returnvar = c.No & " - " & c.Name
