@@ -141,6 +141,7 @@ Partial Public Class Employee
 
     Private Shared Sub ProcessEmployeeSearch(ByVal sender As Object, ByRef MH As TELTANORSystem.TELTANORNetBase.TELTANORSocketProxy.MessageHeaderNET, ByVal strInfo As String, ByVal ServerReqStatus As TELTANORSystem.TELTANORNetBase.TELTANORSocketProxy.ServerRequestStatus)
         RemoveHandler EntryPoint._SocketCallBack.NotifyReceiveComplete, AddressOf ProcessEmployeeSearch
+        RemoveHandler EntryPoint._SocketCallBack.NotifyServerTimeout, AddressOf HandleTimeout
         _IsProcessing = True
         _IsSearching = False
         'Handle a "no data" response
