@@ -16,6 +16,7 @@ Partial Public Class Employee
                                                 ByVal ServerReqStatus As TELTANORSocketProxy.ServerRequestStatus)
         Dim vntRecords() As String = Nothing
         Dim blnHasNameHistory As Boolean
+        Dim blnNoRecords As Boolean
 
         With MH
             Select Case .strCmd
@@ -29,6 +30,7 @@ Partial Public Class Employee
                                     ' perpay record.
                                     If vntRecords(LBound(vntRecords)) Is Nothing Then
                                         _MainForm.DisplayStatus("No perpay records found")
+                                        blnNoRecords = True
                                         If SuppressProgressForEmpData Then Exit Select
                                         ShowProgress(ApplicationFriendlyName, "No perpay records found", 15, True, False, 0)
                                         Exit Select
@@ -44,6 +46,7 @@ Partial Public Class Employee
 
                                 Case "04"
                                     _MainForm.DisplayStatus("No perpay records found")
+                                    blnNoRecords = True
                                     If Not SuppressProgressForEmpData Then ShowProgress(ApplicationFriendlyName, "No perpay records found", 15, True, False, 0)
                                     Exit Select
                             End Select
@@ -53,6 +56,11 @@ Partial Public Class Employee
 
         ' Lets pending screen updates run before the long field mapping below.
         System.Windows.Forms.Application.DoEvents()
+
+        If blnNoRecords Then
+            _IsProcessing = False
+            Exit Sub
+        End If
 
         Dim ObjEmp As Employee
 
@@ -182,6 +190,7 @@ Partial Public Class Employee
         ' lookups from running them twice.
         AddHandler _SocketCallBack.NotifyReceiveComplete, AddressOf ProcessGetEmployee
         AddHandler _SocketCallBack.NotifyServerTimeout, AddressOf HandleTimeout
+        Try
         ' Set before sending so the first wait loop cannot pass before the reply is handled.
         _WaitingForPerPay = True
 
@@ -228,6 +237,7 @@ Partial Public Class Employee
             System.Windows.Forms.Application.DoEvents()
         End While
 
+        Finally
         ' Each removal is wrapped separately so a failure in one still lets the other run and
         ' the result be returned.
         Try
@@ -238,6 +248,7 @@ Partial Public Class Employee
         Try
             RemoveHandler _SocketCallBack.NotifyServerTimeout, AddressOf HandleTimeout
         Catch ex As Exception
+        End Try
         End Try
         If Not SuppressProgressForEmpData Then CloseProgress()
         _MainForm.DisplayStatus(Nothing)
