@@ -920,6 +920,8 @@ Imports HRSTT = BRIVOZA
             End With
 
         Catch ex As Exception
+            EntryPoint._mainForm.DisplayStatus(ex.Message)
+            Call CloseProgress()
         End Try
         Busy = False
         Return e
@@ -989,8 +991,14 @@ Imports HRSTT = BRIVOZA
 
                     ' Every batch reuses the same server task and command codes. Only the search
                     ' string differs.
-                    SearchSocket.TaskInfo = New ServerTaskInfo("HRE", "HRELSX", "GENERAL")
-                    SearchSocket.SendCommand(New ServerCommandInfo(SearchSocket.TaskInfo, "02", "05", "00", "N", SearchString.ToString))
+                    Try
+                        SearchSocket.TaskInfo = New ServerTaskInfo("HRE", "HRELSX", "GENERAL")
+                        SearchSocket.SendCommand(New ServerCommandInfo(SearchSocket.TaskInfo, "02", "05", "00", "N", SearchString.ToString))
+                    Catch
+                        RemoveHandler .NotifyReceiveComplete, AddressOf getEmployeeArrayProcessCommand
+                        RemoveHandler .NotifyServerTimeout, AddressOf HandleTimeout
+                        Throw
+                    End Try
 
                     ' Wait here until getEmployeeArrayProcessCommand clears _IsSearching. DoEvents
                     ' keeps the UI pumping, so this method must run where the socket callback can
@@ -1069,6 +1077,7 @@ Imports HRSTT = BRIVOZA
                 If Not _SuppressProgressForEmpSearch Then
                     ShowProgress(ApplicationFriendlyName, "No records found", 56, True, False, 0)
                 End If
+                _SearchResults = New EMP_DATA() {}
                 _IsProcessing = False
 
                 Exit Sub
