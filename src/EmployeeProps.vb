@@ -272,8 +272,8 @@ Public Shared Sub DeleteEmployeeSerialization(ByVal dist() As String, ByVal empS
 
             Else
                 DeleteEmployeeSerialization(dist(pos), anEmpSSN)
-                pos += 1
             End If
+            pos += 1
         Next
     End If
 End Sub
@@ -284,7 +284,7 @@ Public Shared Sub DeleteAllEmployeeSerialization()
         Dim folderInfo As New DirectoryInfo(_SerializationFolder)
         Dim fileInfo As FileInfo() = folderInfo.GetFiles()
         For Each theFile As FileInfo In fileInfo
-            If theFile.Extension.Contains("emp") Then theFile.Delete()
+            If String.Equals(theFile.Extension, ".emp", StringComparison.OrdinalIgnoreCase) Then theFile.Delete()
         Next
     Catch ex As Exception
     End Try
@@ -320,6 +320,7 @@ Public Shared Function GetEmployeeNameHistory(ByRef SearchSocket As TELTANORSock
     End While
 
     Try
+        RemoveHandler _SocketCallBack.NotifyReceiveComplete, AddressOf ProcessGetEmployeeNameHistory
         RemoveHandler _SocketCallBack.NotifyServerTimeout, AddressOf HandleTimeout
     Catch ex As Exception
     End Try
@@ -444,6 +445,7 @@ Public Shared Function GetEmployeeKeyComments(ByRef SearchSocket As TELTANORSock
     End While
 
     Try
+        RemoveHandler _SocketCallBack.NotifyReceiveComplete, AddressOf ProcessGetEmployeeKeyComments
         RemoveHandler _SocketCallBack.NotifyServerTimeout, AddressOf HandleTimeout
     Catch ex As Exception
     End Try
