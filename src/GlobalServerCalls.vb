@@ -82,6 +82,9 @@ Public NotInheritable Class GlobalServerCalls
 
 	Private Shared Sub HandleTimeout(sender As Object)
 		remDatabaseEventHandles()
+		RemoveHandler _SocketCallBack.NotifyReceiveComplete, AddressOf ProcessGetEIDCodeTable
+		RemoveHandler _SocketCallBack.NotifyReceiveComplete, AddressOf ProcessFileCheckQDBI
+		RemoveHandler _SocketCallBack.NotifyProcessCommand, AddressOf ProcessFileCheckQDBI
 		_IsProcessing = False
 		' The flag is cleared before CloseProgress, and its errors are swallowed, so a timeout
 		' always ends the wait.
@@ -470,12 +473,14 @@ Public NotInheritable Class GlobalServerCalls
 				Return
 
 			Case STR_03
+				RemoveHandler _SocketCallBack.NotifyServerTimeout, AddressOf HandleTimeout
 				RemoveHandler _SocketCallBack.NotifyReceiveComplete, AddressOf ProcessFileCheckQDBI
 				RemoveHandler _SocketCallBack.NotifyProcessCommand, AddressOf ProcessFileCheckQDBI
 				_IsProcessing = False
 				Return
 
 			Case STR_04
+				RemoveHandler _SocketCallBack.NotifyServerTimeout, AddressOf HandleTimeout
 				RemoveHandler _SocketCallBack.NotifyReceiveComplete, AddressOf ProcessFileCheckQDBI
 				RemoveHandler _SocketCallBack.NotifyProcessCommand, AddressOf ProcessFileCheckQDBI
 				booValidFile = False
