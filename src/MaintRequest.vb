@@ -190,11 +190,13 @@ Public Class MaintRequest
     Public Overloads Function Equals(other As MaintRequest) As Boolean Implements IEquatable(Of MaintRequest).Equals
         ' VB string equality treats Nothing and "" as equal, so two requests without a screen name
         ' compare equal.
+        If other Is Nothing Then Return False
         If Me.MaintName = other.MaintName Then Return True
         Return False
     End Function
 
     Public Shared Operator =(a As MaintRequest, b As MaintRequest) As Boolean
+        If a Is Nothing Then Return b Is Nothing
         Return a.Equals(b)
     End Operator
 

@@ -262,6 +262,7 @@ Public Class VirtualMaintForm
   ''' Equality follows the comparison of the two requests, not the form instances.
   ''' </summary>
   Public Overloads Function Equals(ByVal other As VirtualMaintForm) As Boolean Implements IEquatable(Of VirtualMaintForm).Equals
+    If other Is Nothing Then Return False
     Return (Me.CurrMaintRequest = other.CurrMaintRequest)
   End Function
 

@@ -251,6 +251,7 @@ Public Class VirtualReportForm
   ''' Two forms are equal when their report requests compare equal, whatever the form instances.
   ''' </summary>
   Public Overloads Function Equals(ByVal other As VirtualReportForm) As Boolean Implements IEquatable(Of VirtualReportForm).Equals
+    If other Is Nothing Then Return False
     Return (Me.CurrReportRequest = other.CurrReportRequest)
   End Function
 
