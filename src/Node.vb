@@ -167,6 +167,10 @@ Public Class Node
                 RemoveHandler EntryPoint._SocketCallBack.NotifyReceiveComplete, AddressOf UpdateDone
             ElseIf _IsGettingHash Then
                 RemoveHandler EntryPoint._SocketCallBack.NotifyReceiveComplete, AddressOf ProcessIDtoNameDescData
+            ElseIf _IsAdding Then
+                RemoveHandler EntryPoint._SocketCallBack.NotifyReceiveComplete, AddressOf AddDone
+            ElseIf _IsGettingGrid Then
+                RemoveHandler EntryPoint._SocketCallBack.NotifyReceiveComplete, AddressOf ProcessGridData
             ElseIf _IsDeleting Then
                 RemoveHandler EntryPoint._SocketCallBack.NotifyReceiveComplete, AddressOf DeleteDone
             Else
@@ -186,6 +190,8 @@ Public Class Node
         ' Clearing these flags ends the DoEvents wait loops in GetNodeRecord, Update and
         ' GetAllRecords, which would otherwise spin forever after a timeout.
         _IsSearching = False
+        _IsAdding = False
+        _IsDeleting = False
         _IsGettingAllRecords = False
         _IsUpdating = False
         _IsGettingGrid = False
@@ -203,6 +209,10 @@ Public Class Node
                 RemoveHandler EntryPoint._SocketCallBack.NotifyReceiveComplete, AddressOf UpdateDone
             ElseIf _IsGettingHash Then
                 RemoveHandler EntryPoint._SocketCallBack.NotifyReceiveComplete, AddressOf ProcessIDtoNameDescData
+            ElseIf _IsAdding Then
+                RemoveHandler EntryPoint._SocketCallBack.NotifyReceiveComplete, AddressOf AddDone
+            ElseIf _IsGettingGrid Then
+                RemoveHandler EntryPoint._SocketCallBack.NotifyReceiveComplete, AddressOf ProcessGridData
             ElseIf _IsDeleting Then
                 RemoveHandler EntryPoint._SocketCallBack.NotifyReceiveComplete, AddressOf DeleteDone
             Else
@@ -223,6 +233,8 @@ Public Class Node
         ' Clearing these flags ends the DoEvents wait loops in GetNodeRecord, Update and
         ' GetAllRecords after the server reports an error.
         _IsSearching = False
+        _IsAdding = False
+        _IsDeleting = False
         _IsGettingAllRecords = False
         _IsUpdating = False
         _IsGettingGrid = False
@@ -253,7 +265,7 @@ Public Class Node
         AddHandler EntryPoint._SocketCallBack.NotifyReceiveComplete, AddressOf AddDone
         AddHandler EntryPoint._SocketCallBack.NotifyServerTimeout, AddressOf HandleTimeout
         AddHandler EntryPoint._SocketCallBack.NotifyErrorInfo, AddressOf HandleError
-        _IsUpdating = True
+        _IsAdding = True
         EntryPoint._mainForm.DisplayStatus("Processing Node Add")
 
         TELTANORNetBase.TELTANORGlobal.ShowProgress(TELTANORGlobal.ApplicationFriendlyName, "Processing Node", 1)
@@ -725,6 +737,8 @@ Public Class Node
 
     Protected Friend Sub ProcessNodeRequest(ByVal sender As Object, ByRef MH As TELTANORNetBase.TELTANORSocketProxy.MessageHeaderNET, ByVal strInfo As String, ByVal ServerReqStatus As TELTANORNetBase.TELTANORSocketProxy.ServerRequestStatus)
         RemoveHandler EntryPoint._SocketCallBack.NotifyReceiveComplete, AddressOf ProcessNodeRequest
+        RemoveHandler EntryPoint._SocketCallBack.NotifyErrorInfo, AddressOf HandleError
+        RemoveHandler EntryPoint._SocketCallBack.NotifyServerTimeout, AddressOf HandleTimeout
         ' _IsProcessing is raised before _IsSearching drops, so GetNodeRecord never sees both
         ' flags False while the reply is still being parsed.
         _IsProcessing = True
@@ -900,12 +914,11 @@ Public Class Node
 
                             Try
                                 ' M_REQ_NODEData is reused across iterations. If FromString fails,
-                                ' the node from the previous element stays in place and fills this
-                                ' row; for the first element, that is the blank node from the
-                                ' NodeData constructor.
+                                ' the error is passed to the outer Catch and this element is
+                                ' skipped.
                                 M_REQ_NODEData.Node = M_REQ_NODEData.Node.FromString(T(I), EntryPoint._MySocketProxy.ServerDataType)
                             Catch
-
+                                Throw
                             End Try
                             Try
                                 _IDtoNameDesc_Hash.Add(Trim(M_REQ_NODEData.Node.RqndNode.ToString), _
