@@ -196,7 +196,7 @@ End Class
             Exit Sub
         End If
         For Each theEE As Employee In _RecentlyViewedEmployees.ToArray
-            If theEE Is theEmp Then
+            If theEE.SSN = theEmp.SSN Then
                 theEE.FirstName = theEmp.FirstName
                 theEE.MiddleName = theEmp.MiddleName
                 theEE.LastName = theEmp.LastName
@@ -288,13 +288,12 @@ End Class
         Catch ex As Exception
             Return False
         Finally
-            Try
-                System.IO.File.Encrypt(filePath)
-            Catch ex As Exception
-
-            Finally
-                tFileStream.Close()
-            End Try
+            tFileStream.Close()
+        End Try
+        Try
+            System.IO.File.Encrypt(filePath)
+        Catch ex As Exception
+            Return False
         End Try
         Return True
     End Function
