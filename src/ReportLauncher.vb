@@ -23,6 +23,7 @@ Public Class ReportLauncher
         Dim TaskReq As TELTANORDataStructures.ServerTaskInfo = New TELTANORDataStructures.ServerTaskInfo("HRE", "HRSTT", "GENERAL")
         EntryPoint._MySocketProxy.SendCommand(TaskReq, New TELTANORDataStructures.ServerCommandInfo(TaskReq, cmd, opt, status, "Y", strAddInfo))
         While _IsProcessing : Application.DoEvents() : End While
+        RemoveHandler EntryPoint._SocketCallBack.NotifyServerTimeout, AddressOf HandleTimeout
         Return _requestReportResult
     End Function
 
@@ -55,6 +56,7 @@ Public Class ReportLauncher
                         _IsProcessing = False
                     Case Else
                         RemoveHandler EntryPoint._SocketCallBack.NotifyProcessCommand, AddressOf ProcessRequestReport
+                        _IsProcessing = False
                 End Select
             Catch ex As Exception
                 RemoveHandler EntryPoint._SocketCallBack.NotifyProcessCommand, AddressOf ProcessRequestReport
