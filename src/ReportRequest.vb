@@ -94,9 +94,11 @@ Public Class ReportRequest
         InstanceCount += 1
     End Sub
     Public Overloads Function Equals(other As ReportRequest) As Boolean Implements IEquatable(Of ReportRequest).Equals
+        If other Is Nothing Then Return False
         Return Me.RepName = other.RepName
     End Function
     Public Shared Operator =(ByVal a As ReportRequest, ByVal b As ReportRequest) As Boolean
+        If a Is Nothing Then Return b Is Nothing
         Return a.Equals(b)
     End Operator
     Public Shared Operator <>(ByVal a As ReportRequest, ByVal b As ReportRequest) As Boolean
