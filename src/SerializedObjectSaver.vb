@@ -213,6 +213,8 @@ Public Class SerializedObjectSaver
         ' The flag is raised only after all pieces are sent. The wait ends on the first reply
         ' handled by ProcessCommand or on a timeout.
         _IsSearching = True
+        AddHandler EntryPoint._SocketCallBack.NotifyProcessCommand, AddressOf ProcessCommand
+        AddHandler EntryPoint._SocketCallBack.NotifyServerTimeout, AddressOf HandleTimeout
         substrKey = ""
         ' The 03 command closes the save and carries an empty body with a zero-length record size.
         lCommandInfo = New ServerCommandInfo(_mySocketProxy.TaskInfo, "08", "02", "03", "Y", substrKey)
@@ -273,6 +275,8 @@ Public Class SerializedObjectSaver
         Next
 
         _IsSearching = True
+        AddHandler EntryPoint._SocketCallBack.NotifyProcessCommand, AddressOf ProcessCommand
+        AddHandler EntryPoint._SocketCallBack.NotifyServerTimeout, AddressOf HandleTimeout
         substrKey = ""
         lCommandInfo = New ServerCommandInfo(_mySocketProxy.TaskInfo, "08", "02", "03", "Y", substrKey)
         lCommandInfo.NumberOfRecords = "0001"
@@ -364,10 +368,12 @@ Public Class SerializedObjectSaver
     End Sub
 
     ''' <summary>
-    ''' Ends any wait and shows a status message. It does not detach itself. Retrieve removes it
-    ''' after its loop, and ProcessCommand removes it after a save.
+    ''' Ends any wait and shows a status message. It detaches the save handlers and itself.
+    ''' Retrieve also removes it after its loop, and ProcessCommand removes it after a save.
     ''' </summary>
     Private Shared Sub HandleTimeout(ByVal sender As Object)
+        RemoveHandler EntryPoint._SocketCallBack.NotifyProcessCommand, AddressOf ProcessCommand
+        RemoveHandler EntryPoint._SocketCallBack.NotifyServerTimeout, AddressOf HandleTimeout
         _IsSearching = False
         _IsProcessing = False
         EntryPoint._mainForm.DisplayStatus("Server timed out")
