@@ -96,9 +96,8 @@ Public Class SpeedLinkTray
         ''' <remarks></remarks>
         Public Shared Operator =(ByVal one As SpeedLinksDictionaryKey, ByVal other As SpeedLinksDictionaryKey) As Boolean
             ' Employee is matched by object reference, not by SSN, so two Employee objects for the
-            ' same person count as different. The tray is matched by its form Name, not by
-            ' identity.
-            If one.Employee Is other.Employee AndAlso one.Speedlink.Name = other.Speedlink.Name Then
+            ' same person count as different. The tray is matched by object reference as well.
+            If one.Employee Is other.Employee AndAlso one.Speedlink Is other.Speedlink Then
                 Return True
             Else
                 Return False
@@ -219,7 +218,7 @@ Public Class SpeedLinkTray
             Exit Sub
         End If
         'to fix issue 26717
-        If _DisplayedEmployees.Count = CInt(SettingsMaxEmployees) Then
+        If _DisplayedEmployees.Count = CInt(SettingsMaxEmployees) AndAlso _DisplayedEmployees.ContainsKey(pEmployee.SSN) = False Then
             MsgBox(STR_ReachedMaxEmployees, MsgBoxStyle.OkOnly + MsgBoxStyle.Exclamation)
             Exit Sub
         End If
@@ -346,7 +345,7 @@ Public Class SpeedLinkTray
         s.Append(",")
         s.Append(Space(1))
         s.Append(Trim(emp.FirstName))
-        If Trim(emp.MiddleInitial) IsNot Nothing Then
+        If Trim(emp.MiddleInitial) <> "" Then
             s.Append(Space(1))
             s.Append(Trim(emp.MiddleInitial))
         End If
@@ -439,7 +438,7 @@ Public Class SpeedLinkTray
     End Function
     Friend Shared Function IsSpeedLinkLoaded(pMacroNode As MacroNode, pEmployee As Employee) As Boolean
         For Each k As KeyValuePair(Of SpeedLinksDictionaryKey, SpeedLinkTray) In _SpeedLinksDictionary
-            If k.Key.Employee Is pEmployee AndAlso k.Value.Name = pMacroNode.Name Then
+            If k.Key.Employee Is pEmployee AndAlso k.Value.MacroNode.Name = pMacroNode.Name Then
                 Return True
             End If
         Next
