@@ -87,8 +87,8 @@ Public Class VirtualMaintForm
     MsgBox($"QSSNETBase is about to terminate this application. {vbCrLf} The reported cause is:{vbCrLf}{vbCrLf}{reason}", Title:="Abortive shutdown notice", Buttons:=MsgBoxStyle.Critical)
     ' Environment.Exit ends the process without going through Application.Exit, so FormClosing and
     ' FormClosed are not raised and DataFormClosing and DataFormClosed listeners are not called.
-    ' The exit code is 0 even on this abortive path.
-    Environment.Exit(0)
+    ' The exit code is nonzero on this abortive path.
+    Environment.Exit(1)
   End Sub
 
 #End Region
@@ -109,6 +109,7 @@ Public Class VirtualMaintForm
   Public Sub New(sender As Object, refNode As LinkNode, maintReq As MaintRequest)
 
     MyBase.New
+    InitializeComponent()
     _isDirty = False
     CurrCaller = sender
     CurrReferenceLinkNode = refNode
