@@ -76,9 +76,9 @@ Public Class VirtualReportForm
   Public Sub TerminateApplication(sender As Object, reason As String) Implements ITerminator.TerminateApplication
     MsgBox($"QSSNETBase is about to terminate this application. {vbCrLf} The reported cause is:{vbCrLf}{vbCrLf}{reason}", Title:="Abortive shutdown notice", Buttons:=MsgBoxStyle.Critical)
     ' Environment.Exit skips Application.Exit, so FormClosing and FormClosed never fire and
-    ' DataFormClosing and DataFormClosed listeners are not called. The exit code is 0 although the
-    ' shutdown is abortive.
-    Environment.Exit(0)
+    ' DataFormClosing and DataFormClosed listeners are not called. The exit code is 1, marking the
+    ' shutdown as abortive.
+    Environment.Exit(1)
   End Sub
 
 #End Region
@@ -99,6 +99,7 @@ Public Class VirtualReportForm
   Public Sub New(sender As Object, refNode As LinkNode, reportReq As ReportRequest)
 
     MyBase.New
+    InitializeComponent()
     _isDirty = False
     CurrCaller = sender
     CurrReferenceLinkNode = refNode
