@@ -114,7 +114,7 @@ Public Class dlgGetNextEmployee
                     End If
                 End If
                 employees = GetEmployeeFromName(id, searchAllDistricts)
-                If employees Is Nothing Then
+                If employees Is Nothing OrElse employees.Length = 0 Then
                     ShowError(sender, e, "No employee with that name was found")
                     isSearching = False
                     Exit Sub
@@ -162,7 +162,7 @@ Public Class dlgGetNextEmployee
                 End If
             Else
                 employees = GetEmployeeFromID(id)
-                If employees Is Nothing Then
+                If employees Is Nothing OrElse employees.Length = 0 Then
                     ShowError(sender, e, "No employee with that ID was found")
                     isSearching = False
                     Exit Sub
@@ -170,6 +170,12 @@ Public Class dlgGetNextEmployee
                     ClearError(sender, EventArgs.Empty)
                     grdResults.ClearGrid()
                     If employees.Length <= 1 Then
+                        Dim errMsg As String = String.Empty
+                        If Not Me.IsEmployeeSelectable(employees(0), errMsg) Then
+                            ShowError(sender, e, errMsg)
+                            isSearching = False
+                            Exit Sub
+                        End If
                         Me.CurrEmployee = employees(0)
                         isSearching = False
                         Me.DialogResult = System.Windows.Forms.DialogResult.OK
@@ -198,7 +204,8 @@ Public Class dlgGetNextEmployee
             End If
 
         Catch ex As Exception
-
+            isSearching = False
+            ShowError(sender, e, ex.Message)
         End Try
 
     End Sub
@@ -276,6 +283,7 @@ Public Class dlgGetNextEmployee
         Dim searchData() As Employee.EMP_DATA
         Dim resultArray() As Employee
         Dim sel As dlgGetNextEmployee.EIDRow
+        Dim searchError As Exception = Nothing
 
         ' IsSearching is Shared, so this waits for any dialog instance's search to finish.
         ' DoEvents keeps the UI pumping meanwhile, which means other handlers can run before this
@@ -359,7 +367,7 @@ Public Class dlgGetNextEmployee
                 Next
             End If
         Catch ex As Exception
-
+            searchError = ex
         Finally
 
             ' Finally releases the shared flag even if the search throws. Otherwise every later ID
@@ -373,12 +381,14 @@ Public Class dlgGetNextEmployee
         Catch ex As Exception
 
         End Try
+        If searchError IsNot Nothing Then Throw searchError
         Return resultArray
     End Function
     Private Function GetEmployeeFromName(ByVal empName As String, ByVal searchAllDistricts As Boolean) As Employee()
         Dim searchSpec As Employee.EMPLOYEE_SEARCH_SPEC
         Dim searchData() As Employee.EMP_DATA
         Dim resultArray() As Employee
+        Dim searchError As Exception = Nothing
         Do While IsSearching
             Application.DoEvents()
         Loop
@@ -417,7 +427,7 @@ Public Class dlgGetNextEmployee
                 Next
             End If
         Catch ex As Exception
-
+            searchError = ex
         Finally
 
             ' Same release as in GetEmployeeFromID. The shared flag must be cleared on every exit
@@ -429,6 +439,7 @@ Public Class dlgGetNextEmployee
         Catch ex As Exception
 
         End Try
+        If searchError IsNot Nothing Then Throw searchError
         Return resultArray
     End Function
 
