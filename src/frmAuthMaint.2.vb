@@ -109,7 +109,7 @@ Partial Public Class frmAuthMaint
         colACAuditDate.DataPropertyName = "AuditAddDate"
         colACAddAuditTime.DataPropertyName = "AuditAddTime"
         colACDelAuditDate.DataPropertyName = "AuditDelDate"
-        colACDelAuditID.DataPropertyName = "AuditAddID"
+        colACDelAuditID.DataPropertyName = "AuditDelID"
         colACDelAuditTime.DataPropertyName = "AuditDelTime"
         colACRecordChanged.DataPropertyName = "RecordChanged"
         colACCheckBox.DataPropertyName = "CheckBox"
@@ -626,8 +626,7 @@ Partial Public Class frmAuthMaint
             arrayDisName(iDisCount) = " "
         End If
         ' Empty slots are Nothing. They sort ahead of the real entries and are skipped below.
-        Array.Sort(arrayDisNo)
-        Array.Sort(arrayDisName)
+        Array.Sort(arrayDisNo, arrayDisName)
         For iDisCount = 0 To arrayDisNo.Length - 1
             If Not arrayDisNo(iDisCount) Is Nothing Then
                 drNewRow = dtDistricts.NewRow()
