@@ -285,6 +285,7 @@ Partial Public Class frmAuthMaint
                 Cursor = Cursors.WaitCursor
                 booBtnProcessing = True
                 _isSaved = False
+                _UpdateFailed = False
 
                 ' Deletes run first, then adds, then updates. After each step _UpdateFailed is
                 ' checked, and the first failure resets the cursor and the processing flag and

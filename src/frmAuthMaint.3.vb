@@ -389,6 +389,7 @@ Partial Public Class frmAuthMaint
                     _isSaved = True
                     _IsProcessing = False
                 Case eStatusIndicator.DB_ERROR
+                    _UpdateFailed = True
                     remDatabaseEventHandles()
                     _IsProcessing = False
                     DisplayStatus("Error deleting records")

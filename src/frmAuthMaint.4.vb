@@ -80,10 +80,11 @@ Partial Public Class frmAuthMaint
                     strRecordToSend &= dtRows(lngRow + ((i - 1) * RecordsPassed))("SSN").ToString().PadRight(9, "0"c)
                     strRecordToSend &= dtRows(lngRow + ((i - 1) * RecordsPassed))("EmpName").ToString().PadRight(64, " "c)
 
-                    If dtRows(lngRow + ((i - 1) * RecordsPassed))("StartDate").ToString() <> "" Then
+                    If CType(dtRows(lngRow + ((i - 1) * RecordsPassed))("StartDate").ToString(), String) <> "" AndAlso
+                            Not isZeroDate(CType(dtRows(lngRow + ((i - 1) * RecordsPassed))("StartDate").ToString(), Date)) Then
                         strRecordToSend &= getCCYYMMDDStringFromDate(CType(dtRows(lngRow + ((i - 1) * RecordsPassed))("StartDate").ToString(), Date))
                     Else
-                        strRecordToSend &= Space(8)
+                        strRecordToSend &= "00000000"
                     End If
 
                     ' Drops ":" then "." and right-fills with zeros. "10:30" becomes "10300000"
@@ -104,10 +105,11 @@ Partial Public Class frmAuthMaint
                     strTemp = strTemp.Replace(".", "").PadRight(8, "0"c)
                     strRecordToSend &= strTemp
 
-                    If CType(dtRows(lngRow + ((i - 1) * RecordsPassed))("ExpDate").ToString(), String) <> "" Then
+                    If CType(dtRows(lngRow + ((i - 1) * RecordsPassed))("ExpDate").ToString(), String) <> "" AndAlso
+                            Not isZeroDate(CType(dtRows(lngRow + ((i - 1) * RecordsPassed))("ExpDate").ToString(), Date)) Then
                         strRecordToSend &= getCCYYMMDDStringFromDate(CType(dtRows(lngRow + ((i - 1) * RecordsPassed))("ExpDate").ToString(), Date))
                     Else
-                        strRecordToSend &= Space(8)
+                        strRecordToSend &= "00000000"
                     End If
 
                     strTemp = dtRows(lngRow + ((i - 1) * RecordsPassed))("ExpTime").ToString().Replace(":", "").PadRight(8, "0"c)
@@ -123,7 +125,8 @@ Partial Public Class frmAuthMaint
                     strRecordToSend &= dtRows(lngRow + ((i - 1) * RecordsPassed))("Status").ToString()
                     strRecordToSend &= dtRows(lngRow + ((i - 1) * RecordsPassed))("Description").ToString().PadRight(200, " "c)
 
-                    If dtRows(lngRow + ((i - 1) * RecordsPassed))("AuditAddDate").ToString() <> "" Then
+                    If CType(dtRows(lngRow + ((i - 1) * RecordsPassed))("AuditAddDate").ToString(), String) <> "" AndAlso
+                            Not isZeroDate(CType(dtRows(lngRow + ((i - 1) * RecordsPassed))("AuditAddDate").ToString(), Date)) Then
                         strRecordToSend &= getCCYYMMDDStringFromDate(CType(dtRows(lngRow + ((i - 1) * RecordsPassed))("AuditAddDate").ToString(), Date))
                     Else
                         strRecordToSend &= "00000000"
@@ -135,7 +138,8 @@ Partial Public Class frmAuthMaint
 
                     strRecordToSend &= dtRows(lngRow + ((i - 1) * RecordsPassed))("AuditAddID").ToString().PadRight(8, " "c)
 
-                    If dtRows(lngRow + ((i - 1) * RecordsPassed))("AuditChangeDate").ToString() <> "" Then
+                    If CType(dtRows(lngRow + ((i - 1) * RecordsPassed))("AuditChangeDate").ToString(), String) <> "" AndAlso
+                            Not isZeroDate(CType(dtRows(lngRow + ((i - 1) * RecordsPassed))("AuditChangeDate").ToString(), Date)) Then
                         strRecordToSend &= getCCYYMMDDStringFromDate(CType(dtRows(lngRow + ((i - 1) * RecordsPassed))("AuditChangeDate").ToString(), Date))
                     Else
                         strRecordToSend &= "00000000"
@@ -147,7 +151,8 @@ Partial Public Class frmAuthMaint
 
                     strRecordToSend &= dtRows(lngRow + ((i - 1) * RecordsPassed))("AuditChangeID").ToString().PadRight(8, " "c)
 
-                    If dtRows(lngRow + ((i - 1) * RecordsPassed))("AuditDelDate").ToString() <> "" Then
+                    If CType(dtRows(lngRow + ((i - 1) * RecordsPassed))("AuditDelDate").ToString(), String) <> "" AndAlso
+                            Not isZeroDate(CType(dtRows(lngRow + ((i - 1) * RecordsPassed))("AuditDelDate").ToString(), Date)) Then
                         strRecordToSend &= getCCYYMMDDStringFromDate(CType(dtRows(lngRow + ((i - 1) * RecordsPassed))("AuditDelDate").ToString(), Date))
                     Else
                         strRecordToSend &= "00000000"
@@ -312,9 +317,13 @@ Partial Public Class frmAuthMaint
                 Application.DoEvents()
             End While
 
-            ' Returns True whenever the reply wait ends. Failures show only through _UpdateFailed
-            ' and the status message.
-            Return True
+            ' Returns False when the reply reports a failure, and marks the rows as changed again.
+            If _UpdateFailed Then
+                For Each drRow As DataRow In dtRows
+                    drRow("RecordChanged") = "Yes"
+                Next
+            End If
+            Return Not _UpdateFailed
         End With
     End Function
 
@@ -369,10 +378,11 @@ Partial Public Class frmAuthMaint
 					_isSaved = True
 					_IsProcessing = False
 
-				' Ends the wait without checking records. _isSaved and _UpdateFailed keep their
-				' earlier values.
+				' Ends the wait without checking records. _isSaved keeps its earlier value and
+				' _UpdateFailed is set.
 				Case 4
 
+					_UpdateFailed = True
 					remDatabaseEventHandles()
 					_IsProcessing = False
                     DisplayStatus("Error updating records")

@@ -309,6 +309,7 @@ Partial Public Class frmAuthMaint
 
             ' This path removes the handlers and ends the wait without marking the data saved.
             Case TELTANORSocketProxy.ServerRequestStatus.NoRecordsFound
+                _UpdateFailed = True
                 remDatabaseEventHandles()
                 _IsProcessing = False
                 DisplayStatus("Error adding records")
