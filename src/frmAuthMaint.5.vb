@@ -361,7 +361,7 @@ Partial Public Class frmAuthMaint
         colACChangeAuditDate.DataPropertyName = "AuditChangeDate"
         colACChangeAuditTime.DataPropertyName = "AuditChangeTime"
         colACDelAuditDate.DataPropertyName = "AuditDelDate"
-        colACDelAuditID.DataPropertyName = "AuditAddID"
+        colACDelAuditID.DataPropertyName = "AuditDelID"
         colACDelAuditTime.DataPropertyName = "AuditDelTime"
         colACRecordChanged.DataPropertyName = "RecordChanged"
         colACCheckBox.DataPropertyName = "CheckBox"
@@ -447,7 +447,7 @@ Partial Public Class frmAuthMaint
         colACChangeAuditDate.DataPropertyName = "AuditChangeDate"
         colACChangeAuditTime.DataPropertyName = "AuditChangeTime"
         colACDelAuditDate.DataPropertyName = "AuditDelDate"
-        colACDelAuditID.DataPropertyName = "AuditAddID"
+        colACDelAuditID.DataPropertyName = "AuditDelID"
         colACDelAuditTime.DataPropertyName = "AuditDelTime"
         colACRecordChanged.DataPropertyName = "RecordChanged"
         colACCheckBox.DataPropertyName = "CheckBox"
@@ -536,6 +536,7 @@ Partial Public Class frmAuthMaint
             Me.Dist = dist
             Me.FY = fy
             Me.Date = osDate
+            Me.SiteNumber = siteNumber
         End Sub
 
         Public Property Dist() As String

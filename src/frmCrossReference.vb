@@ -1507,7 +1507,7 @@ Public Class frmCrossReference : Inherits VirtualMaintForm
         End Sub
 
         ''' <summary>
-        ''' Only Dist, FY and Date are set here; the other fields keep their declared defaults.
+        ''' Only Dist, FY, Date and SiteNumber are set here; the other fields keep their declared defaults.
         ''' </summary>
         Public Sub New(ByVal dist As String, ByVal fy As String, ByVal osDate As Date, ByVal warrantType As String, Optional siteNumber As String = "0000")
 
@@ -1516,6 +1516,7 @@ Public Class frmCrossReference : Inherits VirtualMaintForm
             Me.Dist = dist
             Me.FY = fy
             Me.[Date] = osDate
+            Me.SiteNumber = siteNumber
 
 
         End Sub

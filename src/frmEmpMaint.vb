@@ -1672,7 +1672,7 @@ Public Class frmEmpMaint
 
         End Sub
         ''' <summary>
-        ''' Only the district, fiscal year and date are stored. The other arguments do not change
+        ''' Only the district, fiscal year, date and site number are stored. The other arguments do not change
         ''' the request.
         ''' </summary>
         Sub New(ByVal dist As String, _
@@ -1683,6 +1683,7 @@ Public Class frmEmpMaint
             Me.Dist = dist
             Me.FY = fy
             Me.Date = osDate
+            Me.SiteNumber = siteNumber
         End Sub
         Public Function ToString() As String Implements IReportRequestParms.ToString
             Dim sBuild As New Text.StringBuilder(STTRequestParms.SIZE)

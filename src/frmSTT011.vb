@@ -57,13 +57,14 @@ Public Class frmSTT011
         End Sub
 
         ''' <summary>
-        ''' Only Dist, FY and Date are stored. The other fields keep their defaults.
+        ''' Only Dist, FY, Date and SiteNumber are stored. The other fields keep their defaults.
         ''' </summary>
         Public Sub New(ByVal dist As String, ByVal fy As String, ByVal osDate As Date, ByVal warrantType As String, Optional ByVal siteNumber As String = "0000")
             With Me
                 .Dist = dist
                 .FY = fy
                 .Date = osDate
+                .SiteNumber = siteNumber
             End With
         End Sub
 
