@@ -168,8 +168,7 @@ Partial Public Class frmAuthMaintDetail
                     _txtDateCol.DefaultCellStyle.NullValue = ""
                     _txtDateCol.Name = dr.ColumnName
                     dGrid.Columns.Add(_txtDateCol)
-                End If
-                If dr.DataType Is Type.GetType("System.String") Or dr.DataType Is Type.GetType("System.Double") Then
+                Else
                     Dim _txtColumn As New DataGridViewTextBoxColumn()
                     _txtColumn.Name = dr.ColumnName
                     dGrid.Columns.Add(_txtColumn)
