@@ -572,7 +572,7 @@ Partial Public Class frmAuthMaintDetail
                 Catch ex As Exception
 
                 End Try
-                lblAddAuditTime.Text = CDate(CurrentRow.Item("AuditAddTime").ToString()).ToString("hh:mm:ss.ff")
+                lblAddAuditTime.Text = CDate(CurrentRow.Item("AuditAddTime").ToString()).ToString("HH:mm:ss.ff")
                 lblAddAuditID.Text = CurrentRow.Item("AuditAddID").ToString()
                 lblChangeAuditDate.Text = ""
                 Try
@@ -583,7 +583,7 @@ Partial Public Class frmAuthMaintDetail
                 If CurrentRow.Item("AuditChangeTime").ToString() = "" Then
                     lblChangeAuditTime.Text = ""
                 Else
-                    lblChangeAuditTime.Text = CDate(CurrentRow.Item("AuditChangeTime").ToString()).ToString("hh:mm:ss.ff")
+                    lblChangeAuditTime.Text = CDate(CurrentRow.Item("AuditChangeTime").ToString()).ToString("HH:mm:ss.ff")
                 End If
                 lblChangeAuditID.Text = CurrentRow.Item("AuditChangeID").ToString()
 
