@@ -61,7 +61,7 @@ Partial Public Class frmAuthMaintDetail
             qcmbStatus.DataSource = dtJobStatus
             qcmbStatus.ValueMember = "Value"
             qcmbStatus.DisplayMember = "Description"
-            qcmbStatus.SelectedValue = " "
+            qcmbStatus.SelectedValue = ""
         End With
 
         ' Rows and columns are rebuilt every time, so the table always has exactly these ten
