@@ -91,8 +91,13 @@ Partial Public Class frmAuthMaintDetail
         Catch ex As Exception
         End Try
 
-        ' Ends the wait loop in whichever of SaveRecords or AddRecords is waiting.
+        remDatabaseEventHandles()
+        RemoveHandler _SocketCallBack.NotifyReceiveComplete, AddressOf ProcessAuthorizationDetail
+        RemoveHandler _SocketCallBack.NotifyProcessCommand, AddressOf ProcessAuthorizationDetail
+
+        ' Ends the wait loop in whichever of SaveRecords, AddRecords or GetAuthCodeDetails is waiting.
         _IsProcessing = False
+        _IsSearching = False
 
     End Sub
 
