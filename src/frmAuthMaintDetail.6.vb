@@ -45,6 +45,7 @@ Partial Public Class frmAuthMaintDetail
          Me.Dist = dist
          Me.FY = fy
          Me.[Date] = osDate
+         Me.SiteNumber = siteNumber
       End Sub
 
       ''' <summary>
@@ -501,6 +502,7 @@ Partial Public Class frmAuthMaintDetail
 		If _frmAuthMaint Is Nothing Then Exit Sub
 		If _frmAuthMaint.grdAuthorizationCodes Is Nothing Then Exit Sub
 		If _frmAuthMaint.grdAuthorizationCodes.RowCount < 1 Then Exit Sub
+		Enabled = False
 
 		If Not (Mode = TELTANOREnumerations.DATA_FORM_MODE.QUERY_MODE) Then
 			If _isDirty Then
@@ -526,6 +528,7 @@ Partial Public Class frmAuthMaintDetail
 		If _frmAuthMaint Is Nothing Then Exit Sub
 		If _frmAuthMaint.grdAuthorizationCodes Is Nothing Then Exit Sub
 		If _frmAuthMaint.grdAuthorizationCodes.RowCount < 1 Then Exit Sub
+		Enabled = False
 
 		If Not (Mode = TELTANOREnumerations.DATA_FORM_MODE.QUERY_MODE) Then
 			If _isDirty Then
@@ -551,6 +554,7 @@ Partial Public Class frmAuthMaintDetail
 		If _frmAuthMaint Is Nothing Then Exit Sub
 		If _frmAuthMaint.grdAuthorizationCodes Is Nothing Then Exit Sub
 		If _frmAuthMaint.grdAuthorizationCodes.RowCount < 1 Then Exit Sub
+		Enabled = False
 
 		If Not (Mode = TELTANOREnumerations.DATA_FORM_MODE.QUERY_MODE) Then
 			If _isDirty Then
@@ -618,8 +622,8 @@ Partial Public Class frmAuthMaintDetail
 					lblAddAuditDate.Text = CDate(CurrentRow.Item("AuditAddDate").ToString).ToString("MM/dd/yyyy")
 				Catch ex As Exception
 				End Try
-				' "hh" is the 12-hour clock with no AM/PM marker: 14:05:09 shows as "02:05:09.00".
-				lblAddAuditTime.Text = CDate(CurrentRow.Item("AuditAddTime").ToString).ToString("hh:mm:ss.ff")
+				' "HH" is the 24-hour clock: 14:05:09 shows as "14:05:09.00".
+				lblAddAuditTime.Text = CDate(CurrentRow.Item("AuditAddTime").ToString).ToString("HH:mm:ss.ff")
 				lblAddAuditID.Text = CurrentRow.Item("AuditAddID").ToString
 				lblChangeAuditDate.Text = ""
 				Try
@@ -632,7 +636,7 @@ Partial Public Class frmAuthMaintDetail
 				If CurrentRow.Item("AuditChangeTime").ToString = "" Then
 					lblChangeAuditTime.Text = ""
 				Else
-					lblChangeAuditTime.Text = CDate(CurrentRow.Item("AuditChangeTime").ToString).ToString("hh:mm:ss.ff")
+					lblChangeAuditTime.Text = CDate(CurrentRow.Item("AuditChangeTime").ToString).ToString("HH:mm:ss.ff")
 				End If
 				lblChangeAuditID.Text = CurrentRow.Item("AuditChangeID").ToString
             ' The delete-audit values are kept in fields and not shown.
