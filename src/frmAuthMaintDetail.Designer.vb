@@ -580,7 +580,7 @@ Partial Class frmAuthMaintDetail
         Me.qtxtEmpName.BackColorOnFocus = System.Drawing.Color.FromArgb(CType(CType(240, Byte), Integer), CType(CType(248, Byte), Integer), CType(CType(255, Byte), Integer))
         Me.qtxtEmpName.BackColorOnUnEditable = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(250, Byte), Integer), CType(CType(205, Byte), Integer))
         Me.qtxtEmpName.ChangeBackColorOnFocus = True
-        Me.qtxtEmpName.ContentSpec = TELTANORSystem.ConstantsAndStructures.TELTANOREnumerations.TELTANORTextSpec.Numeric
+        Me.qtxtEmpName.ContentSpec = TELTANORSystem.ConstantsAndStructures.TELTANOREnumerations.TELTANORTextSpec.Alpha
         Me.qtxtEmpName.Editable = True
         Me.qtxtEmpName.EnforceLowerCase = False
         Me.qtxtEmpName.EnforceNormalCase = False

@@ -203,8 +203,6 @@ Namespace TELTANORSystem.GUI.Controls
             Dim neg As String = If(AllowNegativeNumbers, "-?", "")
             Dim pattern As String
             Select Case _contentSpec
-                Case TELTANORTextSpec.Alpha
-                    pattern = "^[A-Za-z ]*$"
                 Case TELTANORTextSpec.AlphaNumeric, TELTANORTextSpec.ALPHA_NUMERIC
                     pattern = "^[A-Za-z0-9 ]*$"
                 Case TELTANORTextSpec.NumbersAndUCAlphabets
