@@ -199,21 +199,33 @@ Public Class frmEmpMaint
 
     ''' <summary>
     ''' Picks update or add from _booRecordExists, which the last DisplayData or GetEmployeeData
-    ''' set. Always returns True, so callers that test for False never stop.
+    ''' set. Returns False, leaving the form dirty, when the server did not confirm the save.
     ''' </summary>
     Public Function SaveData() As Boolean
         ' Blocks the toolbar and menu handlers from starting a second exchange while the DoEvents
         ' loops below run.
         booBtnProcessing = True
-        ' Runs the Validated handlers first, so the units text is reformatted before the record is
-        ' built.
-        Call Me.ValidateChildren()
-        If _booRecordExists = True Then
-            Call SaveRecords()
-        Else
-            Call AddRecords()
+        _isSaved = False
+        Try
+            ' Runs the Validated handlers first, so the units text is reformatted before the record is
+            ' built.
+            Call Me.ValidateChildren()
+            If qtxtUnitsWorked.Text.Length > 0 AndAlso Not IsNumeric(qtxtUnitsWorked.Text) Then
+                DisplayMsg("Units worked must be a number")
+                Return False
+            End If
+            If _booRecordExists = True Then
+                Call SaveRecords()
+            Else
+                Call AddRecords()
+            End If
+        Finally
+            booBtnProcessing = False
+        End Try
+        If Not _isSaved Then
+            _isDirty = True
+            Return False
         End If
-        booBtnProcessing = False
         ' This must come after SaveRecords, which leaves _isDirty True.
         _isDirty = False   'Forces leaving
         ' Refreshes the main form's grid so the saved values show there.
@@ -804,6 +816,11 @@ Public Class frmEmpMaint
 
         End Try
 
+        RemoveHandler EntryPoint._SocketCallBack.NotifyProcessCommand, AddressOf ProcessAddRecords
+        RemoveHandler EntryPoint._SocketCallBack.NotifyReceiveComplete, AddressOf ProcessAddRecords
+        RemoveHandler EntryPoint._SocketCallBack.NotifyReceiveComplete, AddressOf ProcessEmployeeData
+        RemoveHandler EntryPoint._SocketCallBack.NotifyProcessCommand, AddressOf ProcessEmployeeData
+
         _IsProcessing = False
     End Sub
     ''' <summary>
@@ -1238,6 +1255,7 @@ Public Class frmEmpMaint
             Case "03"  'Last record already received
                 RemoveHandler EntryPoint._SocketCallBack.NotifyReceiveComplete, AddressOf ProcessEmployeeData
                 RemoveHandler EntryPoint._SocketCallBack.NotifyProcessCommand, AddressOf ProcessEmployeeData
+                RemoveHandler EntryPoint._SocketCallBack.NotifyServerTimeout, AddressOf HandleTimeout
 
                 ' Only "03" and "04" end the wait loop in GetEmployeeData. "01" leaves it waiting
                 ' for a later reply or a timeout.
@@ -1245,6 +1263,7 @@ Public Class frmEmpMaint
             Case "04"  'Error
                 RemoveHandler EntryPoint._SocketCallBack.NotifyReceiveComplete, AddressOf ProcessEmployeeData
                 RemoveHandler EntryPoint._SocketCallBack.NotifyProcessCommand, AddressOf ProcessEmployeeData
+                RemoveHandler EntryPoint._SocketCallBack.NotifyServerTimeout, AddressOf HandleTimeout
 
                 _IsProcessing = False
         End Select
@@ -1564,7 +1583,8 @@ Public Class frmEmpMaint
             DisplayData(_frmmain.SelectedEmployee)
             Me.Enabled = True
         Catch ex As Exception
-
+            Me.Enabled = True
+            DisplayMsg(ex.Message)
         End Try
 
     End Sub
