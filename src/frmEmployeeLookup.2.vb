@@ -660,15 +660,15 @@ Partial Public Class frmEmployeeLookup
         ReDim theRecords(UBound(records))
         theRecords(LBound(records)) = New D_ABSENCE_TYPE("dummy")
         sl = New SortedList(Of String, Integer)(New CallInStringComparer)
-        Try
-            For ctr = 0 To len - 1
+        For ctr = 0 To len - 1
+            Try
                 theRecords(ctr).DABT = theRecords(ctr).DABT.FromString(records(ctr), _MySocketProxy.ServerDataType)
                 'Add it to the sorted list
                 sl.Add(theRecords(ctr).DABT.StatTeltanorType, ctr)
-            Next
-        Catch ex As Exception
+            Catch ex As Exception
 
-        End Try
+            End Try
+        Next
         For Each kvp As KeyValuePair(Of String, Integer) In sl
             dr = _tatTable.NewRow
             dr(0) = theRecords(kvp.Value).DABT.StatSttType
