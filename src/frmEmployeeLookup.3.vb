@@ -75,7 +75,7 @@ Partial Public Class frmEmployeeLookup
     Private Function FormatFieldValue(val As String, len As Integer, asValue As Boolean) As String
         ' With asValue False the result is a single space whatever len is.
         If asValue = True Then
-            Return Microsoft.VisualBasic.Right("00000000" & Format("{0:F0}", val), len)
+            Return Microsoft.VisualBasic.Right("00000000" & String.Format("{0:F0}", CDbl(val)), len)
         Else
             Return Microsoft.VisualBasic.Space(1)
         End If
