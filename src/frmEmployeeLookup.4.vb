@@ -274,12 +274,15 @@ Partial Public Class frmEmployeeLookup
         End If
         'search the master file
         _IsSearching = True
-        _Employees = Employee.Search(_MySocketProxy, SrchSpec)
-        If _Employees IsNot Nothing Then
-            ' Results are kept in name order, so grid row i is always _Employees(i).
-            Array.Sort(_Employees, New Employee.EmployeeSorterByName)
-        End If
-        _IsSearching = False
+        Try
+            _Employees = Employee.Search(_MySocketProxy, SrchSpec)
+            If _Employees IsNot Nothing Then
+                ' Results are kept in name order, so grid row i is always _Employees(i).
+                Array.Sort(_Employees, New Employee.EmployeeSorterByName)
+            End If
+        Finally
+            _IsSearching = False
+        End Try
         Try
             grdResults.Rows.Clear()
         Catch ex As Exception

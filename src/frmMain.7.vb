@@ -375,12 +375,15 @@ Partial Public Class frmMain
         ' doSearch refuses to start while this is True. GetAuthorizationHeaders sets the same
         ' flag, so a search and a header fetch never overlap through doSearch.
         _IsSearching = True
-        _Employees = Employee.Search(_MySocketProxy, EL_SS)
-        If _Employees IsNot Nothing Then
-            ' sort by employee name
-            Array.Sort(_Employees, New Employee.EmployeeSorterByName())
-        End If
-        _IsSearching = False
+        Try
+            _Employees = Employee.Search(_MySocketProxy, EL_SS)
+            If _Employees IsNot Nothing Then
+                ' sort by employee name
+                Array.Sort(_Employees, New Employee.EmployeeSorterByName())
+            End If
+        Finally
+            _IsSearching = False
+        End Try
         Try
             grdResults.Rows.Clear()
         Catch ex As Exception
