@@ -70,7 +70,7 @@ Partial Public Class frmEmployeeLookup
         Try
             tslStatus.Text = message
         Catch ex As Exception
-            Stop
+            System.Diagnostics.Debug.WriteLine(ex.ToString)
         End Try
     End Sub
     'created to help determine if proper grid column widths are being captured by constructor

@@ -99,7 +99,7 @@ Partial Public Class frmMain
         Try
             tslStatus.Text = message
         Catch ex As Exception
-            Stop
+            System.Diagnostics.Debug.WriteLine(ex.ToString)
         Finally
         End Try
     End Sub
