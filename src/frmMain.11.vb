@@ -255,7 +255,8 @@ Partial Public Class frmMain
             _ignoreRecentlyViewedEmployeeComboSelection = False
 
         Catch ex As Exception
-
+            _ignoreRecentlyViewedEmployeeComboSelection = False
+            DisplayStatus(ex.Message)
         End Try
 
     End Sub
@@ -291,7 +292,7 @@ Partial Public Class frmMain
             qgResults.OutputGrid()
 
         Catch ex As Exception
-
+            MsgBox(ex.Message, MsgBoxStyle.Critical, "Grid Output")
 
         End Try
     End Sub
@@ -305,6 +306,7 @@ Partial Public Class frmMain
         If in_SocketEvent = True Then Exit Sub
         in_SocketEvent = True
 
+        Try
         Select Case strCommand
 
             Case "Add New", "Add New [Ctrl+F6]"
@@ -340,7 +342,9 @@ Partial Public Class frmMain
 
         End Select
 
-        in_SocketEvent = False
+        Finally
+            in_SocketEvent = False
+        End Try
     End Sub
 
 #Region "cmd methods"
@@ -398,7 +402,7 @@ Partial Public Class frmMain
             objMaintReq.Source = Nothing
 
             ' The district comes from cboDistricts, or an empty string when none is selected.
-            Call MaintLauncher.LaunchMaint(Me, _selectNode, objMaintReq, DATA_FORM_MODE.ADD_NO_PRELOAD.ToString, "", TELTANORClass.UserYear, (IIf(cboDistricts.SelectedItem IsNot Nothing, cboDistricts.SelectedItem.ToString, "")).ToString)
+            Call MaintLauncher.LaunchMaint(Me, _selectNode, objMaintReq, DATA_FORM_MODE.ADD_NO_PRELOAD.ToString, "", TELTANORClass.UserYear, (If(cboDistricts.SelectedItem IsNot Nothing, cboDistricts.SelectedItem.ToString, "")).ToString)
         Else
             ' _selectedNode is the LinkNode; _selectNode is the shared String passed to
             ' LaunchMaint. The two are separate members.
@@ -449,9 +453,9 @@ Partial Public Class frmMain
                 ' Unlike cmdAddNew, this passes the current authorization-code row as a
                 ' DataRowView and falls back to the user's own district instead of an empty
                 ' string.
-                Call MaintLauncher.LaunchMaint(Me, CStr(Nothing), objMaintReq, DATA_FORM_MODE.ADD_NO_PRELOAD.ToString, DirectCast(grdAuthorizationCodes.CurrentRow.DataBoundItem, DataRowView), TELTANORClass.UserYear, (IIf(cboDistricts.SelectedItem IsNot Nothing, cboDistricts.SelectedItem.ToString, TELTANORClass.UserDiNo)).ToString)
+                Call MaintLauncher.LaunchMaint(Me, CStr(Nothing), objMaintReq, DATA_FORM_MODE.ADD_NO_PRELOAD.ToString, DirectCast(grdAuthorizationCodes.CurrentRow.DataBoundItem, DataRowView), TELTANORClass.UserYear, (If(cboDistricts.SelectedItem IsNot Nothing, cboDistricts.SelectedItem.ToString, TELTANORClass.UserDiNo.ToString)).ToString)
             Else
-                Call MaintLauncher.LaunchMaint(Me, _selectNode, objMaintReq, DATA_FORM_MODE.ADD_NO_PRELOAD.ToString, "", TELTANORClass.UserYear, (IIf(cboDistricts.SelectedItem IsNot Nothing, cboDistricts.SelectedItem.ToString, "")).ToString)
+                Call MaintLauncher.LaunchMaint(Me, _selectNode, objMaintReq, DATA_FORM_MODE.ADD_NO_PRELOAD.ToString, "", TELTANORClass.UserYear, (If(cboDistricts.SelectedItem IsNot Nothing, cboDistricts.SelectedItem.ToString, "")).ToString)
             End If
         Else
             ' SC22 opens the employee form directly and leaves the main mode and toolbar
@@ -485,7 +489,7 @@ Partial Public Class frmMain
             objMaintReq.ModID = "SC16"
             objMaintReq.MaintName = ""
             objMaintReq.Source = Nothing
-            Call MaintLauncher.LaunchMaint(Me, _selectNode, objMaintReq, DATA_FORM_MODE.INSPECT.ToString, "", TELTANORClass.UserYear, (IIf(cboDistricts.SelectedItem IsNot Nothing, cboDistricts.SelectedItem.ToString(), "")).ToString)
+            Call MaintLauncher.LaunchMaint(Me, _selectNode, objMaintReq, DATA_FORM_MODE.INSPECT.ToString, "", TELTANORClass.UserYear, (If(cboDistricts.SelectedItem IsNot Nothing, cboDistricts.SelectedItem.ToString(), "")).ToString)
         Else
             _MainMode = Program_Modes.Inspect
             SetMode_ToolBarandStatus()
@@ -562,7 +566,11 @@ Partial Public Class frmMain
             objMaintRequest.MaintName = ""
             objMaintRequest.Source = Nothing
             ' The key for a location change is read from column 5 of the current row.
-            Call MaintLauncher.LaunchMaint(Me, _selectNode, objMaintRequest, DATA_FORM_MODE.CHANGE.ToString, qgrdLocations(5, qgrdLocations.RowIndex).Value.ToString)
+            If qgrdLocations.RowIndex <> -1 AndAlso qgrdLocations(5, qgrdLocations.RowIndex).Value IsNot Nothing Then
+                Call MaintLauncher.LaunchMaint(Me, _selectNode, objMaintRequest, DATA_FORM_MODE.CHANGE.ToString, qgrdLocations(5, qgrdLocations.RowIndex).Value.ToString)
+            Else
+                DisplayStatus("Please select a location first")
+            End If
         ElseIf grdAuthorizationCodes.Visible = True Then
             Dim objMaintReq As MaintRequest
             objMaintReq = New MaintRequest()
@@ -572,7 +580,7 @@ Partial Public Class frmMain
             objMaintReq.ModID = "SC16"
             objMaintReq.MaintName = ""
             objMaintReq.Source = Nothing
-            Call MaintLauncher.LaunchMaint(Me, _selectNode, objMaintReq, DATA_FORM_MODE.CHANGE.ToString, "", TELTANORClass.UserYear, (IIf(cboDistricts.SelectedItem IsNot Nothing, cboDistricts.SelectedItem.ToString, "")).ToString)
+            Call MaintLauncher.LaunchMaint(Me, _selectNode, objMaintReq, DATA_FORM_MODE.CHANGE.ToString, "", TELTANORClass.UserYear, (If(cboDistricts.SelectedItem IsNot Nothing, cboDistricts.SelectedItem.ToString, "")).ToString)
         ElseIf grdCrossReference.Visible = True Then
             Dim objMaintRequest As MaintRequest
             objMaintRequest = New MaintRequest()
