@@ -387,7 +387,11 @@ Partial Public Class frmMain
             cptie = Nothing
             CloseProgress()
         Catch ex As Exception
-
+            Try
+                CloseProgress()
+            Catch
+            End Try
+            MsgBox(ex.Message, MsgBoxStyle.Exclamation)
         End Try
     End Sub
 
