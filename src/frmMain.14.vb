@@ -30,8 +30,9 @@ Partial Public Class frmMain
         End If
 
         ' Set before any loading, so clicks that arrive while this handler runs return at once. It
-        ' is cleared only at the end of the LinkNode branch.
+        ' is cleared when the handler ends.
         _ClickDisabled = True
+        Try
 
         Dim selNode As LinkNode = TryCast(e.Node, LinkNode)
         If selNode IsNot Nothing Then
@@ -189,6 +190,9 @@ Partial Public Class frmMain
             _ClickDisabled = False
 
         End If
+        Finally
+            _ClickDisabled = False
+        End Try
     End Sub
 
 
@@ -402,10 +406,10 @@ Partial Public Class frmMain
                     Case "04"
                         'Not Found
                         ReDim _WorkCalendar(0)
-                    ' Any other status leaves _WorkCalendar as the previous call left it, because
-                    ' GetWorkCalendarRecords does not reset the array before sending.
+                    ' Any other status resets _WorkCalendar to one default element.
                     Case Else
                         '? We should never get a case else?
+                        ReDim _WorkCalendar(0)
                 End Select
             Catch ex As Exception
                 ' One bad record throws away the whole array, including records already parsed.
