@@ -408,6 +408,7 @@ Partial Public Class frmMain  'NOT global only to module
         Dim recordsize As Integer = STT_D_ABSENCE_TYPE.GetSize(EntryPoint._MySocketProxy.ServerDataType)
         ' Starts False so a timeout or a failure reply returns False.
         _bSaved = False
+        _bProcessed = False
         indArrignotes = GetAbsTypeString(dt)
         ' The key is the district number padded to three digits, followed by the row count as four
         ' digits. District "7" with 12 rows gives "0070012".
