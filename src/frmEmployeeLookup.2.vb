@@ -576,7 +576,7 @@ Partial Public Class frmEmployeeLookup
                 theRecords(ctr).DSUBT = theRecords(ctr).DSUBT.FromString(records(ctr), _MySocketProxy.ServerDataType)
             Next
         Catch ex As Exception
-
+            Exit Sub
         End Try
         _dsub = New D_SUBSTITUTE
         ' Only the first returned record becomes the substitute.
@@ -601,7 +601,7 @@ Partial Public Class frmEmployeeLookup
                 theRecords(ctr).DASSN = theRecords(ctr).DASSN.FromString(records(ctr), _MySocketProxy.ServerDataType)
             Next
         Catch ex As Exception
-
+            Exit Sub
         End Try
         For ctr = 0 To theRecords.Length - 1
             dr = _tatTable.NewRow

@@ -126,7 +126,7 @@ Partial Public Class frmMain
 
         Try
 
-            ' A parse failure is swallowed by the empty catch, and the entries after it are left
+            ' A parse failure leaves _dsub Nothing, and the entries after it are left
             ' unparsed.
             For i = 0 To length - 1
 
@@ -134,6 +134,7 @@ Partial Public Class frmMain
 
             Next i
         Catch ex As Exception
+            Exit Sub
         End Try
 
         _dsub = New D_SUBSTITUTE
@@ -163,6 +164,7 @@ Partial Public Class frmMain
 
             Next i
         Catch ex As Exception
+            Exit Sub
         End Try
 
         ' The table needs at least ten columns. Types other than LI and LO put day and period in
@@ -238,19 +240,20 @@ Partial Public Class frmMain
 
         Dim sl As New SortedList(Of String, Integer)(New CallInStringComparer)
 
-        Try
+        For i = 0 To length - 1
 
-            For i = 0 To length - 1
+            Try
 
                 result(i).DABT = result(i).DABT.FromString(records(i), _MySocketProxy.ServerDataType)
-                ' A SortedList rejects duplicate keys, so a repeated type makes Add throw. The
-                ' catch then ends the loop, and records after the duplicate are neither parsed nor
-                ' listed.
-                sl.Add(result(i).DABT.StatTeltanorType, i)
-            Next i
+                ' A SortedList rejects duplicate keys, so only the first record of a repeated
+                ' type is listed.
+                If Not sl.ContainsKey(result(i).DABT.StatTeltanorType) Then
+                    sl.Add(result(i).DABT.StatTeltanorType, i)
+                End If
+            Catch ex As Exception
 
-        Catch ex As Exception
-        End Try
+            End Try
+        Next i
 
         ' Rows come out in the order CallInStringComparer gives the type keys, not in the order
         ' the server sent them.

@@ -1318,8 +1318,8 @@ Module modGlobal
     End Sub
 
     ''' <summary>
-    ''' Keeps only the first record as the result. A parsing failure is swallowed and the record
-    ''' built so far is still returned.
+    ''' Keeps only the first record as the result. A parsing failure is swallowed and Nothing is
+    ''' returned.
     ''' </summary>
     Private Sub insertSubstitute(ByVal records() As String, bFound As Boolean)
         tempDSUB = Nothing
@@ -1341,7 +1341,7 @@ Module modGlobal
                 Next
 
             Catch ex As Exception
-
+                Exit Sub
             End Try
 
             tempDSUB = New D_SUBSTITUTE
