@@ -426,7 +426,10 @@ Partial Public Class frmEmployeeLookup
                 End If
             End If
         Catch ex As Exception
-            sReturnStrings = Nothing
+            lblExtRefCaption.Visible = False
+            lblSSNCaption.Text = "SSN :"
+            lblSSNCaption.Tag = "SSN :"
+            sReturnStrings = New String(1) {modGlobal.FormatSSN(New String("*", 9)), Nothing}
         End Try
 
         Return sReturnStrings
@@ -453,8 +456,7 @@ Partial Public Class frmEmployeeLookup
             Dim results() As String = EnforceUserSecForDisplayPanel(E)
 
             ' This must run after EnforceUserSecForDisplayPanel, which sets each label's Tag and
-            ' Visible flag. If that call returned Nothing, indexing it throws and the exception is
-            ' only logged.
+            ' Visible flag. On a failure that call returns a fully masked SSN.
             lblSSNCaption.Text = lblSSNCaption.Tag & Space(1) & results(0)
             ' results(1) is only filled when the Ext Ref label is visible, so it is read only
             ' then.

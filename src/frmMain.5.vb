@@ -19,7 +19,10 @@ Partial Public Class frmMain
 				End If
 				Try
 					_NodeForm.ShowForm(Nothing, _SelectionID)
-				Catch
+				Catch ex As Exception
+					RemoveHandler EntryPoint._XDSCallBack.DoneUpdatingSettings, AddressOf SettingsUpdated
+					DataFormClosed(Nothing)
+					TELTANORExceptionManager.LogException(ex, True)
 				End Try
 			Case "School Location Type Maintenance"
 				Dim tmp As New frmLocationQDBI(Me, DATA_FORM_MODE.[ReadOnly].ToString, "")
@@ -359,8 +362,11 @@ Partial Public Class frmMain
 				End If
 			End If
 		Catch ex As Exception
-			' On any failure the caller gets Nothing instead of the array.
-			lstr_Result = Nothing
+			' On any failure the caller gets a fully masked SSN.
+			Me.lblExtRefCaption.Visible = False
+			Me.lblSSNCaption.Text = "SSN :"
+			Me.lblSSNCaption.Tag = "SSN :"
+			lstr_Result = New String(1) {FormatSSN(New String("*"c, 9)), Nothing}
 		End Try
 		Return lstr_Result
 
@@ -391,8 +397,9 @@ Partial Public Class frmMain
 				' The flag is cleared once it has been consumed here.
 				If Not _invokedByDropdownSelection Or Me.cmbRecentlyViewed1.SelectedIndex <= 0 Then
 					Dim emp As Employee = Employee.FromStructure(E)
-					If RecentlyViewedEmployeesListMgr Is Nothing _
-							OrElse Not RecentlyViewedEmployeesListMgr.RecentlyViewedEmployees.Contains(emp) Then
+					If RecentlyViewedEmployeesListMgr Is Nothing Then
+						' Without a list manager there is no list to update.
+					ElseIf Not RecentlyViewedEmployeesListMgr.RecentlyViewedEmployees.Contains(emp) Then
 						AddInRecentlyViewedCombo(emp)
 					Else
 						SelectInRecentlyViewedCombo(emp)
