@@ -203,6 +203,7 @@ Partial Public Class frmMain
         _IsSearching = True
         AddHandler _SocketCallBack.NotifyReceiveComplete, AddressOf ProcessAssignmentData
         AddHandler _SocketCallBack.NotifyProcessCommand, AddressOf ProcessAssignmentData
+        RemoveHandler _SocketCallBack.NotifyServerTimeout, AddressOf HandleTimeout
         AddHandler _SocketCallBack.NotifyServerTimeout, AddressOf HandleTimeout
 
         _MySocketProxy.TaskInfo = New ServerTaskInfo("HRE", "HRSTT", "GENERAL")
@@ -334,6 +335,7 @@ Partial Public Class frmMain
         _SocketCallBack.Caching = MySocketCallBack.CACHING_MODE.NO_CACHING
         _SocketCallBack.ResetRecords()
         _IsSearching = True
+        RemoveHandler _SocketCallBack.NotifyServerTimeout, AddressOf HandleTimeout
         AddHandler _SocketCallBack.NotifyServerTimeout, AddressOf HandleTimeout
 
         _MySocketProxy.TaskInfo = New ServerTaskInfo("HRE", "HRSTT", "GENERAL")
