@@ -565,7 +565,7 @@ Friend Class frmNodeData
     Private Sub txtName_TextChanged(sender As Object, e As EventArgs) Handles txtName.TextChanged
         If _MyMode = DATA_FORM_MODE.ADD Then
             _DirtyFields = True
-        ElseIf Not Trim(txtNode.Text) = _CurrentNode.RqndName.ToString Then
+        ElseIf Not Trim(txtName.Text) = _CurrentNode.RqndName.ToString Then
             _DirtyFields = True
         End If
     End Sub
@@ -794,9 +794,8 @@ Friend Class frmNodeData
             .RqndQueue = Trim(cboAppQueue.Text)
             Try
                 ' Stores only the code letter. The " " item trims to empty and is stored as "".
-                ' With nothing selected, the exception is swallowed and the field keeps its
-                ' earlier value in _XferRecord.
-                If Not Trim(cboDefReferral.SelectedItem.ToString) = "" Then
+                ' With nothing selected, the field is also stored as "".
+                If cboDefReferral.SelectedItem IsNot Nothing AndAlso Not Trim(cboDefReferral.SelectedItem.ToString) = "" Then
                     .RqndDefReferral = Microsoft.VisualBasic.Left(cboDefReferral.SelectedItem.ToString, 1)
                 Else
                     .RqndDefReferral = ""
@@ -1057,7 +1056,7 @@ Friend Class frmNodeData
         dtfi = New System.Globalization.CultureInfo("en-US", False).DateTimeFormat
 
         tslDate.Text = Now.ToShortDateString
-        tslTime.Text = DateTime.Now.ToLongTimeString.ToString(dtfi)
+        tslTime.Text = DateTime.Now.ToString("T", dtfi)
         stInfo = "Yr: " & modGlobal.getFullYear(TELTANORClass.UserYear) & " Dist: " & TELTANORClass.UserDiNo & " Site: " & ProcessSiteNumber(TELTANORClass.UserSite)
         tslInfo.Text = stInfo
     End Sub
