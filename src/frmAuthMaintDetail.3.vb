@@ -346,7 +346,7 @@ Partial Public Class frmAuthMaintDetail
                 End Select
                 ' Checked after every row, so focus goes to the row that first pushes the total
                 ' above 100.
-                If dblPercent > 100 Then
+                If Math.Round(dblPercent, 3) > 100 Then
                     DisplayStatus("Percent total may not be more than 100")
                     grdAuthDetails.GotoCell(i, 3, True)
                     Return False
@@ -356,7 +356,7 @@ Partial Public Class frmAuthMaintDetail
         Next i
         Try
             ' The total must be exactly 100, e.g. 60 + 30 fails with 90.
-            If dblPercent <> 100 AndAlso grdAuthDetails.RowCount > 0 Then
+            If Math.Round(dblPercent, 3) <> 100 AndAlso grdAuthDetails.RowCount > 0 Then
                 DisplayStatus("Percent total must equal 100")
                 grdAuthDetails.GotoCell(0, 3, True)
                 Return False

@@ -219,8 +219,8 @@ Partial Public Class frmAuthMaintDetail
             grdAuthDetails.GlobalAccountClass.FldCount = CurrentDistRecord.AcNoFields
             _strDefaultAcct = ""
             ' The default account is a run of spaces as long as the field lengths for indexes 0
-            ' through AcNoFields added together.
-            For i As Integer = 0 To CurrentDistRecord.AcNoFields
+            ' through AcNoFields - 1 added together.
+            For i As Integer = 0 To CurrentDistRecord.AcNoFields - 1
                 grdAuthDetails.GlobalAccountClass.FldLen(i) = CurrentDistRecord.AcFieldLen(i)
                 For t As Integer = 1 To CurrentDistRecord.AcFieldLen(i)
                     _strDefaultAcct += " "

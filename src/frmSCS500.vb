@@ -343,9 +343,9 @@ Public Class frmSCS500
                 End If
             End If
         Next
-        ' This is an exact comparison of the Double total. 60 + 40 passes, but 60 + 39.999 does
-        ' not.
-        If sumPercent <> CItemTot Then
+        ' The Double total is rounded to three decimals before comparing. 60 + 40 passes, but
+        ' 60 + 39.999 does not.
+        If Math.Round(sumPercent, 3) <> CItemTot Then
             DisplayMsg("Percent must add up to 100")
             Return False
         End If
@@ -518,6 +518,8 @@ Public Class frmSCS500
     Private Sub HandleTimeout(ByVal sender As Object)
         Try
             RemoveHandler _SocketCallBack.NotifyProcessCommand, AddressOf ProcessReport
+            RemoveHandler _SocketCallBack.NotifyProcessCommand, AddressOf ProcessOdometer
+            RemoveHandler _SocketCallBack.NotifyReceiveComplete, AddressOf ProcessOdometer
 
         Catch ex As Exception
 
@@ -535,6 +537,7 @@ Public Class frmSCS500
         Select Case MH.strStatus
             Case "03" '--REPORT IS DONE 
                 RemoveHandler _SocketCallBack.NotifyProcessCommand, AddressOf ProcessReport
+                RemoveHandler _SocketCallBack.NotifyServerTimeout, AddressOf HandleTimeout
 
                 Dim Msg As String = ""
 
@@ -556,6 +559,7 @@ Public Class frmSCS500
             ' cleared so Submit returns.
             Case "04"
                 RemoveHandler _SocketCallBack.NotifyProcessCommand, AddressOf ProcessReport
+                RemoveHandler _SocketCallBack.NotifyServerTimeout, AddressOf HandleTimeout
                 MessageBox.Show(strInfo, "HRSTT")
                 _IsProcessing = False
                 _IsSearching = False
@@ -995,7 +999,7 @@ Public Class frmSCS500
             Dim tmpStr2 As String
             _strDefaultAcct = ""
             With CurrentDistRecord
-                For tmpint As Integer = 0 To .AcNoFields
+                For tmpint As Integer = 0 To .AcNoFields - 1
                     grdMain.GlobalAccountClass.FldLen(tmpint) = .AcFieldLen(tmpint)
                     For tmpint2 As Integer = 1 To .AcFieldLen(tmpint)
                         _strDefaultAcct += " "
@@ -1082,14 +1086,15 @@ Public Class frmSCS500
     Private booYearChanged As Boolean ' District Change check variable
 
     ''' <summary>
-    ''' Rebuilds the district record and the grid once the year has been edited. The flag is not
-    ''' cleared here, so after one edit every later focus loss rebuilds and reloads the grid again.
+    ''' Rebuilds the district record and the grid once the year has been edited. The flag is
+    ''' cleared here, so a later focus loss without a new edit leaves the grid as it is.
     ''' </summary>
     Private Sub qtxtYear_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles qtxtYear.LostFocus
 
         'the Year variable will be used in creating filters
 
         If booYearChanged Then
+            booYearChanged = False
             CurrentDistRecord = New GLDSYS.DISTRICT
 
             If _GLDSYSDistrictsDictionary.Count > 0 Then

@@ -922,10 +922,10 @@ Public Class frmSTT020
         If Not String.IsNullOrEmpty(_CurrGLDSYSDistrict.GlDiNo) Then
             Grid.GlobalAccountClass.FldCount = _CurrGLDSYSDistrict.AcNoFields
 
-            ' Visits indexes 0 through AcNoFields inclusive, so 4 fields gives 5 passes (0 to 4).
+            ' Visits indexes 0 through AcNoFields - 1, so 4 fields gives 4 passes (0 to 3).
             ' Under On Error Resume Next, any failing assignment is skipped and setup continues
             ' with the next statement.
-            For I As Integer = 0 To _CurrGLDSYSDistrict.AcNoFields
+            For I As Integer = 0 To _CurrGLDSYSDistrict.AcNoFields - 1
                 Grid.GlobalAccountClass.FldLen(I) = _CurrGLDSYSDistrict.AcFieldLen(I)
 
                 Grid.GlobalAccountClass.FldDelimiter(I) = CStr(_CurrGLDSYSDistrict.AcFieldDelim(I))
