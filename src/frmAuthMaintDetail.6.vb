@@ -296,9 +296,11 @@ Partial Public Class frmAuthMaintDetail
 			Case "03"
 				RemoveHandler _SocketCallBack.NotifyReceiveComplete, AddressOf ProcessAuthorizationDetail
 				RemoveHandler _SocketCallBack.NotifyProcessCommand, AddressOf ProcessAuthorizationDetail
+				RemoveHandler _SocketCallBack.NotifyServerTimeout, AddressOf HandleTimeout
 			Case "04"
 				RemoveHandler _SocketCallBack.NotifyReceiveComplete, AddressOf ProcessAuthorizationDetail
 				RemoveHandler _SocketCallBack.NotifyProcessCommand, AddressOf ProcessAuthorizationDetail
+				RemoveHandler _SocketCallBack.NotifyServerTimeout, AddressOf HandleTimeout
 				_IsProcessing = False
 				_IsSearching = False
 				Exit Sub

@@ -250,7 +250,7 @@ Public Class frmReport
         _SocketCallBack.ResetRecords()
         _IsSearching = True
 
-        ' Both handlers are attached on each submit. ProcessReport detaches only itself, on status
+        ' Both handlers are attached on each submit. ProcessReport detaches both, on status
         ' 03 or 04. HandleTimeout detaches both.
         AddHandler _SocketCallBack.NotifyProcessCommand, AddressOf ProcessReport
         AddHandler _SocketCallBack.NotifyServerTimeout, AddressOf HandleTimeout
@@ -481,6 +481,7 @@ Public Class frmReport
             Case "03"
                 'Report successfully sent to print spooler server
                 RemoveHandler _SocketCallBack.NotifyProcessCommand, AddressOf ProcessReport
+                RemoveHandler _SocketCallBack.NotifyServerTimeout, AddressOf HandleTimeout
                 Dim s1 As String = ""
                 MessageBox.Show("Job Submission Successful " & strInfo, "BRIVOZA")
                 If _MySocketProxy.ServerDataType = "QDBI" Then
@@ -496,6 +497,7 @@ Public Class frmReport
             Case "04"
                 'Show job script
                 RemoveHandler _SocketCallBack.NotifyProcessCommand, AddressOf ProcessReport
+                RemoveHandler _SocketCallBack.NotifyServerTimeout, AddressOf HandleTimeout
                 MessageBox.Show(strInfo, "BRIVOZA")
                 _IsProcessing = False
                 _IsSearching = False

@@ -271,6 +271,7 @@ Public Class frmSCS510
             Case "03"
                 ' stop report
                 RemoveHandler EntryPoint._SocketCallBack.NotifyProcessCommand, AddressOf ProcessReport
+                RemoveHandler EntryPoint._SocketCallBack.NotifyServerTimeout, AddressOf HandleTimeout
                 Dim sMessage = ""
                 MessageBox.Show("Job Submission Successful " + strInfo, "HRSTT")
 
@@ -291,6 +292,7 @@ Public Class frmSCS510
             Case "04"
                 ' stop report with an error message
                 RemoveHandler EntryPoint._SocketCallBack.NotifyProcessCommand, AddressOf ProcessReport
+                RemoveHandler EntryPoint._SocketCallBack.NotifyServerTimeout, AddressOf HandleTimeout
                 MessageBox.Show(strInfo, "HRSTT")
                 _IsProcessing = False
                 _IsSearching = False
