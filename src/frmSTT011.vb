@@ -420,7 +420,7 @@ Public Class frmSTT011
                 Dim maskLength As Integer = CInt(Me.EMPMASK.Substring(0, 1))
                 Dim temp As String = ""
                 Dim padding As String = "000000000"
-                temp = _sub.Structure.DSUBT.StsuSubSsn.ToString
+                temp = _sub.Structure.DSUBT.StsuSubSsn.ToString.PadLeft(9, "0"c)
                 temp = padding.Substring(0, maskLength) & temp.Substring(maskLength)
                 Me.mtxtSSN.Mask = "000-00-0000"
                 mtxtSSN.Text = temp.Substring(0, 3) & "-" & temp.Substring(3, 2) & "-" & temp.Substring(5)
@@ -450,7 +450,7 @@ Public Class frmSTT011
             Me.qtxtMiddleInit.Text = dsub.Structure.DSUBT.StsuMidInit
             If Not (Me.EMPMASK Is Nothing) AndAlso (EMPMASK.Length > 0) Then
                 Dim maskPos As Integer = CInt(EMPMASK.Substring(0, 1))
-                Dim temp As String = dsub.Structure.DSUBT.StsuSubSsn.ToString
+                Dim temp As String = dsub.Structure.DSUBT.StsuSubSsn.ToString.PadLeft(9, "0"c)
                 Dim padding As String = "000000000".Substring(0, maskPos)
                 temp = padding & temp.Substring(maskPos)
                 mtxtSSN.Text = temp
@@ -920,6 +920,7 @@ Public Class frmSTT011
                 ' district is padded to three. _dtAbs is the table bound to the grid, so whatever
                 ' GetAssnHistory does to it shows in the grid. _sub must be set, and only the
                 ' first constructor sets it.
+                If _sub Is Nothing OrElse _dtAbs Is Nothing Then Exit Sub
                 f.GetAssnHistory(_dtAbs, _sub.Structure.DSUBT.StsuSubSsn.ToString.PadLeft(9, "0"c), _sub.Structure.DSUBT.StsuSubDiNo.PadLeft(3, "0"c), strYear)
             End If
         End If
@@ -943,6 +944,7 @@ Public Class frmSTT011
             End If
 
             ' Same key padding as the Enter handler: SSN to nine digits and district to three.
+            If _sub Is Nothing OrElse _dtAbs Is Nothing Then Exit Sub
             f.GetAssnHistory(_dtAbs, _sub.Structure.DSUBT.StsuSubSsn.ToString.PadLeft(9, "0"c), _sub.Structure.DSUBT.StsuSubDiNo.PadLeft(3, "0"c), strYear)
 
 
