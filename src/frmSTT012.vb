@@ -135,6 +135,7 @@ Public Class frmSTT012
             Me.Dist = dist
             Me.FY = fy
             Me.Date = osDate
+            Me.SiteNumber = siteNumber
 
         End Sub
 
@@ -450,7 +451,9 @@ Public Class frmSTT012
                 Dim s As New SizeF
                 ' The width fits 20 characters, the same as the description's MaxInputLength, plus
                 ' 30%. MinimumWidth keeps AutoSizeColumnsMode from shrinking it below that.
-                s = .CreateGraphics.MeasureString("XXXXXXXXXXXXXXXXXXXX", g_textStyleFont)
+                Using gr As Graphics = .CreateGraphics
+                    s = gr.MeasureString("XXXXXXXXXXXXXXXXXXXX", g_textStyleFont)
+                End Using
                 .Columns(1).Width = (s.Width * 1.3)
                 .Columns(1).MinimumWidth = .Columns(1).Width
 
@@ -1085,6 +1088,7 @@ Public Class frmSTT012
                 For Each row As DataGridViewRow In qgrdAbs.SelectedRows
                     qgrdAbs.Rows.Remove(row)
                 Next
+                _isDirty = True
             End If
         ElseIf (tsname.Contains("Status")) Then
             ' Display status message
@@ -1141,7 +1145,7 @@ Public Class frmSTT012
         Dim invalidRows As DataRow() = New DataRow(dt.Rows.Count - 1) {}
         Dim index As Integer = 0
         For Each row As DataRow In dt.Rows
-            If Not IsRowEmpty(row) Then
+            If row.RowState <> DataRowState.Deleted AndAlso Not IsRowEmpty(row) Then
                 invalidRows(index) = dt.NewRow()
             End If
             index += 1
