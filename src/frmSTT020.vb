@@ -641,8 +641,7 @@ Public Class frmSTT020
             End If
 
             ' Sort arrays 
-            Array.Sort(Of String)(arrayDisNo)
-            Array.Sort(Of String)(arrayDisName)
+            Array.Sort(Of String, String)(arrayDisNo, arrayDisName)
 
             Dim i As Integer
             For i = 0 To arrayDisNo.Length - 1
@@ -860,6 +859,7 @@ Public Class frmSTT020
 
         booBtnProcessing = True
         Me.Cursor = Cursors.WaitCursor
+        Try
 
         Dim strDI As String = qcmbDistrict.SelectedValue.ToString
         Dim strFY As String = qtxtYear.Text
@@ -878,8 +878,10 @@ Public Class frmSTT020
 
         ImportRecords.GetImportRecords(qcmbDistrict.SelectedValue.ToString, getFullYear(qtxtYear.Text), Trim(qtxtBatchNumber.Text))
 
+        Finally
         booBtnProcessing = False
         Me.Cursor = Cursors.Default
+        End Try
 
         ' An empty result is reported here; the grid shows the rows through its binding to
         ' ImportDT.
@@ -1077,6 +1079,7 @@ Public Class frmSTT020
        
         Me.Cursor = Cursors.WaitCursor
         booBtnProcessing = True
+        Try
 
         ' A False result means some rows failed, and per-row results are left in the Update Status
         ' column.
@@ -1086,9 +1089,11 @@ Public Class frmSTT020
             DisplayStatus("Update complete.")
             _saveCompleted = True
         End If
+        Finally
         Me.Cursor = Cursors.Default
 
         booBtnProcessing = False
+        End Try
    
         
     End Sub
@@ -1129,6 +1134,7 @@ Public Class frmSTT020
             Me.Dist = dist
             Me.FY = fy
             [Date] = osDate
+            Me.SiteNumber = siteNumber
         End Sub
         Public Function ToString() As String Implements IReportRequestParms.ToString
             Dim sb As New System.Text.StringBuilder(SIZE)
