@@ -693,8 +693,9 @@ Module modGlobal
 
         Else
 
-            ' A string shorter than Length yields Length spaces, not a partial substring.
-            If OrigString.Length < Length Then
+            ' A string too short to cover StartIndex plus Length yields Length spaces, not a
+            ' partial substring.
+            If OrigString.Length < StartIndex + Length Then
 
                 Return "".PadRight(Length, " "c)
 
@@ -978,6 +979,7 @@ Module modGlobal
 
                         .Columns.Add(WK_DATE_COL, Type.GetType("System.DateTime"))
                         .Columns.Add(WK_SCH_COL, Type.GetType("System.String"))
+                        .Columns.Add(WK_TEACHER_LOOKUP_COL, Type.GetType("System.String"))
                         .Columns.Add(WK_TEACHER_NAME_COL, Type.GetType("System.String"))
                         .Columns.Add(WK_SUBJ_GRD_COL, Type.GetType("System.String"))
                         .Columns.Add(WK_PSEUDO_COL, Type.GetType("System.String"))
@@ -1676,7 +1678,7 @@ Module modGlobal
 
             StartCount = 1
 
-            For i = 0 To CInt(RecordBuffers(j).Length / RecordLen) - 1
+            For i = 0 To CInt(Math.Ceiling(RecordBuffers(j).Length / RecordLen)) - 1
 
                 ' A blank buffer contributes no records. If every buffer is blank the result is
                 ' Nothing, not an empty array.
