@@ -8,8 +8,11 @@ Public Class ucSCS400
 
     'Used for SCS400 and SCS410
     Private _dtDistricts As New DataTable("Districts")
+    'The instance of this control last shown on the report screen
+    Private Shared _shown As ucSCS400
 
     Private Sub ucBM0210_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+        _shown = Me
         ' Set the year as current year
         qtxtYear.Text = getFullYear(TELTANORSystem.TELTANORNetBase.TELTANORClass.UserYear)
 
@@ -26,6 +29,10 @@ Public Class ucSCS400
         End Select
 
         LoadDistrictDropdown()
+    End Sub
+
+    Private Sub ucSCS400_VisibleChanged(sender As Object, e As EventArgs) Handles MyBase.VisibleChanged
+        If Visible Then _shown = Me
     End Sub
 
     Private Sub LoadDistrictDropdown()
@@ -89,7 +96,7 @@ Public Class ucSCS400
             msgSpaces = msgSpaces + " "
         Next
 
-        Dim msgData As String = (frmReport.SCS310.GetData())
+        Dim msgData As String = (_shown.GetData())
 
         ' The prefix before the program name is 2+3+4+4+37 = 50 characters only while district,
         ' year and site fit their widths, since PadLeft pads short values but never shortens long
