@@ -65,7 +65,7 @@ Public Class ucSCS520
         For i As Integer = 1 To 37
             call_program += " "
         Next
-        Dim strData As String = My.Forms.frmReport.SCS310.GetData()
+        Dim strData As String = My.Forms.frmReport.SCS520.GetData()
 
         msgSend = to_client + user_di_no + user_year + siteno + call_program + report_type + strData
     End Sub
