@@ -65,7 +65,7 @@ Public Class ucSCS530
 
 
         ' Header is "00", 3-digit district, 4-digit year, 4-digit site, 37 spaces, then the report
-        ' key and the SCS310 data; district "7" becomes "007". PadLeft never truncates, so a
+        ' key and the SCS530 data; district "7" becomes "007". PadLeft never truncates, so a
         ' longer value shifts every later field.
         strDistrict = TELTANORClass.UserDiNo.PadLeft(3, "0")
         strYear = TELTANORClass.UserYear.PadLeft(4, "0")
@@ -80,7 +80,7 @@ Public Class ucSCS530
             strFiller = strFiller & " "
         Next
 
-        strData = frmReport.SCS310.GetData()
+        strData = frmReport.SCS530.GetData()
         msgSend = strMessageIndicator & strDistrict & strYear & strSite & strFiller & strReportKey & strData
 
 
