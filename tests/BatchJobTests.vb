@@ -142,6 +142,20 @@ Public Class BatchJobTests
             File.WriteAllLines(odometers, saved)
         End Try
         Assert.Equal(before, Jobs(p).Count)
+        ' Leaving the year box again after the rows are entered keeps them.
+        Assert.Equal("100.000", p.OnUI(Function()
+                                           f.qtxtYear.Text = "26"
+                                           RunningProgram.Raise(f.qtxtYear, "OnLostFocus", EventArgs.Empty)
+                                           FillAccounts(f, {"01000011105800", "100.000"})
+                                           RunningProgram.Raise(f.qtxtYear, "OnLostFocus", EventArgs.Empty)
+                                           Return CStr(f.grdMain(2, 0).Value)
+                                       End Function))
+        ' Percents whose Double total is not exactly 100 are taken.
+        Assert.StartsWith("Job Submission Successful", SubmitAndAnswer(p, Sub()
+                                                                                f.tlStrpBttnClear.PerformClick()
+                                                                                FillAccounts(f, {"01000011105800", "28.400"}, {"01000011105810", "35.800"}, {"01650011105800", "35.800"})
+                                                                                f.tlStrpBttnSubmit.PerformClick()
+                                                                            End Sub))
         p.OnUI(Sub() f.Close())
     End Sub
 

@@ -207,6 +207,12 @@ Public Class MasterfileTests
         Dim list As frmAuthMaint = Nothing
         Dim d = NewAuthCode(p, list)
         Assert.Equal("A", p.OnUI(Function() CStr(d.qcmbStatus.SelectedValue)))
+        ' The name box takes a name typed key by key.
+        Assert.DoesNotContain(True, p.OnUI(Function() "DAVIS, CARLA R".Select(Function(ch)
+                                                                                  Dim e = New KeyPressEventArgs(ch)
+                                                                                  RunningProgram.Raise(d.qtxtEmpName, "OnKeyPress", e)
+                                                                                  Return e.Handled
+                                                                              End Function).ToList))
         Assert.Equal(0, p.OnUI(Function()
                                    d.tsbAdd.PerformClick()
                                    d.grdAuthDetails.CurrentCell = d.grdAuthDetails("Account", 0)
@@ -257,12 +263,15 @@ Public Class MasterfileTests
     <Fact>
     Public Sub AuthCodes_InspectAndChangeModes()
         Dim p = RunningProgram.Instance()
+        ' Code 1001 was added at 14:05:09 in the afternoon.
+        Dim codesFile = IO.Path.Combine(p.DataFolder, "masterfile-authcodes.txt")
+        IO.File.WriteAllLines(codesFile, Stored(p, "masterfile-authcodes.txt").Select(Function(l) If(l.Substring(15, 20) = "00000000000000001001", l.Remove(470, 8).Insert(470, "14050900"), l)).ToArray)
         ClickNode(p, "SC16 Authorization Codes")
         Dim list = CType(OpenModal(p, Function() Main.tsmInspect), frmAuthMaint)
         Assert.Equal("INSPECT_MODE False False", p.OnUI(Function() list.Mode.ToString & " " & list.grdAuthorizationCodes.Editable & " " & list.tsbSave.Enabled))
         p.Start(Sub() DoubleClickRow(list.grdAuthorizationCodes, 0))
         Dim d = CType(p.NextModal(), frmAuthMaintDetail)
-        Assert.Equal("QUERY_MODE 2", p.OnUI(Function() d.Mode.ToString & " " & d.grdAuthDetails.RowCount))
+        Assert.Equal("QUERY_MODE 2 14:05:09.00", p.OnUI(Function() d.Mode.ToString & " " & d.grdAuthDetails.RowCount & " " & d.lblAddAuditTime.Text))
         CloseDiscarding(p, d)
         CloseDiscarding(p, list)
 
@@ -279,6 +288,7 @@ Public Class MasterfileTests
                                                End Function))
         Dim header = Stored(p, "masterfile-authcodes.txt").Single(Function(l) l.Substring(15, 20) = "00000000000000001001")
         Assert.Equal("SICK", header.Substring(245, 16).Trim)
+        Assert.Equal("14050900", header.Substring(470, 8))
         Assert.Equal("JDOE", header.Substring(502, 8).Trim)
         Assert.Contains(Stored(p, "masterfile-authlines.txt"), Function(l) l.StartsWith("001202600000000000000001001") AndAlso l.Substring(92, 40).Trim = "SPECIAL ED 2")
         CloseDiscarding(p, d)
@@ -294,6 +304,8 @@ Public Class MasterfileTests
         Dim list = CType(OpenModal(p, Function() Main.tsmChange), frmAuthMaint)
         Dim g = list.grdAuthorizationCodes
         Dim rowOf As Func(Of String, Integer) = Function(code) g.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells("colACCode").Value).EndsWith(code)).Index
+        ' No code has been deleted, so no one shows in the delete audit column.
+        Assert.Equal("", p.OnUI(Function() CStr(g("colACDelAuditID", rowOf("1002")).Value & "").Trim))
         p.OnUI(Sub()
                    RunningProgram.EnterCell(g("colACCheckBox", rowOf("1002")), "True")
                    RunningProgram.EnterCell(g("colACCheckBox", rowOf("1009")), "True")
@@ -319,6 +331,14 @@ Public Class MasterfileTests
         Dim codes = Stored(p, "masterfile-authcodes.txt").Select(Function(l) l.Substring(15, 20)).ToList
         Assert.DoesNotContain("00000000000000001009", codes)
         Assert.Contains("00000000000000001001", codes)
+        ' After the refused delete, the next save still goes through.
+        p.OnUI(Sub()
+                   RunningProgram.EnterCell(g("colACCheckBox", rowOf("1002")), "True")
+                   list.qcmbStatusChange.SelectedValue = "A"
+                   list.btnChangeSelected.PerformClick()
+                   list.tsbSave.PerformClick()
+               End Sub)
+        Assert.Equal("A", statusOf("1002"))
         CloseDiscarding(p, list)
     End Sub
 
