@@ -403,27 +403,27 @@ Partial Public Class frmMain  'NOT global only to module
 
         Dim cmdObjX As DataprocessorX = Nothing
         Dim key As New CommandKey
-        Dim sBuffigm As New StringBuilder
-        Dim indArrignotes As String()
+        Dim sKey As New StringBuilder
+        Dim absTypeChunks As String()
         Dim recordsize As Integer = STT_D_ABSENCE_TYPE.GetSize(EntryPoint._MySocketProxy.ServerDataType)
         ' Starts False so a timeout or a failure reply returns False.
         _bSaved = False
         _bProcessed = False
-        indArrignotes = GetAbsTypeString(dt)
+        absTypeChunks = GetAbsTypeString(dt)
         ' The key is the district number padded to three digits, followed by the row count as four
         ' digits. District "7" with 12 rows gives "0070012".
-        sBuffigm.Append(TELTANORSystem.TELTANORNetBase.TELTANORClass.UserDiNo.PadLeft(3, "0"))
+        sKey.Append(TELTANORSystem.TELTANORNetBase.TELTANORClass.UserDiNo.PadLeft(3, "0"))
 
         ' dt must not be Nothing here, because its row count is read even though GetAbsTypeString
         ' accepts Nothing.
-        sBuffigm.Append(dt.Rows.Count.ToString("0000"))
+        sKey.Append(dt.Rows.Count.ToString("0000"))
         key.CK_TaskApp = "HRE"      'HRE command structure {ex: Header,Verify,etc.}
         key.CK_TaskModule = "HRSTT"  'Database Transaction name
         key.CK_TaskTask = "GENERAL"    'Database Transaction Task ID
         key.CK_Command = "03" 'command (send/swrite or retrieve/sread)
         key.CK_Option = "02"             'Param. for querystring in file..if blank then default 
         key.CK_ipEncrypt = "N"
-        key.CK_Key = sBuffigm.ToString
+        key.CK_Key = sKey.ToString
         key.CK_StatusMessageFail = ""
         key.CK_StatusMessageSuccess = ""
 
@@ -448,7 +448,7 @@ Partial Public Class frmMain  'NOT global only to module
         key.CK_BypassWait = True
 
         ' An empty or missing table still sends one 02 step, with zero records and an empty key.
-        If indArrignotes Is Nothing Then
+        If absTypeChunks Is Nothing Then
             key.CK_Key = ""
             key.CK_NumberofRecords = 0
             key.CK_RecordSize = recordsize
@@ -462,11 +462,11 @@ Partial Public Class frmMain  'NOT global only to module
             cmdObjX.UseDynamicBuffer = False
             cmdObjX.GetData()
         Else
-            For Each indArrignote In indArrignotes
-                key.CK_Key = indArrignote
+            For Each absTypeChunk In absTypeChunks
+                key.CK_Key = absTypeChunk
                 ' Each chunk is a whole number of records, so this division is exact. For example,
                 ' 7920 / 120 = 66.
-                key.CK_NumberofRecords = indArrignote.Length / recordsize
+                key.CK_NumberofRecords = absTypeChunk.Length / recordsize
                 key.CK_RecordSize = recordsize
                 If cmdObjX Is Nothing Then
                     cmdObjX = New DataprocessorX(key, Nothing, EntryPoint._MySocketProxy)
@@ -530,10 +530,10 @@ Partial Public Class frmMain  'NOT global only to module
         'Get data from server
         Dim cmdObjX As DataprocessorX = Nothing
         Dim key As New CommandKey
-        Dim sBuffigm As New StringBuilder
+        Dim sKey As New StringBuilder
 
         _tatTable = dt
-        sBuffigm.Append(TELTANORSystem.TELTANORNetBase.TELTANORClass.UserDiNo.PadLeft(3, "0"))
+        sKey.Append(TELTANORSystem.TELTANORNetBase.TELTANORClass.UserDiNo.PadLeft(3, "0"))
 
         key.CK_TaskApp = "HRE"      'HRE command structure {ex: Header,Verify,etc.}
         key.CK_TaskModule = "HRSTT"                 'Database Transaction name
@@ -544,7 +544,7 @@ Partial Public Class frmMain  'NOT global only to module
         key.CK_Option = "01"                'Param. for querystring in file..if blank then default 
         key.CK_ipStatus = "00"
         key.CK_ipEncrypt = "N"
-        key.CK_Key = sBuffigm.ToString
+        key.CK_Key = sKey.ToString
         key.CK_StatusMessageFail = ""
         key.CK_StatusMessageSuccess = ""
 

@@ -202,18 +202,18 @@ Partial Public Class frmMain
       If rowindex >= 0 AndAlso grdResults.Rows IsNot Nothing AndAlso rowindex < grdResults.RowCount Then
          Dim currentrowindex As Integer = -1
          If grdResults.CurrentRow IsNot Nothing Then currentrowindex = grdResults.CurrentRow.Index
-         Dim tpg As Employee.EMP_DATA = grdResults.Rows(rowindex).Tag
+         Dim grdEmp As Employee.EMP_DATA = grdResults.Rows(rowindex).Tag
          ' Rows with an empty SSN skip the district check and are moved to as they are.
-         If Not String.IsNullOrEmpty(tpg.SSN) AndAlso Not IsDistrictAllowed(tpg.District, True, True) Then
+         If Not String.IsNullOrEmpty(grdEmp.SSN) AndAlso Not IsDistrictAllowed(grdEmp.District, True, True) Then
             If rowindex = 0 Then
                While rowindex < grdResults.RowCount - 1
                   rowindex += 1
-                  tpg = grdResults.Rows(rowindex).Tag
-                  If IsDistrictAllowed(tpg.District, True, True) Then Exit While
+                  grdEmp = grdResults.Rows(rowindex).Tag
+                  If IsDistrictAllowed(grdEmp.District, True, True) Then Exit While
                End While
                ' The loop can stop at the grid boundary without a match, so the last row examined
                ' is tested again before it is used.
-               If Not IsDistrictAllowed(tpg.District, True, True) Then
+               If Not IsDistrictAllowed(grdEmp.District, True, True) Then
                   DisplayStatus(STR_DISTNOACCESS)
                   Exit Sub
                End If
@@ -221,10 +221,10 @@ Partial Public Class frmMain
             ElseIf rowindex = grdResults.RowCount - 1 Then
                While rowindex >= 1
                   rowindex -= 1
-                  tpg = grdResults.Rows(rowindex).Tag
-                  If IsDistrictAllowed(tpg.District, True, True) Then Exit While
+                  grdEmp = grdResults.Rows(rowindex).Tag
+                  If IsDistrictAllowed(grdEmp.District, True, True) Then Exit While
                End While
-               If Not IsDistrictAllowed(tpg.District, True, True) Then
+               If Not IsDistrictAllowed(grdEmp.District, True, True) Then
                   DisplayStatus(STR_DISTNOACCESS)
                   Exit Sub
                End If
@@ -232,20 +232,20 @@ Partial Public Class frmMain
                If rowindex < currentrowindex Then
                   While rowindex >= 1
                      rowindex -= 1
-                     tpg = grdResults.Rows(rowindex).Tag
-                     If IsDistrictAllowed(tpg.District, True, True) Then Exit While
+                     grdEmp = grdResults.Rows(rowindex).Tag
+                     If IsDistrictAllowed(grdEmp.District, True, True) Then Exit While
                   End While
-                  If Not IsDistrictAllowed(tpg.District, True, True) Then
+                  If Not IsDistrictAllowed(grdEmp.District, True, True) Then
                      DisplayStatus(STR_DISTNOACCESS)
                      Exit Sub
                   End If
                Else
                   While rowindex < grdResults.RowCount - 1
                      rowindex += 1
-                     tpg = grdResults.Rows(rowindex).Tag
-                     If IsDistrictAllowed(tpg.District, True, True) Then Exit While
+                     grdEmp = grdResults.Rows(rowindex).Tag
+                     If IsDistrictAllowed(grdEmp.District, True, True) Then Exit While
                   End While
-                  If Not IsDistrictAllowed(tpg.District, True, True) Then
+                  If Not IsDistrictAllowed(grdEmp.District, True, True) Then
                      DisplayStatus(STR_DISTNOACCESS)
                      Exit Sub
                   End If

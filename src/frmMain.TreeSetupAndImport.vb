@@ -379,12 +379,12 @@ Partial Public Class frmMain
             If RecentlyViewedEmployeesListMgr.RecentlyViewedEmployees.Count <= 0 Then Return
             ' This uses the shared default instance of the dialog, so selections come from its
             ' most recent run.
-            Dim cptie As dlgCopyEmployeesFromListToGrid = My.Forms.dlgCopyEmployeesFromListToGrid
-            cptie.LaunchEmployeeSelector(sender, e, RecentlyViewedEmployeesListMgr.RecentlyViewedEmployees.ToArray)
+            Dim copyDialog As dlgCopyEmployeesFromListToGrid = My.Forms.dlgCopyEmployeesFromListToGrid
+            copyDialog.LaunchEmployeeSelector(sender, e, RecentlyViewedEmployeesListMgr.RecentlyViewedEmployees.ToArray)
             ' The dialog's SelectedAddToGrid choice decides whether rows are appended or the grid
             ' is replaced.
-            DisplayImportedEmployees(sender, e, cptie.SelectedEmployees, cptie.SelectedAddToGrid)
-            cptie = Nothing
+            DisplayImportedEmployees(sender, e, copyDialog.SelectedEmployees, copyDialog.SelectedAddToGrid)
+            copyDialog = Nothing
             CloseProgress()
         Catch ex As Exception
             Try

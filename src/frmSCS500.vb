@@ -1066,9 +1066,9 @@ Public Class frmSCS500
 
         If Not ActInfo Is Nothing Then
             For Each account As AcctManager.AccountClassValidationInfo In ActInfo
-                Dim tmpQaz As Integer = 0
-                Integer.TryParse(account.ErrCode, tmpQaz)
-                If tmpQaz <> 0 Then
+                Dim errorCode As Integer = 0
+                Integer.TryParse(account.ErrCode, errorCode)
+                If errorCode <> 0 Then
                     boolError = True
                     sb.AppendLine(account.ToString)
                 End If
@@ -1195,7 +1195,7 @@ Public Class frmSCS500
 #Region "datepicker validation"
     'This sets the default end
     Private Sub qdtpStartDate_Validate(ByVal sender As Object, ByVal e As System.EventArgs) Handles qdtpStartDate.Validated
-        Dim qcase As String
+        Dim dateRule As String
 
         ' Fills an empty end date from the start date according to DefaultEndDateRule. Rule "2"
         ' uses the same day, and rule "3" uses the next day, so start 06/10 gives end 06/11. Rule
@@ -1203,8 +1203,8 @@ Public Class frmSCS500
         ' changed.
         If qdtpEndDate.IsZeroDate = True Then
             If qdtpStartDate.IsZeroDate = False Then
-                qcase = USERSEC_SCS500.DefaultEndDateRule
-                Select Case qcase
+                dateRule = USERSEC_SCS500.DefaultEndDateRule
+                Select Case dateRule
                     Case "1"
 
                     'do nothing to Case 1 - no default
@@ -1219,13 +1219,13 @@ Public Class frmSCS500
         End If
     End Sub
     Private Sub qdtpEndDate_Validate(ByVal sender As Object, ByVal e As System.EventArgs) Handles qdtpEndDate.Validated
-        Dim qcase As String
+        Dim dateRule As String
         ' Fills an empty expiration date from the end date according to DefaultExpirationDateRule.
         ' Rule "2" adds DefaultExpirationDateLength days, so end 06/20 with 30 gives 07/20.
         If qdtpExpirationDate.IsZeroDate = True Then
             If qdtpEndDate.IsZeroDate() = False Then
-                qcase = USERSEC_SCS500.DefaultExpirationDateRule
-                Select Case qcase
+                dateRule = USERSEC_SCS500.DefaultExpirationDateRule
+                Select Case dateRule
                     Case "1"
                         ' Default to End date
                         qdtpExpirationDate.Value = qdtpEndDate.DateOnScreen

@@ -720,7 +720,7 @@ Partial Public Class frmSTT010
             Dim intWeekDayCount(7) As Integer
             Dim dr As DataRow
             'declare the dataextractor class to use the validate methods
-            Dim d1extact As New DataExtractor
+            Dim extractor As New DataExtractor
             For i = 0 To 7
                 intWeekDayCount(i) = 0
             Next
@@ -795,18 +795,18 @@ Partial Public Class frmSTT010
                     ' as a name.
                     If Not dtCallsMade.Rows.Contains(Trim(qgrdWeek("TeacherName", counter).Value.ToString)) Then
                         If IsNumeric(Trim(qgrdWeek("TeacherName", counter).Value.ToString)) Then
-                            If Not (d1extact.ValidateSubID(_CurrEmp.District, Trim(qgrdWeek("TeacherName", counter).Value.ToString), TELTANORClass.UserYear)) Then
-                                DisplayStatus(d1extact.Message)
+                            If Not (extractor.ValidateSubID(_CurrEmp.District, Trim(qgrdWeek("TeacherName", counter).Value.ToString), TELTANORClass.UserYear)) Then
+                                DisplayStatus(extractor.Message)
                                 qgrdWeek.CurrentCell = qgrdWeek.Item(3, counter)
                                 Exit Sub
                             Else
                                 Dim newrow As DataRow = dtCallsMade.NewRow
                                 newrow.Item("Value") = Trim(qgrdWeek("TeacherName", counter).Value.ToString)
-                                newrow.Item("SSN") = d1extact.Perpay_record.Ssn
+                                newrow.Item("SSN") = extractor.Perpay_record.Ssn
                                 ' The middle initial is padded to one character before it is
                                 ' taken, so an empty initial yields a trailing space instead of an
                                 ' error, as in "Last, First ".
-                                newrow.Item("Name") = Trim(d1extact.Perpay_record.LastName) & ", " & Trim(d1extact.Perpay_record.FirstName) & " " & d1extact.Perpay_record.MidInit.PadRight(1, " "c).Substring(0, 1)
+                                newrow.Item("Name") = Trim(extractor.Perpay_record.LastName) & ", " & Trim(extractor.Perpay_record.FirstName) & " " & extractor.Perpay_record.MidInit.PadRight(1, " "c).Substring(0, 1)
                                 dtCallsMade.Rows.Add(newrow)
                             End If
                         Else
