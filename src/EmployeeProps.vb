@@ -429,11 +429,11 @@ Public Shared Function GetEmployeeKeyComments(ByRef SearchSocket As TELTANORSock
 
     _SearchSocket = SearchSocket
     _SearchSocket.TaskInfo = New ServerTaskInfo("HRE", "HRPPMN", "GENERAL")
-    Dim empNameHistCommand As New ServerCommandInfo(_SearchSocket.TaskInfo, "12", "02", "00", "N", _
+    Dim keyCommentsCommand As New ServerCommandInfo(_SearchSocket.TaskInfo, "12", "02", "00", "N", _
                                                           searchKey)
     _IsProcessing = True
     With _SearchSocket
-        .CommandInfo = empNameHistCommand
+        .CommandInfo = keyCommentsCommand
         .SendCommand(.TaskInfo, .CommandInfo)
     End With
 

@@ -663,10 +663,10 @@ Public Class frmEmpMaint
             ' "00001250". MaxLength 9 keeps input to about 999999.99, which is at most 8 digits
             ' once scaled. PadLeft never truncates, so a longer value would shift every later
             ' field.
-            Dim Test As Integer
+            Dim hundredths As Integer
             Try
-                Test = CInt(CDec(qtxtUnitsWorked.Text) * 100)
-                strValue = strValue & (Test.ToString).PadLeft(8, "0")
+                hundredths = CInt(CDec(qtxtUnitsWorked.Text) * 100)
+                strValue = strValue & (hundredths.ToString).PadLeft(8, "0")
             Catch ex As Exception
                 ' Text that cannot convert to a number is sent as zero units, not rejected.
                 strValue = strValue & ("00000000")
@@ -906,12 +906,12 @@ Public Class frmEmpMaint
         'Sub Worked Units
         If qtxtUnitsWorked.Text.Length > 0 Then
 
-            Dim Test As Integer
+            Dim hundredths As Integer
             Try
                 ' For example, "12.50" becomes "00001250". Text that cannot convert to a number is
                 ' sent as zeros.
-                Test = CInt(CDec(qtxtUnitsWorked.Text) * 100)
-                strValue = strValue & (Test.ToString).PadLeft(8, "0")
+                hundredths = CInt(CDec(qtxtUnitsWorked.Text) * 100)
+                strValue = strValue & (hundredths.ToString).PadLeft(8, "0")
             Catch ex As Exception
                 strValue = strValue & ("00000000")
             End Try
@@ -1059,12 +1059,12 @@ Public Class frmEmpMaint
         'Sub Worked Units
         If qtxtUnitsWorked.Text.Length > 0 Then
 
-            Dim Test As Integer
+            Dim hundredths As Integer
             Try
                 ' For example, "12.50" becomes "00001250". Text that cannot convert to a number
                 ' falls back to eight zeros.
-                Test = CInt(CDec(qtxtUnitsWorked.Text) * 100)
-                strValue = strValue & (Test.ToString).PadLeft(8, "0")
+                hundredths = CInt(CDec(qtxtUnitsWorked.Text) * 100)
+                strValue = strValue & (hundredths.ToString).PadLeft(8, "0")
             Catch ex As Exception
                 strValue = strValue & ("00000000")
             End Try
