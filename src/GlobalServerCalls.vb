@@ -357,7 +357,7 @@ Public NotInheritable Class GlobalServerCalls
 
 		Public ReadOnly Property Count As Integer
 			Get
-				Return CInt(ItemDic.Count)
+				Return ItemDic.Count
 			End Get
 		End Property
 

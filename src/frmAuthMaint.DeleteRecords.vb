@@ -124,7 +124,7 @@ Partial Public Class frmAuthMaint
                         ' Times are stripped of ":" and then ".", and padded to 8 after each step.
                         ' For example, "08:30:00.5" becomes "083000.5", then "08300050". An empty
                         ' time becomes "00000000".
-                        strFunction = CStr(_dRs((i + (iLoop - 1) * RecordsPassed))("StartTime").ToString.Replace(":", "").PadRight(8, "0"))
+                        strFunction = _dRs((i + (iLoop - 1) * RecordsPassed))("StartTime").ToString.Replace(":", "").PadRight(8, "0")
                         strFunction = strFunction.Replace(".", "").PadRight(8, "0")
                         strData = strData & strFunction
 
@@ -134,7 +134,7 @@ Partial Public Class frmAuthMaint
                             strData = strData & "00000000"
                         End If
 
-                        strFunction = CStr(_dRs((i + (iLoop - 1) * RecordsPassed))("EndTime").ToString.Replace(":", "").PadRight(8, "0"))
+                        strFunction = _dRs((i + (iLoop - 1) * RecordsPassed))("EndTime").ToString.Replace(":", "").PadRight(8, "0")
                         strFunction = strFunction.Replace(".", "").PadRight(8, "0")
                         strData = strData & strFunction
 
@@ -144,7 +144,7 @@ Partial Public Class frmAuthMaint
                             strData = strData & "00000000"
                         End If
 
-                        strFunction = CStr(_dRs((i + (iLoop - 1) * RecordsPassed))("ExpTime").ToString.Replace(":", "").PadRight(8, "0"))
+                        strFunction = _dRs((i + (iLoop - 1) * RecordsPassed))("ExpTime").ToString.Replace(":", "").PadRight(8, "0")
                         strFunction = strFunction.Replace(".", "").PadRight(8, "0")
                         strData = strData & strFunction
 
@@ -160,7 +160,7 @@ Partial Public Class frmAuthMaint
                             strData = strData & "00000000"
                         End If
 
-                        strFunction = CStr(_dRs((i + (iLoop - 1) * RecordsPassed))("AuditAddTime").ToString.Replace(":", "").PadRight(8, "0"))
+                        strFunction = _dRs((i + (iLoop - 1) * RecordsPassed))("AuditAddTime").ToString.Replace(":", "").PadRight(8, "0")
                         strFunction = strFunction.Replace(".", "").PadRight(8, "0")
                         strData = strData & strFunction
 
@@ -172,7 +172,7 @@ Partial Public Class frmAuthMaint
                             strData = strData & "00000000"
                         End If
 
-                        strFunction = CStr(_dRs((i + (iLoop - 1) * RecordsPassed))("AuditChangeTime").ToString.Replace(":", "").PadRight(8, "0"))
+                        strFunction = _dRs((i + (iLoop - 1) * RecordsPassed))("AuditChangeTime").ToString.Replace(":", "").PadRight(8, "0")
                         strFunction = strFunction.Replace(".", "").PadRight(8, "0")
                         strData = strData & strFunction
 
@@ -184,7 +184,7 @@ Partial Public Class frmAuthMaint
                             strData = strData & "00000000"
                         End If
 
-                        strFunction = CStr(_dRs((i + (iLoop - 1) * RecordsPassed))("AuditDelTime").ToString.Replace(":", "").PadRight(8, "0"))
+                        strFunction = _dRs((i + (iLoop - 1) * RecordsPassed))("AuditDelTime").ToString.Replace(":", "").PadRight(8, "0")
                         strFunction = strFunction.Replace(".", "").PadRight(8, "0")
                         ' Only the delete time also has its spaces removed before the final
                         ' padding.
@@ -214,7 +214,7 @@ Partial Public Class frmAuthMaint
                             strData = strData & "00000000"
                         End If
 
-                        strFunction = CStr(_dRs((i + (iLoop - 1) * RecordsPassed))("StartTime").ToString.Replace(":", "").PadRight(8, "0"))
+                        strFunction = _dRs((i + (iLoop - 1) * RecordsPassed))("StartTime").ToString.Replace(":", "").PadRight(8, "0")
                         strFunction = strFunction.Replace(".", "").PadRight(8, "0")
                         strData = strData & strFunction
 
@@ -224,7 +224,7 @@ Partial Public Class frmAuthMaint
                             strData = strData & "00000000"
                         End If
 
-                        strFunction = CStr(_dRs((i + (iLoop - 1) * RecordsPassed))("EndTime").ToString.Replace(":", "").PadRight(8, "0"))
+                        strFunction = _dRs((i + (iLoop - 1) * RecordsPassed))("EndTime").ToString.Replace(":", "").PadRight(8, "0")
                         strFunction = strFunction.Replace(".", "").PadRight(8, "0")
                         strData = strData & strFunction
 
@@ -234,7 +234,7 @@ Partial Public Class frmAuthMaint
                             strData = strData & "00000000"
                         End If
 
-                        strFunction = CStr(_dRs((i + (iLoop - 1) * RecordsPassed))("ExpTime").ToString.Replace(":", "").PadRight(8, "0"))
+                        strFunction = _dRs((i + (iLoop - 1) * RecordsPassed))("ExpTime").ToString.Replace(":", "").PadRight(8, "0")
                         strFunction = strFunction.Replace(".", "").PadRight(8, "0")
                         strData = strData & strFunction
 
@@ -250,7 +250,7 @@ Partial Public Class frmAuthMaint
                             strData = strData & "00000000"
                         End If
 
-                        strFunction = CStr(_dRs((i + (iLoop - 1) * RecordsPassed))("AuditAddTime").ToString.Replace(":", "").PadRight(8, "0"))
+                        strFunction = _dRs((i + (iLoop - 1) * RecordsPassed))("AuditAddTime").ToString.Replace(":", "").PadRight(8, "0")
                         strFunction = strFunction.Replace(".", "").PadRight(8, "0")
                         strData = strData & strFunction
 
@@ -262,7 +262,7 @@ Partial Public Class frmAuthMaint
                             strData = strData & "00000000"
                         End If
 
-                        strFunction = CStr(_dRs((i + (iLoop - 1) * RecordsPassed))("AuditChangeTime").ToString.Replace(":", "").PadRight(8, "0"))
+                        strFunction = _dRs((i + (iLoop - 1) * RecordsPassed))("AuditChangeTime").ToString.Replace(":", "").PadRight(8, "0")
                         strFunction = strFunction.Replace(".", "").PadRight(8, "0")
                         strData = strData & strFunction
 
@@ -274,7 +274,7 @@ Partial Public Class frmAuthMaint
                             strData = strData & "00000000"
                         End If
 
-                        strFunction = CStr(_dRs((i + (iLoop - 1) * RecordsPassed))("AuditDelTime").ToString.Replace(":", "").PadRight(8, "0"))
+                        strFunction = _dRs((i + (iLoop - 1) * RecordsPassed))("AuditDelTime").ToString.Replace(":", "").PadRight(8, "0")
                         strFunction = strFunction.Replace(".", "").PadRight(8, "0")
                         strFunction = strFunction.Replace(" ", "").PadRight(8, "0")
                         strData = strData & strFunction

@@ -80,7 +80,7 @@ Partial Public Class frmAuthMaint
                     strRecordToSend &= dtRows(lngRow + ((i - 1) * RecordsPassed))("SSN").ToString().PadRight(9, "0"c)
                     strRecordToSend &= dtRows(lngRow + ((i - 1) * RecordsPassed))("EmpName").ToString().PadRight(64, " "c)
 
-                    If CType(dtRows(lngRow + ((i - 1) * RecordsPassed))("StartDate").ToString(), String) <> "" AndAlso
+                    If dtRows(lngRow + ((i - 1) * RecordsPassed))("StartDate").ToString() <> "" AndAlso
                             Not isZeroDate(CType(dtRows(lngRow + ((i - 1) * RecordsPassed))("StartDate").ToString(), Date)) Then
                         strRecordToSend &= getCCYYMMDDStringFromDate(CType(dtRows(lngRow + ((i - 1) * RecordsPassed))("StartDate").ToString(), Date))
                     Else
@@ -94,7 +94,7 @@ Partial Public Class frmAuthMaint
                     strTemp = strTemp.Replace(".", "").PadRight(8, "0"c)
                     strRecordToSend &= strTemp
 
-                    If CType(dtRows(lngRow + ((i - 1) * RecordsPassed))("EndDate").ToString(), String) <> "" AndAlso
+                    If dtRows(lngRow + ((i - 1) * RecordsPassed))("EndDate").ToString() <> "" AndAlso
                             Not isZeroDate(CType(dtRows(lngRow + ((i - 1) * RecordsPassed))("EndDate").ToString(), Date)) Then
                         strRecordToSend &= getCCYYMMDDStringFromDate(CType(dtRows(lngRow + ((i - 1) * RecordsPassed))("EndDate").ToString(), Date))
                     Else
@@ -105,7 +105,7 @@ Partial Public Class frmAuthMaint
                     strTemp = strTemp.Replace(".", "").PadRight(8, "0"c)
                     strRecordToSend &= strTemp
 
-                    If CType(dtRows(lngRow + ((i - 1) * RecordsPassed))("ExpDate").ToString(), String) <> "" AndAlso
+                    If dtRows(lngRow + ((i - 1) * RecordsPassed))("ExpDate").ToString() <> "" AndAlso
                             Not isZeroDate(CType(dtRows(lngRow + ((i - 1) * RecordsPassed))("ExpDate").ToString(), Date)) Then
                         strRecordToSend &= getCCYYMMDDStringFromDate(CType(dtRows(lngRow + ((i - 1) * RecordsPassed))("ExpDate").ToString(), Date))
                     Else
@@ -125,7 +125,7 @@ Partial Public Class frmAuthMaint
                     strRecordToSend &= dtRows(lngRow + ((i - 1) * RecordsPassed))("Status").ToString()
                     strRecordToSend &= dtRows(lngRow + ((i - 1) * RecordsPassed))("Description").ToString().PadRight(200, " "c)
 
-                    If CType(dtRows(lngRow + ((i - 1) * RecordsPassed))("AuditAddDate").ToString(), String) <> "" AndAlso
+                    If dtRows(lngRow + ((i - 1) * RecordsPassed))("AuditAddDate").ToString() <> "" AndAlso
                             Not isZeroDate(CType(dtRows(lngRow + ((i - 1) * RecordsPassed))("AuditAddDate").ToString(), Date)) Then
                         strRecordToSend &= getCCYYMMDDStringFromDate(CType(dtRows(lngRow + ((i - 1) * RecordsPassed))("AuditAddDate").ToString(), Date))
                     Else
@@ -138,7 +138,7 @@ Partial Public Class frmAuthMaint
 
                     strRecordToSend &= dtRows(lngRow + ((i - 1) * RecordsPassed))("AuditAddID").ToString().PadRight(8, " "c)
 
-                    If CType(dtRows(lngRow + ((i - 1) * RecordsPassed))("AuditChangeDate").ToString(), String) <> "" AndAlso
+                    If dtRows(lngRow + ((i - 1) * RecordsPassed))("AuditChangeDate").ToString() <> "" AndAlso
                             Not isZeroDate(CType(dtRows(lngRow + ((i - 1) * RecordsPassed))("AuditChangeDate").ToString(), Date)) Then
                         strRecordToSend &= getCCYYMMDDStringFromDate(CType(dtRows(lngRow + ((i - 1) * RecordsPassed))("AuditChangeDate").ToString(), Date))
                     Else
@@ -151,7 +151,7 @@ Partial Public Class frmAuthMaint
 
                     strRecordToSend &= dtRows(lngRow + ((i - 1) * RecordsPassed))("AuditChangeID").ToString().PadRight(8, " "c)
 
-                    If CType(dtRows(lngRow + ((i - 1) * RecordsPassed))("AuditDelDate").ToString(), String) <> "" AndAlso
+                    If dtRows(lngRow + ((i - 1) * RecordsPassed))("AuditDelDate").ToString() <> "" AndAlso
                             Not isZeroDate(CType(dtRows(lngRow + ((i - 1) * RecordsPassed))("AuditDelDate").ToString(), Date)) Then
                         strRecordToSend &= getCCYYMMDDStringFromDate(CType(dtRows(lngRow + ((i - 1) * RecordsPassed))("AuditDelDate").ToString(), Date))
                     Else
@@ -186,7 +186,7 @@ Partial Public Class frmAuthMaint
                     strRecordToSend &= dtRows(lngRow + ((i - 1) * RecordsPassed))("SSN").ToString().PadRight(9, "0"c)
                     strRecordToSend &= dtRows(lngRow + ((i - 1) * RecordsPassed))("EmpName").ToString().PadRight(64, " "c)
 
-                    If CType(dtRows(lngRow + ((i - 1) * RecordsPassed))("StartDate").ToString(), String) <> "" AndAlso
+                    If dtRows(lngRow + ((i - 1) * RecordsPassed))("StartDate").ToString() <> "" AndAlso
                             Not isZeroDate(CType(dtRows(lngRow + ((i - 1) * RecordsPassed))("StartDate").ToString(), Date)) Then
                         strRecordToSend &= getCCYYMMDDStringFromDate(CType(dtRows(lngRow + ((i - 1) * RecordsPassed))("StartDate").ToString(), Date))
                     Else
@@ -197,7 +197,7 @@ Partial Public Class frmAuthMaint
                     strTemp = strTemp.Replace(".", "").PadRight(8, "0"c)
                     strRecordToSend &= strTemp
 
-                    If CType(dtRows(lngRow + ((i - 1) * RecordsPassed))("EndDate").ToString(), String) <> "" AndAlso
+                    If dtRows(lngRow + ((i - 1) * RecordsPassed))("EndDate").ToString() <> "" AndAlso
                             Not isZeroDate(CType(dtRows(lngRow + ((i - 1) * RecordsPassed))("EndDate").ToString(), Date)) Then
                         strRecordToSend &= getCCYYMMDDStringFromDate(CType(dtRows(lngRow + ((i - 1) * RecordsPassed))("EndDate").ToString(), Date))
                     Else
@@ -208,7 +208,7 @@ Partial Public Class frmAuthMaint
                     strTemp = strTemp.Replace(".", "").PadRight(8, "0"c)
                     strRecordToSend &= strTemp
 
-                    If CType(dtRows(lngRow + ((i - 1) * RecordsPassed))("ExpDate").ToString(), String) <> "" AndAlso
+                    If dtRows(lngRow + ((i - 1) * RecordsPassed))("ExpDate").ToString() <> "" AndAlso
                             Not isZeroDate(CType(dtRows(lngRow + ((i - 1) * RecordsPassed))("ExpDate").ToString(), Date)) Then
                         strRecordToSend &= getCCYYMMDDStringFromDate(CType(dtRows(lngRow + ((i - 1) * RecordsPassed))("ExpDate").ToString(), Date))
                     Else
@@ -227,7 +227,7 @@ Partial Public Class frmAuthMaint
                     strRecordToSend &= dtRows(lngRow + ((i - 1) * RecordsPassed))("Status").ToString()
                     strRecordToSend &= dtRows(lngRow + ((i - 1) * RecordsPassed))("Description").ToString().PadRight(200, " "c)
 
-                    If CType(dtRows(lngRow + ((i - 1) * RecordsPassed))("AuditAddDate").ToString(), String) <> "" AndAlso
+                    If dtRows(lngRow + ((i - 1) * RecordsPassed))("AuditAddDate").ToString() <> "" AndAlso
                             Not isZeroDate(CType(dtRows(lngRow + ((i - 1) * RecordsPassed))("AuditAddDate").ToString(), Date)) Then
                         strRecordToSend &= getCCYYMMDDStringFromDate(CType(dtRows(lngRow + ((i - 1) * RecordsPassed))("AuditAddDate").ToString(), Date))
                     Else
@@ -240,7 +240,7 @@ Partial Public Class frmAuthMaint
 
                     strRecordToSend &= dtRows(lngRow + ((i - 1) * RecordsPassed))("AuditAddID").ToString().PadRight(8, " "c)
 
-                    If CType(dtRows(lngRow + ((i - 1) * RecordsPassed))("AuditChangeDate").ToString(), String) <> "" AndAlso
+                    If dtRows(lngRow + ((i - 1) * RecordsPassed))("AuditChangeDate").ToString() <> "" AndAlso
                             Not isZeroDate(CType(dtRows(lngRow + ((i - 1) * RecordsPassed))("AuditChangeDate").ToString(), Date)) Then
                         strRecordToSend &= getCCYYMMDDStringFromDate(CType(dtRows(lngRow + ((i - 1) * RecordsPassed))("AuditChangeDate").ToString(), Date))
                     Else
@@ -253,7 +253,7 @@ Partial Public Class frmAuthMaint
 
                     strRecordToSend &= dtRows(lngRow + ((i - 1) * RecordsPassed))("AuditChangeID").ToString().PadRight(8, " "c)
 
-                    If CType(dtRows(lngRow + ((i - 1) * RecordsPassed))("AuditDelDate").ToString(), String) <> "" AndAlso
+                    If dtRows(lngRow + ((i - 1) * RecordsPassed))("AuditDelDate").ToString() <> "" AndAlso
                             Not isZeroDate(CType(dtRows(lngRow + ((i - 1) * RecordsPassed))("AuditDelDate").ToString(), Date)) Then
                         strRecordToSend &= getCCYYMMDDStringFromDate(CType(dtRows(lngRow + ((i - 1) * RecordsPassed))("AuditDelDate").ToString(), Date))
                     Else
