@@ -291,8 +291,7 @@ Partial Public Class frmMain
     Private Sub UpdateDateTimeInfo()
         tslDate.Text = Now.ToShortDateString
         tslTime.Text = DateTime.Now.ToLongTimeString
-        Dim MyStr As String = "Yr: " & getFullYear(TELTANORClass.UserYear) & " " & "Dist: " & TELTANORClass.UserDiNo & " " & "Site: " & ProcessSiteNumber(TELTANORClass.UserSite)
-        tslInfo.Text = MyStr
+        tslInfo.Text = "Yr: " & getFullYear(TELTANORClass.UserYear) & " " & "Dist: " & TELTANORClass.UserDiNo & " " & "Site: " & ProcessSiteNumber(TELTANORClass.UserSite)
 
     End Sub
     Private Sub RegisterEventDelegates()
@@ -619,8 +618,7 @@ Partial Public Class frmMain
             End If
         End If
 
-        Dim sa As String = SettingsSaveEmployeeHistoryList
-        QSSXDSProxy.AddSettingsUpdate("GENERAL", "SaveEmployeeHistoryList", sa, "SaveEmployeeHistoryList", False)
+        QSSXDSProxy.AddSettingsUpdate("GENERAL", "SaveEmployeeHistoryList", SettingsSaveEmployeeHistoryList, "SaveEmployeeHistoryList", False)
 
         Dim lss As New TELTANOR.Data.LargeStringSaver("HRE", "HRSTT")
         Dim strQuotedAccountList As String = String.Empty

@@ -1215,8 +1215,7 @@ Public Class frmSTT012
             If sfResult = DialogResult.Cancel Then
                 e.Cancel = True
             ElseIf sfResult = DialogResult.Yes Then
-                Dim s As Boolean = SaveFunction()
-                If Not s Then e.Cancel = True
+                If Not SaveFunction() Then e.Cancel = True
             End If
         End If
 
