@@ -53,7 +53,7 @@ Partial Public Class frmAuthMaint
 
         ' Batch count rounds up. With 30 rows, Floor(30 / 13) = 2 and 30 Mod 13 = 4, so there are
         ' 3 batches: rows 0-12, rows 13-25, then rows 26-29.
-        Dim loopNumber As Integer = CInt(Math.Floor(dr.Length / 13))
+        Dim loopNumber As Integer = CInt(Math.Floor(dr.Length / RecordsPassed))
 
         If dr.Length Mod RecordsPassed > 0 Then
             loopNumber += 1
