@@ -217,7 +217,7 @@ Public Class SpeedLinkTray
                    "Overlapping SpeedLinks Warning")
             Exit Sub
         End If
-        'to fix issue 26717
+        'No new employee once the limit of displayed employees is reached
         If _DisplayedEmployees.Count = CInt(SettingsMaxEmployees) AndAlso _DisplayedEmployees.ContainsKey(pEmployee.SSN) = False Then
             MsgBox(STR_ReachedMaxEmployees, MsgBoxStyle.OkOnly + MsgBoxStyle.Exclamation)
             Exit Sub

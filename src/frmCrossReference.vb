@@ -26,13 +26,13 @@ Public Class frmCrossReference : Inherits VirtualMaintForm
     Private _IsProcessing As Boolean = False
     Private _caller As Object
 
-    ' [Ticket#2009092110] - This class will house the request parms
+    ' This class will house the request parms
     Private _currReportReqParms As STTRequestParms
-    ' [Ticket#2010061401] - Stores the last response of the server when starting the report
+    ' Stores the last response of the server when starting the report
     Private _currReportRequestResponse As ReportLauncher.ReportRequestResponse
-    ' [Ticket#2010070501] - Currently selected outstanding date.
+    ' Currently selected outstanding date.
     Private _currOutStandingDate As Date = TELTANORDateTimePicker.ZERO_DATE
-    ' [Ticket#2010070601] - Current warrant type
+    ' Current warrant type
     Private _currWarrantType As String = Nothing
     Private _SSManager As TELTANORStatusStripManager
     Private _repOption As ReportTitleOption

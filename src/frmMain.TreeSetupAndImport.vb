@@ -491,7 +491,7 @@ Partial Public Class frmMain
                     ' in the grid.
                     grdResults.Item(0, 0).OwningRow.Selected = True
                 End If
-                UpdateEmployeePool(_Employees) ' - moved here so that update occurs once in other screens - Bug 1410
+                UpdateEmployeePool(_Employees) ' - moved here so that update occurs once in other screens
                 ShowSelected(Nothing, New EventArgs)
                 ' Rev 2.8
                 tsbSelect.Enabled = True

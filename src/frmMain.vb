@@ -138,7 +138,7 @@ Partial Public Class frmMain
     ''' compiled, so a change to this text shows up elsewhere only after those assemblies are
     ''' rebuilt.
     ''' </summary>
-    Public Const STR_DISTNOACCESS As String = "Your security settings do not allow you to work with this employee's data"    'PPP-221
+    Public Const STR_DISTNOACCESS As String = "Your security settings do not allow you to work with this employee's data"
 
 #End Region
 

@@ -600,7 +600,7 @@ Public Class frmSTT020
 
     End Sub
 
-    'FIX STT-20-10
+    'Fills the district number list
     Private Sub PopulateDisNo()
 
         With dtDistricts
