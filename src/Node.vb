@@ -912,14 +912,10 @@ Public Class Node
                             TELTANORNetBase.TELTANORGlobal.ShowProgress(TELTANORGlobal.ApplicationFriendlyName, "Loading " & CStr(I + 1) & " of " & CStr(UBound(T) + 1) & " Node records", CInt(((I + 1) / (UBound(T) + 1)) * 100))
                             EntryPoint._mainForm.DisplayStatus("Loading " & CStr(I + 1) & " of " & CStr(UBound(T) + 1) & " Node records")
 
-                            Try
-                                ' M_REQ_NODEData is reused across iterations. If FromString fails,
-                                ' the error is passed to the outer Catch and this element is
-                                ' skipped.
-                                M_REQ_NODEData.Node = M_REQ_NODEData.Node.FromString(T(I), EntryPoint._MySocketProxy.ServerDataType)
-                            Catch
-                                Throw
-                            End Try
+                            ' M_REQ_NODEData is reused across iterations. If FromString fails,
+                            ' the error is passed to the outer Catch and this element is
+                            ' skipped.
+                            M_REQ_NODEData.Node = M_REQ_NODEData.Node.FromString(T(I), EntryPoint._MySocketProxy.ServerDataType)
                             Try
                                 _IDtoNameDesc_Hash.Add(Trim(M_REQ_NODEData.Node.RqndNode.ToString), _
                                                        Trim(M_REQ_NODEData.Node.RqndName.ToString))

@@ -340,7 +340,7 @@ Partial Public Class frmAuthMaint
             strAuthCodeTo = qtxtAuthCodeTo.Text.PadLeft(UserSecurityManager.USERSEC_SCS500.DefaultAuthCodeLength, "0")
         End If
 
-        dtAuthCodeHeaders = _frmmain.GetAuthorizationHeaders(qcmbDistrict.SelectedValue.ToString, qtxtYear.Text, strAuthCodeFrom, strAuthCodeTo, qtxtEmpAccessID.Text, mskSSN1.Text, qtxtLocation.Text, qtxtReason.Text, If(qcmbStatus.SelectedValue IsNot Nothing, qcmbStatus.SelectedValue.ToString, "").ToString)
+        dtAuthCodeHeaders = _frmmain.GetAuthorizationHeaders(qcmbDistrict.SelectedValue.ToString, qtxtYear.Text, strAuthCodeFrom, strAuthCodeTo, qtxtEmpAccessID.Text, mskSSN1.Text, qtxtLocation.Text, qtxtReason.Text, If(qcmbStatus.SelectedValue IsNot Nothing, qcmbStatus.SelectedValue.ToString, ""))
 
         ' District and year are captured here at search time. AddRecords uses these values, not
         ' whatever the boxes show when saving.
@@ -428,7 +428,7 @@ Partial Public Class frmAuthMaint
         End Try
         ' Unlike the search button, this passes the code range exactly as typed, without zero
         ' padding.
-        dtAuthCodeHeaders = _frmmain.GetAuthorizationHeaders(qcmbDistrict.SelectedValue.ToString, qtxtYear.Text, qtxtAuthCodeFrom.Text, qtxtAuthCodeTo.Text, qtxtEmpAccessID.Text, mskSSN1.Text, qtxtLocation.Text, qtxtReason.Text, If(qcmbStatus.SelectedValue IsNot Nothing, qcmbStatus.SelectedValue.ToString, "").ToString)
+        dtAuthCodeHeaders = _frmmain.GetAuthorizationHeaders(qcmbDistrict.SelectedValue.ToString, qtxtYear.Text, qtxtAuthCodeFrom.Text, qtxtAuthCodeTo.Text, qtxtEmpAccessID.Text, mskSSN1.Text, qtxtLocation.Text, qtxtReason.Text, If(qcmbStatus.SelectedValue IsNot Nothing, qcmbStatus.SelectedValue.ToString, ""))
 
         _strYear = qtxtYear.Text
         _strDist = qcmbDistrict.SelectedValue.ToString

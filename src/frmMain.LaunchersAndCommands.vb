@@ -402,7 +402,7 @@ Partial Public Class frmMain
             objMaintReq.Source = Nothing
 
             ' The district comes from cboDistricts, or an empty string when none is selected.
-            Call MaintLauncher.LaunchMaint(Me, _selectNode, objMaintReq, DATA_FORM_MODE.ADD_NO_PRELOAD.ToString, "", TELTANORClass.UserYear, (If(cboDistricts.SelectedItem IsNot Nothing, cboDistricts.SelectedItem.ToString, "")).ToString)
+            Call MaintLauncher.LaunchMaint(Me, _selectNode, objMaintReq, DATA_FORM_MODE.ADD_NO_PRELOAD.ToString, "", TELTANORClass.UserYear, If(cboDistricts.SelectedItem IsNot Nothing, cboDistricts.SelectedItem.ToString, ""))
         Else
             ' _selectedNode is the LinkNode; _selectNode is the shared String passed to
             ' LaunchMaint. The two are separate members.
@@ -453,9 +453,9 @@ Partial Public Class frmMain
                 ' Unlike cmdAddNew, this passes the current authorization-code row as a
                 ' DataRowView and falls back to the user's own district instead of an empty
                 ' string.
-                Call MaintLauncher.LaunchMaint(Me, CStr(Nothing), objMaintReq, DATA_FORM_MODE.ADD_NO_PRELOAD.ToString, DirectCast(grdAuthorizationCodes.CurrentRow.DataBoundItem, DataRowView), TELTANORClass.UserYear, (If(cboDistricts.SelectedItem IsNot Nothing, cboDistricts.SelectedItem.ToString, TELTANORClass.UserDiNo.ToString)).ToString)
+                Call MaintLauncher.LaunchMaint(Me, CStr(Nothing), objMaintReq, DATA_FORM_MODE.ADD_NO_PRELOAD.ToString, DirectCast(grdAuthorizationCodes.CurrentRow.DataBoundItem, DataRowView), TELTANORClass.UserYear, If(cboDistricts.SelectedItem IsNot Nothing, cboDistricts.SelectedItem.ToString, TELTANORClass.UserDiNo))
             Else
-                Call MaintLauncher.LaunchMaint(Me, _selectNode, objMaintReq, DATA_FORM_MODE.ADD_NO_PRELOAD.ToString, "", TELTANORClass.UserYear, (If(cboDistricts.SelectedItem IsNot Nothing, cboDistricts.SelectedItem.ToString, "")).ToString)
+                Call MaintLauncher.LaunchMaint(Me, _selectNode, objMaintReq, DATA_FORM_MODE.ADD_NO_PRELOAD.ToString, "", TELTANORClass.UserYear, If(cboDistricts.SelectedItem IsNot Nothing, cboDistricts.SelectedItem.ToString, ""))
             End If
         Else
             ' SC22 opens the employee form directly and leaves the main mode and toolbar
@@ -489,7 +489,7 @@ Partial Public Class frmMain
             objMaintReq.ModID = "SC16"
             objMaintReq.MaintName = ""
             objMaintReq.Source = Nothing
-            Call MaintLauncher.LaunchMaint(Me, _selectNode, objMaintReq, DATA_FORM_MODE.INSPECT.ToString, "", TELTANORClass.UserYear, (If(cboDistricts.SelectedItem IsNot Nothing, cboDistricts.SelectedItem.ToString(), "")).ToString)
+            Call MaintLauncher.LaunchMaint(Me, _selectNode, objMaintReq, DATA_FORM_MODE.INSPECT.ToString, "", TELTANORClass.UserYear, If(cboDistricts.SelectedItem IsNot Nothing, cboDistricts.SelectedItem.ToString(), ""))
         Else
             _MainMode = Program_Modes.Inspect
             SetMode_ToolBarandStatus()
@@ -580,7 +580,7 @@ Partial Public Class frmMain
             objMaintReq.ModID = "SC16"
             objMaintReq.MaintName = ""
             objMaintReq.Source = Nothing
-            Call MaintLauncher.LaunchMaint(Me, _selectNode, objMaintReq, DATA_FORM_MODE.CHANGE.ToString, "", TELTANORClass.UserYear, (If(cboDistricts.SelectedItem IsNot Nothing, cboDistricts.SelectedItem.ToString, "")).ToString)
+            Call MaintLauncher.LaunchMaint(Me, _selectNode, objMaintReq, DATA_FORM_MODE.CHANGE.ToString, "", TELTANORClass.UserYear, If(cboDistricts.SelectedItem IsNot Nothing, cboDistricts.SelectedItem.ToString, ""))
         ElseIf grdCrossReference.Visible = True Then
             Dim objMaintRequest As MaintRequest
             objMaintRequest = New MaintRequest()
