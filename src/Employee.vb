@@ -10,7 +10,7 @@ Imports HRSTT = BRIVOZA
     Implements System.Collections.Generic.IComparer(Of HRSTT.Employee)
     Implements System.ICloneable
 
-    Private Shared _BFormatter As BinaryFormatter = New BinaryFormatter
+    Private Shared _BFormatter As BinaryFormatter = New BinaryFormatter With {.Binder = New SavedEmployeesBinder}
     Private Shared _SerializationFolder As String = TELTANORGlobal.TELTANORPathDataQCCUser & "\Data\"
     Private Shared _PerPay As New MD.PER_PAY(Nothing)
     Private Shared _PPEX As New MD.M_EMP_PP_EX(Nothing)

@@ -140,7 +140,7 @@ End Class
 <Serializable()> Public Class RecentlyViewedEmployeesManager
     ' Full QUEUE is in internal stack.
 
-    Private Shared _BFormatter As New System.Runtime.Serialization.Formatters.Binary.BinaryFormatter
+    Private Shared _BFormatter As New System.Runtime.Serialization.Formatters.Binary.BinaryFormatter With {.Binder = New SavedEmployeesBinder}
     Private Shared _SerializationFolder As String = TELTANORGlobal.TELTANORPathDataQCCUser & "\Data\"
     Private Shared ReadOnly _SaveName As String = "RecentlyViewedEmployeesManager"
 
@@ -338,4 +338,21 @@ End Class
         Return retRVEM
     End Function
 
+End Class
+
+''' <summary>
+''' Lets the saved employee files (.rve and .emp in the user's data folder) bring back only the
+''' types they are written with; any other type in the file stops the read.
+''' </summary>
+Friend Class SavedEmployeesBinder
+    Inherits System.Runtime.Serialization.SerializationBinder
+
+    Private Shared ReadOnly _SavedTypes() As Type = {GetType(RecentlyViewedEmployeesManager), GetType(Person), GetType(Employee), GetType(Queue(Of Employee))}
+
+    Public Overrides Function BindToType(ByVal assemblyName As String, ByVal typeName As String) As Type
+        For Each savedType As Type In _SavedTypes
+            If savedType.FullName = typeName Then Return savedType
+        Next
+        Throw New System.Runtime.Serialization.SerializationException("Type not allowed in a saved employee file: " & typeName)
+    End Function
 End Class
