@@ -3,7 +3,8 @@ Imports TELTANORSystem.ConstantsAndStructures.TELTANOREnumerations
 Friend Module CensusFD_Change
     ''' <summary>
     ''' Splits a pipe-delimited census record into five columns: the first three fields as they are,
-    ''' then two columns taken from re-splitting the fourth field.
+    ''' then two columns taken from re-splitting the fourth field, whose own fields are set off by
+    ''' escaped pipes ("_|").
     ''' </summary>
     Friend Function CSVParseSTT002(ByVal record As String, ByVal splitData As Boolean) As String()
         Dim arrList As New ArrayList
@@ -32,8 +33,8 @@ Friend Module CensusFD_Change
                     Else
                         'arrList--Contains the individuals strings for the detail record
                         arrList.Add(concat)
+                        concat = ""
                     End If
-                    concat = ""
                 Case "_"
                     noparse = True
                 Case <> "|"
@@ -54,7 +55,7 @@ Friend Module CensusFD_Change
         tempStr(2) = Results(2)
         'Reference data
 
-        Dim newrecord() As String = SubCSVParseSTT002(CStr(Results(3)), splitData)
+        Dim newrecord() As String = SubCSVParseSTT002(Replace(CStr(Results(3)), vbTab, "|"), splitData)
         tempStr(3) = newrecord(0)
         tempStr(4) = newrecord(1)
         Return tempStr
@@ -85,8 +86,8 @@ Friend Module CensusFD_Change
                     Else
                         'arrList--Contains the individuals strings for the detail record
                         arrList.Add(concat)
+                        concat = ""
                     End If
-                    concat = ""
                 Case "_"
                     noparse = True
                 Case <> "|"
