@@ -338,6 +338,7 @@ Module EntryPoint
                             "NO VALUE!")
 
         _GLDSYSDistrictsDictionary = QSSXDSProxy.ReturnMFAsObjectDictionary(ListDisplayDic, New GLDSYS.DISTRICT(Nothing), _MySocketProxy.ServerDataType)
+        Dim GLDSYSDistrictDic As New Dictionary(Of String, Object)(ListDisplayDic)
 
 
         'Country
@@ -390,7 +391,7 @@ Module EntryPoint
 
         ' use stylized With block for readability
         With datatable
-            .SelectionParms = ListDisplayDic
+            .SelectionParms = GLDSYSDistrictDic
             .targetObject = New GLDSYS.DISTRICT(Nothing)
             .ServerDataType = TELTANORGlobal.ApplicationServerDataType
             .CreateDisplayColumn = False
