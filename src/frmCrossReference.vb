@@ -18,6 +18,7 @@ Public Class frmCrossReference : Inherits VirtualMaintForm
     Const STATUS = "00"
     Private _isDirty As Boolean
     Private _isSaved As Boolean
+    Private _UpdateFailed As Boolean
     Private booResettingType As Boolean
     Private booBtnProcessing As Boolean
     Private arrayDisNo(100) As String
@@ -267,6 +268,7 @@ Public Class frmCrossReference : Inherits VirtualMaintForm
 
     Public Overrides Function SaveData() As Boolean
         If booBtnProcessing = False Then
+            _isSaved = False
             If Me.ValidateChildren = True Then
                 If ValidateData() Then
                     Me.Cursor = Cursors.WaitCursor
@@ -274,18 +276,20 @@ Public Class frmCrossReference : Inherits VirtualMaintForm
                     ' clicked again. booBtnProcessing makes that second call return at once
                     ' instead of starting another round.
                     booBtnProcessing = True
-                    _isSaved = False
+                    _UpdateFailed = False
                     ' Deletes go first, then adds, then updates. Each call blocks until its server
                     ' reply or a timeout. A call with no matching rows returns before sending
                     ' anything and leaves _isSaved as it is. So _isSaved ends True only if at
-                    ' least one step got a status 3 reply.
+                    ' least one step got a status 3 reply and none got a failure or timeout; after
+                    ' a failure the form stays dirty and keeps the rows that were not saved.
                     DeleteRecords()
                     AddRecords()
                     SaveRecords()
+                    If _UpdateFailed Then _isSaved = False
                     If _isSaved = True Then
                         DisplayStatus("Update Complete")
                     End If
-                    _isDirty = False
+                    If Not _UpdateFailed Then _isDirty = False
                     Me.Cursor = Cursors.Default
                     booBtnProcessing = False
                 End If
@@ -1047,10 +1051,9 @@ Public Class frmCrossReference : Inherits VirtualMaintForm
             Dim numRecs As Int32 = CInt(MH.strNum_Recs)
 
 
-            ' Status 1 and 2 keep the wait loop running, 3 ends it as a success and 4 as a
-            ' failure. Any other value changes nothing, so the loop runs on until a later reply or
-            ' a timeout. Status 4 does not reset _isSaved, so a success from an earlier step in
-            ' the same save still counts.
+            ' Status 1 and 2 keep the wait loop running, 3 ends it as a success (the deleted rows
+            ' leave the table) and 4 as a failure, which fails the whole save. Any other value
+            ' changes nothing, so the loop runs on until a later reply or a timeout.
             Select Case CInt(MH.strStatus)
                 Case 1
                     _IsProcessing = True
@@ -1059,11 +1062,15 @@ Public Class frmCrossReference : Inherits VirtualMaintForm
                     _IsProcessing = True
                 Case 3
                     remDatabaseEventHandles()
+                    For Each row As DataRow In dtCrossReferenceDisp.Select("RecordChanged = 'D'")
+                        row.Delete()
+                    Next
                     _isSaved = True
                     _IsProcessing = False
                 Case 4
 
                     remDatabaseEventHandles()
+                    _UpdateFailed = True
                     _IsProcessing = False
                     DisplayStatus("Error deleting records")
 
@@ -1071,10 +1078,10 @@ Public Class frmCrossReference : Inherits VirtualMaintForm
         End If
     End Sub
     ''' <summary>
-    ''' Ends the wait loop without touching _isSaved, so SaveData sees only what earlier replies
-    ''' set.
+    ''' Ends the wait loop and fails the save, as a failure reply does.
     ''' </summary>
     Private Sub HandleTimeout(ByVal sender As Object)
+        _UpdateFailed = True
         Try
             RemoveHandler EntryPoint._SocketCallBack.NotifyProcessCommand, AddressOf ProcessDelete
         Catch ex As Exception
@@ -1092,6 +1099,16 @@ Public Class frmCrossReference : Inherits VirtualMaintForm
         End Try
         Try
             RemoveHandler EntryPoint._SocketCallBack.NotifyReceiveComplete, AddressOf ProcessSaveRecords
+        Catch ex As Exception
+            ' do nothing
+        End Try
+        Try
+            RemoveHandler EntryPoint._SocketCallBack.NotifyProcessCommand, AddressOf ProcessAddRecords
+        Catch ex As Exception
+            ' do nothing
+        End Try
+        Try
+            RemoveHandler EntryPoint._SocketCallBack.NotifyReceiveComplete, AddressOf ProcessAddRecords
         Catch ex As Exception
             ' do nothing
         End Try
@@ -1277,12 +1294,15 @@ Public Class frmCrossReference : Inherits VirtualMaintForm
                     _IsProcessing = True
                 Case 3
                     remDatabaseEventHandles()
-
+                    For Each row As DataRow In dtCrossReferenceDisp.Select("RecordChanged = 'Yes'")
+                        row("RecordChanged") = "N"
+                    Next
                     _isSaved = True
                     _IsProcessing = False
                 Case 4
 
                     remDatabaseEventHandles()
+                    _UpdateFailed = True
                     _IsProcessing = False
                     DisplayStatus("Error updating records")
             End Select
@@ -1428,12 +1448,15 @@ Public Class frmCrossReference : Inherits VirtualMaintForm
                     _IsProcessing = True
                 Case 3
                     remDatabaseEventHandles()
-
+                    For Each row As DataRow In dtCrossReferenceDisp.Select("RecordChanged = 'Add'")
+                        row("RecordChanged") = "N"
+                    Next
                     _isSaved = True
                     _IsProcessing = False
                 Case 4
 
                     remDatabaseEventHandles()
+                    _UpdateFailed = True
                     _IsProcessing = False
                     DisplayStatus("Error adding records")
             End Select

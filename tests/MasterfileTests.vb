@@ -148,6 +148,50 @@ Public Class MasterfileTests
         CloseDiscarding(p, w)
     End Sub
 
+    ' J15: a save the server refuses in part (IL is gone from the server; deleting CF goes through) is not reported as
+    ' done and closing still asks; once IL is back, saving again sends only the change left; an invalid edit saved
+    ' on closing keeps the screen open.
+    <Fact>
+    Public Sub CrossReference_RefusedAndRepeatedSaves()
+        Dim p = RunningProgram.Instance()
+        ClickNode(p, "ST14 SCS Cross Reference")
+        p.OnUI(Sub() Main.grdCrossReference.CurrentCell = Main.grdCrossReference.Rows(0).Cells(0))
+        Dim w = CType(OpenModal(p, Function() Main.tsmChange), frmCrossReference)
+        Dim rowOf As Func(Of String, Integer) = Function(code) w.qgrdWeek.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(CType(r.DataBoundItem, DataRowView)("TELTANORCode")) = code).Index
+        Dim statusOf As Func(Of String) = Function() String.Join("|", w.Controls.OfType(Of StatusStrip).SelectMany(Function(s) s.Items.Cast(Of ToolStripItem)).Select(Function(i) i.Text))
+        Dim file = IO.Path.Combine(p.DataFolder, "masterfile-crossref.txt")
+        Dim saved = IO.File.ReadAllLines(file)
+        Dim il = saved.First(Function(l) l.StartsWith("001MAR IL "))
+        Try
+            IO.File.WriteAllLines(file, saved.Where(Function(l) l <> il).ToArray)
+            Dim refused = p.OnUI(Function()
+                                     w.qgrdWeek.CurrentCell = w.qgrdWeek("colSCSCode", rowOf("CF"))
+                                     w.tsbDelete.PerformClick()
+                                     RunningProgram.EnterCell(w.qgrdWeek("colSCSCode", rowOf("IL")), "1011")
+                                     w.tsbSave.PerformClick()
+                                     Return statusOf()
+                                 End Function)
+            Assert.Contains("Error updating records", refused)
+            Assert.DoesNotContain("Update Complete", refused)
+            p.Start(Sub() w.Close())
+            p.Answer(p.NextModal(5), DialogResult.Cancel)
+            IO.File.AppendAllLines(file, {il})
+            Assert.Contains("Update Complete", p.OnUI(Function()
+                                                          w.tsbSave.PerformClick()
+                                                          Return statusOf()
+                                                      End Function))
+            Assert.Contains(Stored(p, "masterfile-crossref.txt"), Function(l) l.StartsWith("001MAR IL      1011 "))
+            p.OnUI(Sub() RunningProgram.EnterCell(w.qgrdWeek("colSCSCode", rowOf("IL")), ""))
+            p.Start(Sub() w.Close())
+            p.Answer(p.NextModal(5), DialogResult.Yes)
+            Threading.Thread.Sleep(500)
+            Assert.True(p.OnUI(Function() w.Visible))
+        Finally
+            IO.File.WriteAllLines(file, saved)
+            CloseDiscarding(p, w)
+        End Try
+    End Sub
+
     ' J15: the sort chosen on frmCrossReference is kept as the CrossRefMasterfileSortMode setting and
     ' used by the next start.
     <Fact>
