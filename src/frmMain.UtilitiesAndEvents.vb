@@ -299,6 +299,8 @@ Partial Public Class frmMain
             strRecs = _SocketCallBack.Records
             'there is no record available...(relief for further scrolling or inabilities to populate records)
             If strRecs(0) Is Nothing Then
+                _IsProcessing = False
+                _IsSearching = False
                 Exit Sub
             Else
                 'Process server's response
@@ -336,13 +338,29 @@ Partial Public Class frmMain
     End Sub
 
     ''' <summary>
-    ''' Clears both wait flags so any blocked Get call can return. It also detaches itself, so each
-    ''' request adds it again. Each removal is wrapped so one failure does not stop the rest.
+    ''' Clears both wait flags so any blocked Get call can return, and detaches the reply handlers
+    ''' of the requests that wait on it. It also detaches itself, so each request adds it again. Each removal is wrapped so one failure does not stop the rest.
     ''' </summary>
     Private Sub HandleTimeout(ByVal sender As Object)
         Try
             RemoveHandler _SocketCallBack.NotifyReceiveComplete, AddressOf ProcessAssignmentData
             RemoveHandler _SocketCallBack.NotifyProcessCommand, AddressOf ProcessAssignmentData
+            RemoveHandler _SocketCallBack.NotifyReceiveComplete, AddressOf ProcessSchoolData
+            RemoveHandler _SocketCallBack.NotifyProcessCommand, AddressOf ProcessSchoolData
+            RemoveHandler _SocketCallBack.NotifyReceiveComplete, AddressOf ProcessEmpMaint
+            RemoveHandler _SocketCallBack.NotifyProcessCommand, AddressOf ProcessEmpMaint
+            RemoveHandler _SocketCallBack.NotifyReceiveComplete, AddressOf ProcessSaveAssignmentData
+            RemoveHandler _SocketCallBack.NotifyProcessCommand, AddressOf ProcessSaveAssignmentData
+            RemoveHandler _SocketCallBack.NotifyReceiveComplete, AddressOf ProcessNameData
+            RemoveHandler _SocketCallBack.NotifyProcessCommand, AddressOf ProcessNameData
+            RemoveHandler _SocketCallBack.NotifyReceiveComplete, AddressOf ProcessCrossRef
+            RemoveHandler _SocketCallBack.NotifyProcessCommand, AddressOf ProcessCrossRef
+            RemoveHandler _SocketCallBack.NotifyReceiveComplete, AddressOf ProcessAuthorizationHeaders
+            RemoveHandler _SocketCallBack.NotifyProcessCommand, AddressOf ProcessAuthorizationHeaders
+            RemoveHandler _SocketCallBack.NotifyReceiveComplete, AddressOf ProcessMetaData
+            RemoveHandler _SocketCallBack.NotifyProcessCommand, AddressOf ProcessMetaData
+            RemoveHandler EntryPoint._GLSCB.NotifyReceiveComplete, AddressOf ProcessPseudoCode
+            RemoveHandler EntryPoint._GLSCB.NotifyProcessCommand, AddressOf ProcessPseudoCode
         Catch ex As Exception
             Console.WriteLine(ex.Message)
         End Try
