@@ -252,10 +252,8 @@ Public Class frmSCS500
                         End If
                     Else
 
-                        ' The cell was cleared, so its old value goes back into the remainder.
-                        If grdMain(CPct, e.RowIndex).Value IsNot Nothing AndAlso Trim(grdMain(CPct, e.RowIndex).Value.ToString) <> "" Then
-                            dblPercentRemaining += CDbl(grdMain(CPct, e.RowIndex).Value.ToString)
-                        End If
+                        ' The cell was cleared: its old value already went back into the remainder
+                        ' when the cell was entered.
                     End If
                 Catch ex As Exception
 
