@@ -235,10 +235,10 @@ Friend Class STTPresets
                     ret.Append(BooleanToHPYesNo(Summary, False))
                 Case "STT180"
                     ret.Append(GetFormattedID(SubID))
-                    ret.Append(PaddRight(SSNMask.Trim, 1, " "c))
+                    ret.Append(PaddRight(Trim(SSNMask), 1, " "c))
                 Case "STT170"
                     ret.Append(BooleanToHPYesNo(CreateSub, False))
-                    ret.Append(PaddRight(SSNMask.Trim, 1, " "c))
+                    ret.Append(PaddRight(Trim(SSNMask), 1, " "c))
             End Select
             Return ret.ToString
         End Function
