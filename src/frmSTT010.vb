@@ -1250,8 +1250,8 @@ Partial Public Class frmSTT010
             qtxtInit.Text = dsub.Structure.DSUBT.StsuMidInit
 
             ' The first EMPMASK character decides what the SSN field shows. "L" or "R" show
-            ' ExtRef. A digit n prefixes n zeros to the SSN from position n onward: a mask
-            ' starting with "4" and SSN "123456789" give "0000" & "456789" = "0000456789". Any
+            ' ExtRef. A digit n puts zeros in place of the SSN's first n digits: a mask
+            ' starting with "4" and SSN "123456789" give "0000" & "56789" = "000056789". Any
             ' other character shows a fixed zero pattern.
             Select Case EMPMASK.Substring(0, 1)
                 Case "L", "R"
@@ -1260,7 +1260,7 @@ Partial Public Class frmSTT010
                     Dim iOffset = CInt(EMPMASK.Substring(0, 1))
                     Dim sSSN = CurrentEmployee.SSN
                     Dim formatstring As String = "000000000".Substring(0, iOffset)
-                    sSSN = formatstring & sSSN.Substring(iOffset - 1)
+                    sSSN = formatstring & sSSN.Substring(iOffset)
                     FormatSSN(formatstring)
                     qtxtSSN.Text = sSSN
 

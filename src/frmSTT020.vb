@@ -687,7 +687,7 @@ Public Class frmSTT020
                     Dim BE_ssn As String = CurrentEmployee.SSN
                     Dim BE_az As String = "000000000"
                     Dim BE_s1 As String = BE_az.Substring(0, BE_int)
-                    Dim BE_s2 As String = BE_ssn.Substring(BE_int - 1)
+                    Dim BE_s2 As String = BE_ssn.Substring(BE_int)
                     BE_ssn = BE_s1 + BE_s2
                     FormatSSN(BE_s1)
 

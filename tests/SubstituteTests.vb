@@ -87,6 +87,19 @@ Public Class SubstituteTests
         Finally
             p.OnUI(Sub() f.Close())
         End Try
+        ' The user's EMPMASK "4", read at the next start, shows the SSN with its first four digits zeroed.
+        Try
+            p.SetUserSec("EMPMASK", "4")
+            p.OnUI(Sub() RunningProgram.Restart())
+            SelectEmployee(p, ANNA)
+            Dim g = CType(OpenTask(p, "STT010"), BRIVOZA.frmSTT010)
+            Dim shown = p.OnUI(Function() g.qtxtSSN.Text)
+            p.OnUI(Sub() g.Close())
+            Assert.Equal("000023333", shown)
+        Finally
+            p.SetUserSec("EMPMASK", "*")
+            p.OnUI(Sub() RunningProgram.Restart())
+        End Try
     End Sub
 
     ' J5: STT010 saves the week with Save and Close (02/02/01 then 02/02/02): a row loaded from the server (its
