@@ -216,7 +216,7 @@ Public Class frmCrossReference : Inherits VirtualMaintForm
 
     End Sub
 
-    Public Overrides Sub CloseForm()
+    Public Overrides Sub CloseForm() Handles tsmClose.Click
 
         Me.Close()
 
@@ -850,6 +850,18 @@ Public Class frmCrossReference : Inherits VirtualMaintForm
 
     Private Sub tsbSave_Click(sender As Object, e As EventArgs) Handles tsbSave.Click, tsmSaveReportPreset.Click
         SaveData()
+    End Sub
+
+    ''' <summary>
+    ''' Save and Close: saves as Save does and closes the form unless changes are left unsaved.
+    ''' </summary>
+    Private Sub tsbSaveClose_Click(sender As Object, e As EventArgs) Handles tsbSaveClose.Click, tsmSaveClose.Click
+        SaveData()
+        If Not _isDirty Then Me.Close()
+    End Sub
+
+    Private Sub tsbPrintScreen_Click(sender As Object, e As EventArgs) Handles tsbPrintScreen.Click, tsmPrintScreen.Click
+        TELTANORFormPrinter.PrintForm(Me, True, True)
     End Sub
 
     Private Sub tsbSortByCode_Click(sender As Object, e As EventArgs) Handles tsmSortByCode.Click

@@ -71,7 +71,7 @@ Public Class MasterfileTests
     End Sub
 
     ' J15: ST14 lists the six types; frmCrossReference adds a code picked from the type's list (a language, two characters),
-    ' refused without an SCS code (nothing stored), then kept by the server.
+    ' refused without an SCS code (nothing stored), then kept by the server on Save and Close.
     <Fact>
     Public Sub CrossReference_ListAndAdd()
         Dim p = RunningProgram.Instance()
@@ -92,14 +92,15 @@ Public Class MasterfileTests
                              End Function)
         Assert.Contains("SCS Code is required.", refused)
         Assert.Equal(before, Stored(p, "masterfile-crossref.txt"))
+        ' Save and Close saves the row and closes the screen.
         p.OnUI(Sub()
                    RunningProgram.EnterCell(w.qgrdWeek("colSCSCode", w.qgrdWeek.RowCount - 1), "2003")
-                   w.tsbSave.PerformClick()
+                   w.tsbSaveClose.PerformClick()
                End Sub)
         Dim rows = p.OnUI(Function() modGlobal.dtCrossReferenceDisp.Rows.Cast(Of DataRow).Select(Function(r) CStr(r("TELTANORCode")).Trim & "=" & CStr(r("SCScode")).Trim).ToList)
         Assert.Contains("VI=2003", rows)
         Assert.Contains(Stored(p, "masterfile-crossref.txt"), Function(l) l.StartsWith("001MLA VI      2003"))
-        CloseModal(p, w)
+        Assert.False(p.OnUI(Function() w.Visible))
     End Sub
 
     ''' <summary>The main form's cross reference row of a type (run it on the UI thread).</summary>
