@@ -22,10 +22,6 @@ Public Class MasterfileTests
         Return p.NextModal()
     End Function
 
-    Private Shared Sub CloseModal(ByVal p As RunningProgram, ByVal w As Form)
-        p.OnUI(Sub() w.Close())
-    End Sub
-
     ''' <summary>Closes a screen that may ask to save first (answered No).</summary>
     Private Shared Sub CloseDiscarding(ByVal p As RunningProgram, ByVal w As Form)
         p.Start(Sub() w.Close())
