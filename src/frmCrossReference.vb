@@ -1094,41 +1094,7 @@ Public Class frmCrossReference : Inherits VirtualMaintForm
     ''' </summary>
     Private Sub HandleTimeout(ByVal sender As Object)
         _UpdateFailed = True
-        Try
-            RemoveHandler EntryPoint._SocketCallBack.NotifyProcessCommand, AddressOf ProcessDelete
-        Catch ex As Exception
-            ' do nothing
-        End Try
-        Try
-            RemoveHandler EntryPoint._SocketCallBack.NotifyReceiveComplete, AddressOf ProcessDelete
-        Catch ex As Exception
-            ' do nothing
-        End Try
-        Try
-            RemoveHandler EntryPoint._SocketCallBack.NotifyProcessCommand, AddressOf ProcessSaveRecords
-        Catch ex As Exception
-            ' do nothing
-        End Try
-        Try
-            RemoveHandler EntryPoint._SocketCallBack.NotifyReceiveComplete, AddressOf ProcessSaveRecords
-        Catch ex As Exception
-            ' do nothing
-        End Try
-        Try
-            RemoveHandler EntryPoint._SocketCallBack.NotifyProcessCommand, AddressOf ProcessAddRecords
-        Catch ex As Exception
-            ' do nothing
-        End Try
-        Try
-            RemoveHandler EntryPoint._SocketCallBack.NotifyReceiveComplete, AddressOf ProcessAddRecords
-        Catch ex As Exception
-            ' do nothing
-        End Try
-        Try
-            RemoveHandler EntryPoint._SocketCallBack.NotifyServerTimeout, AddressOf HandleTimeout
-        Catch ex As Exception
-            ' do nothing
-        End Try
+        remDatabaseEventHandles()
         _IsProcessing = False
 
     End Sub

@@ -339,7 +339,8 @@ Partial Public Class frmMain
 
     ''' <summary>
     ''' Clears both wait flags so any blocked Get call can return, and detaches the reply handlers
-    ''' of the requests that wait on it. It also detaches itself, so each request adds it again. Each removal is wrapped so one failure does not stop the rest.
+    ''' of the requests that wait on it. It also detaches itself, so each request adds it again.
+    ''' The removals sit in Try blocks, so a failure in one block does not stop the others.
     ''' </summary>
     Private Sub HandleTimeout(ByVal sender As Object)
         Try
