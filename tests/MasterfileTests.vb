@@ -22,6 +22,16 @@ Public Class MasterfileTests
         Return p.NextModal()
     End Function
 
+    ''' <summary>The status strip texts of a screen, joined with "|" (run it on the UI thread).</summary>
+    Private Shared Function StatusText(ByVal w As Form) As String
+        Return String.Join("|", w.Controls.OfType(Of StatusStrip).SelectMany(Function(s) s.Items.Cast(Of ToolStripItem)).Select(Function(i) i.Text))
+    End Function
+
+    ''' <summary>The frmCrossReference grid row that holds a code (run it on the UI thread).</summary>
+    Private Shared Function CodeRow(ByVal w As frmCrossReference, ByVal code As String) As Integer
+        Return w.qgrdWeek.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(CType(r.DataBoundItem, DataRowView)("TELTANORCode")) = code).Index
+    End Function
+
     ''' <summary>Closes a screen that may ask to save first (answered No).</summary>
     Private Shared Sub CloseDiscarding(ByVal p As RunningProgram, ByVal w As Form)
         p.Start(Sub() w.Close())
@@ -84,7 +94,7 @@ Public Class MasterfileTests
                                  w.tsbAdd.PerformClick()
                                  RunningProgram.EnterCell(w.qgrdWeek("colCode", w.qgrdWeek.RowCount - 1), "VI")
                                  w.tsbSave.PerformClick()
-                                 Return String.Join("|", w.Controls.OfType(Of StatusStrip).SelectMany(Function(s) s.Items.Cast(Of ToolStripItem)).Select(Function(i) i.Text))
+                                 Return StatusText(w)
                              End Function)
         Assert.Contains("SCS Code is required.", refused)
         Assert.Equal(before, Stored(p, "masterfile-crossref.txt"))
@@ -132,11 +142,10 @@ Public Class MasterfileTests
         Assert.Contains("IL", codes)
         Assert.All(codes, Sub(c) Assert.Contains(c, listed))
         p.OnUI(Sub()
-                   Dim rowOf As Func(Of String, Integer) = Function(code) w.qgrdWeek.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(CType(r.DataBoundItem, DataRowView)("TELTANORCode")) = code).Index
                    w.qgrdWeek.CurrentCell = w.qgrdWeek("colSCSCode", 0)
                    w.tsbDelete.PerformClick()
                    w.tsbSave.PerformClick()
-                   RunningProgram.EnterCell(w.qgrdWeek("colSCSCode", rowOf("PN")), "1012")
+                   RunningProgram.EnterCell(w.qgrdWeek("colSCSCode", CodeRow(w, "PN")), "1012")
                    w.tsbSave.PerformClick()
                End Sub)
         Dim lines = Stored(p, "masterfile-crossref.txt")
@@ -154,19 +163,17 @@ Public Class MasterfileTests
         ClickNode(p, "ST14 SCS Cross Reference")
         p.OnUI(Sub() Main.grdCrossReference.CurrentCell = Main.grdCrossReference.Rows(0).Cells(0))
         Dim w = CType(OpenModal(p, Function() Main.tsmChange), frmCrossReference)
-        Dim rowOf As Func(Of String, Integer) = Function(code) w.qgrdWeek.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(CType(r.DataBoundItem, DataRowView)("TELTANORCode")) = code).Index
-        Dim statusOf As Func(Of String) = Function() String.Join("|", w.Controls.OfType(Of StatusStrip).SelectMany(Function(s) s.Items.Cast(Of ToolStripItem)).Select(Function(i) i.Text))
         Dim file = IO.Path.Combine(p.DataFolder, "masterfile-crossref.txt")
         Dim saved = IO.File.ReadAllLines(file)
         Dim il = saved.First(Function(l) l.StartsWith("001MAR IL "))
         Try
             IO.File.WriteAllLines(file, saved.Where(Function(l) l <> il).ToArray)
             Dim refused = p.OnUI(Function()
-                                     w.qgrdWeek.CurrentCell = w.qgrdWeek("colSCSCode", rowOf("CF"))
+                                     w.qgrdWeek.CurrentCell = w.qgrdWeek("colSCSCode", CodeRow(w, "CF"))
                                      w.tsbDelete.PerformClick()
-                                     RunningProgram.EnterCell(w.qgrdWeek("colSCSCode", rowOf("IL")), "1011")
+                                     RunningProgram.EnterCell(w.qgrdWeek("colSCSCode", CodeRow(w, "IL")), "1011")
                                      w.tsbSave.PerformClick()
-                                     Return statusOf()
+                                     Return StatusText(w)
                                  End Function)
             Assert.Contains("Error updating records", refused)
             Assert.DoesNotContain("Update Complete", refused)
@@ -175,10 +182,10 @@ Public Class MasterfileTests
             IO.File.AppendAllLines(file, {il})
             Assert.Contains("Update Complete", p.OnUI(Function()
                                                           w.tsbSave.PerformClick()
-                                                          Return statusOf()
+                                                          Return StatusText(w)
                                                       End Function))
             Assert.Contains(Stored(p, "masterfile-crossref.txt"), Function(l) l.StartsWith("001MAR IL      1011 "))
-            p.OnUI(Sub() RunningProgram.EnterCell(w.qgrdWeek("colSCSCode", rowOf("IL")), ""))
+            p.OnUI(Sub() RunningProgram.EnterCell(w.qgrdWeek("colSCSCode", CodeRow(w, "IL")), ""))
             p.Start(Sub() w.Close())
             p.Answer(p.NextModal(5), DialogResult.Yes)
             Threading.Thread.Sleep(500)
